@@ -1,0 +1,157 @@
+Partial Module attiva_disegno
+    ''' <summary>
+    ''' Two-phase handler. The first call, with sotto_es = 1, stores the grid and pen settings.
+    ''' Later calls handle one mouse or key event each.
+    ''' </summary>
+    Public Sub att_linea_spezz_2_bis(ByVal x, ByVal y, ByVal larg_c, ByVal alt_c, ByVal rig_ret, ByVal col_ret, ByVal color_a, ByVal spess, ByVal spess_c, ByVal colore)
+        ' Static locals keep their values between calls. The arrays hold 100 points, indices 0
+        ' to 99, indexed by PointCount3.
+        Static PointsX(99), PointsY(99)
+        Static StartX
+        Static StartY
+        Static Length
+        Static Height
+        Static ReturnX
+        Static ReturnY
+        Static AccentColor
+        Static Thickness
+        Static CornerThickness
+        Static PenColor2
+        Static PointCount3
+        Static Canvas
+        If sotto_es = 1 Then
+            StartX = x
+            StartY = y
+            Length = larg_c
+            Height = alt_c
+            ReturnX = rig_ret
+            ReturnY = col_ret
+            AccentColor = color_a
+            Thickness = spess
+            CornerThickness = spess_c
+            AccentColor = color_a
+            PenColor2 = colore
+            Canvas = MainForm.SourceControl
+            PointCount3 = 0
+            For LoopIndex = 0 To UBound(PointsX)
+                PointsX(LoopIndex) = Nothing
+            Next
+            For LoopIndex = 0 To UBound(PointsY)
+                PointsY(LoopIndex) = Nothing
+            Next
+            Canvas.ForeColor = colore
+            MainForm.inizio.Text = ""
+            MainForm.inizio.Enabled = False
+
+            ' From here on every call takes the event branch until sotto_es is changed
+            ' elsewhere.
+            sotto_es = 2
+        ElseIf sotto_es = 2 Then
+            ' Each call passes a single True flag at a different position and gets back a
+            ' different value.
+            Dim e = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim m = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim info1 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim v = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim info2 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing)
+            Dim wvk = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
+            Dim x1 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim y1 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ' Gives the canvas focus so a Space key press reaches it.
+            MainForm.SourceControl.Focus()
+
+            If e = "p" Then
+                If m = "mousedown" Then
+                    If v = 1 Then
+                        PointsX(PointCount3) = x1
+                        PointsY(PointCount3) = y1
+                        ' The dot's bounding box starts at the click point, so with Thickness
+                        ' 3 it covers x1..x1+6. Segments run between click points, not dot
+                        ' centres.
+                        Dim g1 = Canvas.CreateGraphics
+                        Dim pen1 As New SolidBrush(Color.Black)
+                        Dim x2_c = x1
+                        Dim y2_c = y1
+                        Dim w_c = Thickness * 2
+                        Dim h_c = Thickness * 2
+                        g1.FillEllipse(pen1, x2_c, y2_c, w_c, h_c)
+                        ' Only from the second point on is there a previous point to join.
+                        If PointCount3 > 0 Then
+                            Dim penna As Pen
+                            Dim colore_penna As Color = PenColor2
+                            penna = New Pen(colore_penna, CSng(Thickness))
+                            Dim ax2 = PointsX(PointCount3 - 1)
+                            Dim ay2 = PointsY(PointCount3 - 1)
+                            Dim ax1 = PointsX(PointCount3)
+                            Dim ay1 = PointsY(PointCount3)
+                            g1.DrawLine(penna, ax2, ay2, ax1, ay1)
+                        End If
+                        PointCount3 = PointCount3 + 1
+                    End If
+                End If
+            End If
+
+            If e = "p" Then
+                If m = "keydown" Then
+                    If wvk = 32 Then
+                        ' With one point there is no segment. Only its dot is painted over,
+                        ' and this must happen before the count drops because it reads index
+                        ' PointCount3 - 1.
+                        If PointCount3 = 1 Then
+                            Dim g1 = Canvas.CreateGraphics
+                            Dim cb_p_CCC As New SolidBrush(Canvas.BackColor)
+                            Dim x2_c = PointsX(PointCount3 - 1)
+                            Dim y2_c = PointsY(PointCount3 - 1)
+                            Dim w_c = Thickness * 2
+                            Dim h_c = Thickness * 2
+                            g1.FillEllipse(cb_p_CCC, x2_c, y2_c, w_c, h_c)
+                        End If
+                        If PointCount3 = 1 Then
+                            PointCount3 = PointCount3 - 1
+                        End If
+                        ' Decrementing first makes PointCount3 - 1 and PointCount3 the two
+                        ' ends of the last segment. Erasing that segment in the background
+                        ' colour also wipes grid pixels under it, so the grid is redrawn
+                        ' before the removed dot is cleared.
+                        If PointCount3 > 1 Then
+                            PointCount3 = PointCount3 - 1
+                            Dim g1 = Canvas.CreateGraphics
+                            Dim colore_sfondo As Color = Canvas.BackColor
+                            Dim c_b_p_i As New Pen(colore_sfondo, CSng(Thickness))
+                            g1.DrawLine(c_b_p_i, PointsX(PointCount3 - 1), PointsY(PointCount3 - 1), _
+                                        PointsX(PointCount3), PointsY(PointCount3))
+                            p_reticolo(StartX, StartY, Length, Height, ReturnX, ReturnY, 5, 5, AccentColor, CornerThickness)
+                            Dim cb_p_CCC As New SolidBrush(Canvas.BackColor)
+                            Dim x2_c = PointsX(PointCount3)
+                            Dim y2_c = PointsY(PointCount3)
+                            Dim w_c = Thickness * 2
+                            Dim h_c = Thickness * 2
+                            g1.FillEllipse(cb_p_CCC, x2_c, y2_c, w_c, h_c)
+                            ' Clears the removed slot so the next click overwrites an empty
+                            ' entry.
+                            PointsX(PointCount3) = Nothing
+                            PointsY(PointCount3) = Nothing
+
+                        End If
+
+                    End If
+                End If
+            End If
+
+
+            ' Every event call re-exports the points. Only the first N_PUNTI entries of CLICCX
+            ' and CLICCY are current, and entries beyond them are never cleared here.
+            MainForm.ok.Visible = True
+            MainForm.ok.Enabled = True
+            For LoopIndex = 0 To PointCount3 - 1
+                CLICCX(LoopIndex) = PointsX(LoopIndex)
+            Next
+            For LoopIndex = 0 To PointCount3 - 1
+                CLICCY(LoopIndex) = PointsY(LoopIndex)
+            Next
+            N_PUNTI = PointCount3
+
+        End If
+
+    End Sub
+End Module
