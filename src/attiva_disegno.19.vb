@@ -27,7 +27,7 @@ Partial Module attiva_disegno
     Private RotCenterY As Object
     Private RotColorB As Object
 
-    Public Sub att_punti_ret_ok1(ByVal x As Object, ByVal y As Object, ByVal dx As Object, ByVal color_a As Object, ByVal spess As Object, ByVal scroll As Object)
+    Public Sub att_punti_ret_ok1(Optional ByVal x As Object = Nothing, Optional ByVal y As Object = Nothing, Optional ByVal dx As Object = Nothing, Optional ByVal color_a As Object = Nothing, Optional ByVal spess As Object = Nothing, Optional ByVal scroll As Object = Nothing)
 
 
         'ritocchi visivi autom

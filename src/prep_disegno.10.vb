@@ -4,7 +4,7 @@ Partial Module prep_disegno
     ''' The RETICOLO_ values are what p_linea_spezz_ret and p_punti_ret later use to turn grid
     ''' coordinates into window positions, so they must be stored before anything is drawn.
     ''' </summary>
-    Sub p_reticolo4_bmp(x, y, larg_c, alt_c, rig_ret, col_ret, color_ret, color_a, car, spess)
+    Sub p_reticolo4_bmp(x, y, larg_c, alt_c, rig_ret, col_ret, color_ret, color_a, car, Optional spess = 1)
         RETICOLO_X = x
         RETICOLO_Y = y
         RETICOLO_LARG_C = larg_c

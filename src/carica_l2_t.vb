@@ -1,0 +1,37 @@
+Module carica_l2_t
+    Public Sub carica_30label2()
+        For LoopIndex = 1 To 40
+            SetTwoLabels(LoopIndex) = New Label
+            SetTwoLabels(LoopIndex).Tag = LoopIndex
+            MainForm.Controls.Add(SetTwoLabels(LoopIndex))
+            SetTwoLabels(LoopIndex).Visible = False
+            AddHandler SetTwoLabels(LoopIndex).MouseDown, AddressOf puls_l2_mousedown
+            AddHandler SetTwoLabels(LoopIndex).MouseMove, AddressOf puls_l2_mousemove
+            AddHandler SetTwoLabels(LoopIndex).MouseUp, AddressOf puls_l2_mouseup
+        Next
+    End Sub
+
+    Private Sub puls_l2_mousedown(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+        memorizza(True, bott_int, "l2", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousedown", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls_l2_mousemove(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+        memorizza(True, bott_int, "l2", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousemove", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls_l2_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+        memorizza(True, bott_int, "l2", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+End Module

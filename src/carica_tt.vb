@@ -1,0 +1,27 @@
+Module carica_tt
+    Public Sub carica_30textbox()
+        For LoopIndex = 1 To 30
+            TableData(LoopIndex) = New TextBox
+            TableData(LoopIndex).Tag = LoopIndex
+            MainForm.Controls.Add(TableData(LoopIndex))
+            TableData(LoopIndex).Visible = False
+            AddHandler TableData(LoopIndex).KeyPress, AddressOf puls_tt_keypress
+            AddHandler TableData(LoopIndex).MouseUp, AddressOf puls_tt_mouseup
+        Next
+    End Sub
+
+    Private Sub puls_tt_keypress(sender As Object, e As KeyPressEventArgs)
+        Dim s As Integer = AscW(e.KeyChar)
+        memorizza(True, Nothing, "tt", sender.Tag, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keypress", Nothing, Nothing, Nothing, s, Nothing, Nothing)
+        e.KeyChar = ""
+        ritorno()
+    End Sub
+
+    Private Sub puls_tt_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+        memorizza(True, bott_int, "tt", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+End Module
