@@ -1,0 +1,49 @@
+Imports System.Threading
+
+''' <summary>
+''' Runs the real program on its own UI thread, as its start does: MainForm's Load runs
+''' entrata.partenza. Each test hands its steps to that thread with Esegui.
+''' </summary>
+Public Module Programma
+    Private form As MainForm
+    Private ReadOnly pronto As New ManualResetEvent(False)
+
+    Public Function Esegui(Of T)(f As Func(Of T)) As T
+        Avvia()
+        Return form.Invoke(f)
+    End Function
+
+    Public Sub Esegui(a As Action)
+        Avvia()
+        form.Invoke(a)
+    End Sub
+
+    Private Sub Avvia()
+        SyncLock pronto
+            If form IsNot Nothing Then Return
+            Dim th As New Thread(Sub()
+                                     form = MathExercises.My.MyProject.Forms.MainForm
+                                     AddHandler form.Shown, Sub() pronto.Set()
+                                     Application.Run(form)
+                                 End Sub)
+            th.SetApartmentState(ApartmentState.STA)
+            th.IsBackground = True
+            th.Start()
+            If Not pronto.WaitOne(60000) Then Throw New TimeoutException("MainForm non si è aperta")
+        End SyncLock
+    End Sub
+
+    ''' <summary>Opens a screen by its number, as the menu does.</summary>
+    Public Sub Apri(n As Integer)
+        Esegui(Sub()
+                   Game.scarica_tutto()
+                   variabili_public.n_intervento = n
+                   entrata.comincia()
+               End Sub)
+    End Sub
+
+    ''' <summary>A press of a button, as the pupil makes it.</summary>
+    Public Sub Premi(b As Button)
+        Esegui(Sub() b.PerformClick())
+    End Sub
+End Module
