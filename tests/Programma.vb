@@ -5,8 +5,16 @@ Imports System.Threading
 ''' entrata.partenza. Each test hands its steps to that thread with Esegui.
 ''' </summary>
 Public Module Programma
-    Private form As MainForm
+    Private form As MathExercises.MainForm
     Private ReadOnly pronto As New ManualResetEvent(False)
+
+    ''' <summary>The program's window, as its own code names it.</summary>
+    Public ReadOnly Property MainForm As MathExercises.MainForm
+        Get
+            Avvia()
+            Return form
+        End Get
+    End Property
 
     Public Function Esegui(Of T)(f As Func(Of T)) As T
         Avvia()
