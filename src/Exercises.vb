@@ -69,7 +69,7 @@ Module Exercises
                             p_cons8(testo, 110, 14, 12, 6, True, spieg_scrivi, 1)
                             p_t({40}, {520}, {"12 caramelle in 3 sacchetti: in ogni sacchetto ", "10 matite a 2 bambini: a ogni bambino ", "20 fiori in 4 vasi: in ogni vaso ", "18 biglie a 6 amici: a ogni amico ", "16 libri su 2 scaffali: su ogni scaffale "},
                                 calc_posx(20, 0, 5, 1), calc_posy(150, 70, 5, 1),
-                                {Color.Yellow}, {Color.Black}, {New Font("arial", 14 * FontScale, FontStyle.Bold)})
+                                {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
                             att_scrivi_tab_t_3({"4", "5", "5", "3", "8"}, {1, 2, 3, 4, 5}, TableData, True)
                         End If
                     Case Is > 1
@@ -89,7 +89,7 @@ Module Exercises
                             p_cons8(testo, 110, 14, 12, 6, True, spieg_scrivi, 1)
                             p_t({40}, {520}, {"15 uova in scatole da 5: le scatole sono ", "14 calze in paia da 2: le paia sono ", "24 bibite in casse da 6: le casse sono ", "21 bambini in squadre da 7: le squadre sono ", "30 euro in banconote da 10: le banconote sono "},
                                 calc_posx(20, 0, 5, 1), calc_posy(150, 70, 5, 1),
-                                {Color.Yellow}, {Color.Black}, {New Font("arial", 14 * FontScale, FontStyle.Bold)})
+                                {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
                             att_scrivi_tab_t_3({"3", "7", "4", "3", "3"}, {1, 2, 3, 4, 5}, TableData, True)
                         End If
                     Case Is > 1
@@ -109,7 +109,7 @@ Module Exercises
                             p_cons8(testo, 110, 14, 12, 6, True, spieg_scrivi, 1)
                             p_t({40}, {330, 180, 330, 180, 330, 180, 330, 180}, {"20 figurine fra 4 amici", "", "35 mele in cesti da 5", "", "27 fogli a 3 alunni", "", "32 ruote, 4 per auto", ""},
                                 calc_posx(20, 340, 4, 2), calc_posy(150, 70, 4, 2),
-                                {Color.Yellow}, {Color.Black}, {New Font("arial", 14 * FontScale, FontStyle.Bold)})
+                                {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
                             att_scrivi_tab_t_3({"20:4=5", "35:5=7", "27:3=9", "32:4=8"}, {2, 4, 6, 8}, TableData, True)
                         End If
                     Case Is > 1
