@@ -1,26 +1,72 @@
 Module prep_la
-    Public Sub p_l(a1, a2, a3, a4, a5, a6, a7, a8, a9, a10)
+    Public Sub p_l(alt, larg, testo, posx, posy, backcol, font, align, bordo, forecol)
+        etichette(lt, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+    End Sub
+    Public Sub p_l1_11(alt, larg, testo, posx, posy, font, align, bordo, forecol, backcol)
+        etichette(l1_t, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+    End Sub
+    Public Sub p_l2(alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+        etichette(SetTwoLabels, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+    End Sub
+    Public Sub p_l2_7(alt, larg, posx, posy, testo, dim_car, backcol)
+        etichette(SetTwoLabels, alt, larg, testo, posx, posy, {New Font("arial", dim_car * FontScale, FontStyle.Bold)}, {2}, {1}, backcol, {Color.Black})
+    End Sub
+    Public Sub p_l3(alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+        etichette(l3_t, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+    End Sub
+    Public Sub p_l_trasp(alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+        etichette(lt, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+    End Sub
+    Public Sub p_l_traspbis(alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+        etichette(l1_t, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+    End Sub
+    Public Sub p_misto_l2(x, y, alt, larg, testo, backcol, backcol2, dim_car, forecol)
         Throw New NotImplementedException("Layout helpers")
     End Sub
-    Public Sub p_l1_11(a1, a2, a3, a4, a5, a6, a7, a8, a9, a10)
-        Throw New NotImplementedException("Layout helpers")
+
+    Private Sub etichette(vettore, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+        Dim k = 0
+        For i = 0 To UBound(posx)
+            k = libero(vettore, k)
+            posiziona(vettore(k), el(posx, i), el(posy, i), el(larg, i), el(alt, i))
+            vettore(k).Text = el(testo, i)
+            vettore(k).Font = el(font, i)
+            vettore(k).TextAlign = el(align, i)
+            vettore(k).BorderStyle = el(bordo, i)
+            vettore(k).BackColor = el(backcol, i)
+            vettore(k).ForeColor = el(forecol, i)
+        Next
     End Sub
-    Public Sub p_l2(a1, a2, a3, a4, a5, a6, a7, a8, a9, a10)
-        Throw New NotImplementedException("Layout helpers")
-    End Sub
-    Public Sub p_l2_7(a1, a2, a3, a4, a5, a6, a7)
-        Throw New NotImplementedException("Layout helpers")
-    End Sub
-    Public Sub p_l3(a1, a2, a3, a4, a5, a6, a7, a8, a9, a10)
-        Throw New NotImplementedException("Layout helpers")
-    End Sub
-    Public Sub p_l_trasp(a1, a2, a3, a4, a5, a6, a7, a8, a9, a10)
-        Throw New NotImplementedException("Layout helpers")
-    End Sub
-    Public Sub p_l_traspbis(a1, a2, a3, a4, a5, a6, a7, a8, a9, a10)
-        Throw New NotImplementedException("Layout helpers")
-    End Sub
-    Public Sub p_misto_l2(a1, a2, a3, a4, a5, a6, a7, a8, a9)
-        Throw New NotImplementedException("Layout helpers")
+
+    ''' <summary>
+    ''' Element i of a parallel array; a one-element array applies to every item.
+    ''' </summary>
+    Friend Function el(dati, i)
+        If UBound(dati) = 0 Then Return dati(0)
+        Return dati(i)
+    End Function
+
+    ''' <summary>
+    ''' The lowest hidden slot after k: each call goes on over the slots already shown and reuses
+    ''' the hidden ones.
+    ''' </summary>
+    Friend Function libero(vettore, k)
+        k += 1
+        Do While vettore(k).Visible
+            k += 1
+        Loop
+        Return k
+    End Function
+
+    ''' <summary>
+    ''' Places a control from 800x600 design units and shows it.
+    ''' </summary>
+    Friend Sub posiziona(c, x, y, larg, alt)
+        c.Left = x * Scale
+        c.Top = y * FontScale
+        c.Width = larg * Scale
+        c.Height = alt * FontScale
+        c.Visible = True
+        c.Enabled = True
     End Sub
 End Module

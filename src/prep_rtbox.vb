@@ -1,8 +1,20 @@
 Module prep_rtbox
-    Public Sub p_rtb(a1, a2, Optional a3 = Nothing, Optional a4 = Nothing, Optional a5 = Nothing, Optional a6 = Nothing, Optional a7 = Nothing)
-        Throw New NotImplementedException("Layout helpers")
+    ''' <summary>
+    ''' The text of spieg.rtf between tag_inizio and tag_fine, in MainForm.rtb.
+    ''' </summary>
+    Public Sub p_rtb(alt, larg, Optional x = 0, Optional y = 90, Optional backcol = Nothing, Optional tag_inizio = "", Optional tag_fine = "")
+        Dim inizio, fine As Object
+        MainForm.rtbm.LoadFile("spieg.rtf")
+        inizio = MainForm.rtbm.Find(tag_inizio) + Len(tag_inizio)
+        fine = MainForm.rtbm.Find(tag_fine)
+        MainForm.rtbm.SelectionStart = inizio
+        MainForm.rtbm.SelectionLength = fine - inizio
+        MainForm.rtb.Rtf = MainForm.rtbm.SelectedRtf
+        MainForm.rtb.SelectionLength = 0
+        MainForm.rtb.BackColor = backcol
+        posiziona(MainForm.rtb, x, y, larg, alt)
     End Sub
-    Public Sub p_rtb2(a1, a2, a3, a4, a5, a6, a7)
-        Throw New NotImplementedException("Layout helpers")
+    Public Sub p_rtb2(alt, larg, x, y, backcol, tag_inizio, tag_fine)
+        p_rtb(alt, larg, x, y, backcol, tag_inizio, tag_fine)
     End Sub
 End Module

@@ -1,0 +1,38 @@
+Imports System.Reflection
+
+Public Class LayoutTests
+    Private Shared Sub Premi_mouse(c As Control)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub ogni_chiamata_prende_i_primi_posti_nascosti()
+        Dim letti = Esegui(Function()
+                               Game.scarica_tutto()
+                               variabili_public.n_intervento = 99
+                               prep_la.p_l1_11({25}, {70}, {"A", "B"}, {1, 100}, {400, 400}, {New Font("arial", 12)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                               l1_t(1).Visible = False
+                               prep_la.p_l1_11({25}, {70}, {"C", "D"}, {200, 300}, {400, 400}, {New Font("arial", 12)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                               prep_cb.p_c_6({30}, {200}, {50, 50, 50}, {400, 430, 460}, 12, {"x", "y", "z"})
+                               prep_cb.p_c({30}, {250}, {"u", "v"}, {300, 300}, {400, 430}, {Color.Orange}, {New Font("arial", 12)})
+                               Premi_mouse(l1_t(3))
+                               Return New Object() {l1_t(1).Text, l1_t(2).Text, l1_t(3).Text, l1_t(4).Visible, ct(5).Text, ct(6).Visible, Game.memorizza(, , , , , , , , True), Game.memorizza(, , , , , , , , , , , True)}
+                           End Function)
+        Assert.Equal(New Object() {"C", "B", "D", False, "v", False, 3, "l1"}, letti)
+    End Sub
+
+    <Fact>
+    Public Sub un_solo_elemento_vale_per_tutti_e_le_misure_sono_in_800x600()
+        Dim letti = Esegui(Function()
+                               Game.scarica_tutto()
+                               prep_tx.p_t_7({30, 30, 50}, {550}, {5, 5, 5}, {400, 435, 470}, {"a", "b", "c"}, 12, {Color.Yellow})
+                               prep_la.p_l2({20}, {90}, {"p", "q"}, {150, 250}, {80, 80}, {New Font("arial", 10)}, {2}, {1}, {Color.Cyan}, {Color.Black})
+                               Dim t = TableData(3), l = SetTwoLabels(2)
+                               Return New Object() {t.Left, t.Top, t.Width, t.Height, t.Font.Size, t.BackColor, t.ForeColor, TableData(1).BackColor,
+                                                    l.Left, l.Width, l.TextAlign, l.BorderStyle, l.BackColor, l.ForeColor}
+                           End Function)
+        Dim s = variabili_public.Scale, f = variabili_public.FontScale
+        Assert.Equal(New Object() {CInt(Int(5 * s)), CInt(Int(470 * f)), CInt(Int(550 * s)), CInt(Int(50 * f)), CSng(12 * f), Color.Yellow, Color.Black, Color.Yellow,
+                                   CInt(Int(250 * s)), CInt(Int(90 * s)), ContentAlignment.TopCenter, BorderStyle.FixedSingle, Color.Cyan, Color.Black}, letti)
+    End Sub
+End Class
