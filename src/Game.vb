@@ -111,6 +111,8 @@ Module Game
             .ok.Enabled = False
             .inizio.Enabled = False
             .inizio.Visible = False
+            .porta_cons.Visible = False
+            .porta_spieg.Visible = False
         End With
     End Sub
 

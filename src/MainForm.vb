@@ -16,6 +16,7 @@ Public Class MainForm
     Friend curs As New Label
     Friend ang As New Label
     Friend porta_cons As New Label
+    Friend porta_spieg As New Label
     Friend Button1 As New Button
     Friend rtb As New RichTextBox
     Friend rtbm As New RichTextBox
@@ -48,7 +49,7 @@ Public Class MainForm
         Text = "MathExercises"
         BackColor = Color.White
         WindowState = FormWindowState.Maximized
-        For Each c As Control In New Control() {SourceControl, ok, inizio, t, ResultPanel, ResultLabel, conta_es, curs, ang, porta_cons, Button1, rtb, rtbm}
+        For Each c As Control In New Control() {SourceControl, ok, inizio, t, ResultPanel, ResultLabel, conta_es, curs, ang, porta_cons, porta_spieg, Button1, rtb, rtbm}
             c.Visible = False
             Controls.Add(c)
         Next

@@ -32,7 +32,24 @@ Public Class LayoutTests
                                                     l.Left, l.Width, l.TextAlign, l.BorderStyle, l.BackColor, l.ForeColor}
                            End Function)
         Dim s = variabili_public.Scale, f = variabili_public.FontScale
-        Assert.Equal(New Object() {CInt(Int(5 * s)), CInt(Int(470 * f)), CInt(Int(550 * s)), CInt(Int(50 * f)), CSng(12 * f), Color.Yellow, Color.Black, Color.Yellow,
-                                   CInt(Int(250 * s)), CInt(Int(90 * s)), ContentAlignment.TopCenter, BorderStyle.FixedSingle, Color.Cyan, Color.Black}, letti)
+        Assert.Equal(New Object() {CInt(5 * s), CInt(470 * f), CInt(550 * s), CInt(50 * f), CSng(12 * f), Color.Yellow, Color.Black, Color.Yellow,
+                                   CInt(250 * s), CInt(90 * s), ContentAlignment.TopCenter, BorderStyle.FixedSingle, Color.Cyan, Color.Black}, letti)
+    End Sub
+
+    <Fact>
+    Public Sub la_consegna_sta_nella_fascia_e_la_spiegazione_a_fianco()
+        Dim letti = Esegui(Function()
+                               Game.scarica_tutto()
+                               prep_cons.p_cons8("Leggi il problema.", 80, 14, 12, 1, True, "Scrivi e premi Invio.", 3)
+                               Dim f = MathExercises.My.MyProject.Forms.MainForm
+                               Dim c = f.porta_cons, s = f.porta_spieg
+                               Dim a_fianco = s.Left >= c.Right And s.Top < c.Bottom
+                               c.Font = New Font("arial", 20)
+                               prep_cons.p_cons1("Secondo passo.")
+                               Dim r = New Object() {c.Visible, c.Top, c.Height, s.Visible, s.Text, a_fianco, c.Text, c.Font.Size}
+                               prep_cons.p_cons3("Terzo passo.", "")
+                               Return r.Concat({s.Visible, c.Text}).ToArray()
+                           End Function)
+        Assert.Equal(New Object() {True, 0, CInt(80 * variabili_public.FontScale), True, "Scrivi e premi Invio.", True, "Secondo passo.", 20.0F, False, "Terzo passo."}, letti)
     End Sub
 End Class
