@@ -1,8 +1,13 @@
 Partial Module prep_disegno
-    Public Sub p_p(a1, a2, a3, a4, a5, a6)
-        Throw New NotImplementedException("Layout helpers")
+    ''' <summary>
+    ''' Places and shows the drawing sheet MainForm.SourceControl; bordo True gives it a frame.
+    ''' </summary>
+    Public Sub p_p(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
+        posiziona(MainForm.SourceControl, x, y, larg, alt)
+        MainForm.SourceControl.BackColor = back_c
+        MainForm.SourceControl.BorderStyle = If(bordo, BorderStyle.FixedSingle, BorderStyle.None)
     End Sub
-    Public Sub p_p_prova(a1, a2, a3, a4, a5, a6)
-        Throw New NotImplementedException("Layout helpers")
+    Public Sub p_p_prova(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
+        p_p(alt, larg, x, y, back_c, bordo)
     End Sub
 End Module

@@ -20,8 +20,11 @@ Module prep_la
     Public Sub p_l_traspbis(alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
         etichette(l1_t, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
     End Sub
+    ''' <summary>
+    ''' The card of a mixed number: its whole part on the left; the fraction goes on it at x+55.
+    ''' </summary>
     Public Sub p_misto_l2(x, y, alt, larg, testo, backcol, backcol2, dim_car, forecol)
-        Throw New NotImplementedException("Layout helpers")
+        etichette(SetTwoLabels, {alt}, {larg}, {testo}, {x}, {y}, {New Font("arial", dim_car * FontScale, FontStyle.Bold)}, {ContentAlignment.MiddleLeft}, {1}, {backcol}, {forecol})
     End Sub
 
     Private Sub etichette(vettore, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
