@@ -71,5 +71,16 @@ Module prep_la
         c.Height = alt * FontScale
         c.Visible = True
         c.Enabled = True
+        ' Under Mono a control that appears is drawn above all the others: once the event is over,
+        ' moving it one place and back puts it again where its z-order says.
+        MainForm.BeginInvoke(New MethodInvoker(Sub() riordina(c)))
+    End Sub
+
+    Private Sub riordina(c)
+        Dim posto = c.Parent.Controls.GetChildIndex(c)
+        If posto > 0 Then
+            c.Parent.Controls.SetChildIndex(c, posto - 1)
+            c.Parent.Controls.SetChildIndex(c, posto)
+        End If
     End Sub
 End Module

@@ -39,7 +39,7 @@ Module prep_tx
     ''' </summary>
     Public Sub p_fraz_t7_2(x, y, larg, alt, numeratore, denominatore, backcol, font, forecol)
         Dim k = libero(SetTwoLabels, 0)
-        posiziona(SetTwoLabels(k), x - 2, y - 2, larg + 4, 2 * alt + 8)
+        posiziona(SetTwoLabels(k), x - 2, y - 2, larg + 4, 2 * alt + 6)
         SetTwoLabels(k).Text = ""
         SetTwoLabels(k).BorderStyle = BorderStyle.None
         SetTwoLabels(k).BackColor = backcol
