@@ -3,7 +3,7 @@
 ''' "a fianco" in the right-hand column (MainForm.porta_spieg), which the lessons leave free.
 ''' </summary>
 Module prep_cons
-    Public Sub p_cons8(testo, alt_cons, dim_testo, dim_spieg, n_col, mostra, spieg, modo)
+    Public Sub p_cons8(testo, alt_cons, dim_testo, dim_spieg, n, mostra, spieg, modo)
         posiziona(MainForm.porta_cons, 0, 0, 560, alt_cons)
         MainForm.porta_cons.Font = New Font("arial", dim_testo * FontScale, FontStyle.Bold)
         MainForm.porta_cons.BackColor = Color.LightYellow
