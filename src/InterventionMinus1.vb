@@ -85,15 +85,15 @@ Module InterventionMinus1
         x8 = {Color.White}
         x7 = {Color.DarkBlue}
         prep_la.p_l_trasp(x2, x1, x6, x3, x4, x0, x9, x10, x8, x7)
-        prep_rtbox.p_rtb(250, 700, 50, 100, Color.LightYellow, "s_r_inizio", "f.i.n.e.1.a")
+        prep_rtbox.p_rtb(220, 700, 50, 100, Color.LightYellow, "s_r_inizio", "f.i.n.e.1.a")
         Dim f12, f16 As Font
         f12 = New Font("arial", 12 * variabili_public.FontScale, FontStyle.Bold)
         f16 = New Font("arial", 16 * variabili_public.FontScale, FontStyle.Bold)
         x0 = {f12, f12, f16, f12, f12, f12}
-        x1 = {70, 120, 200, 120, 120, 120}
+        x1 = {80, 120, 200, 120, 120, 120}
         x2 = {30, 35, 50, 35, 35, 35}
-        x3 = {729, 70, 300, 250, 430, 610}
-        x4 = {569, 470, 385, 470, 470, 470}
+        x3 = {710, 70, 300, 250, 430, 610}
+        x4 = {550, 440, 350, 440, 440, 440}
         x8 = {Color.LightGray, Color.LightGray, Color.LightGreen, Color.LightGray, Color.LightGray, Color.LightGray}
         x6 = {"Chiudi", "Istruzioni", "Avanti", "Obiettivi", "Ripasso", "Schede"}
         prep_cb.p_c(x2, x1, x6, x3, x4, x8, x0)

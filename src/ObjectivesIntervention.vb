@@ -38,21 +38,22 @@ Module ObjectivesIntervention
             elenco = elenco & k & ". " & variabili_public.contenuto(k) & vbLf
         Next
         MainForm.rtb.Width = 700 * variabili_public.Scale
-        MainForm.rtb.Height = 500 * variabili_public.FontScale
+        MainForm.rtb.Height = 480 * variabili_public.FontScale
         MainForm.rtb.Top = 40 * variabili_public.FontScale
-        MainForm.rtb.Left = 43 * variabili_public.Scale
+        MainForm.rtb.Left = 50 * variabili_public.Scale
         MainForm.rtb.BackColor = Color.LightYellow
-        MainForm.rtb.Font = New Font("arial", 10 * variabili_public.FontScale)
         MainForm.rtb.Text = "Obiettivi degli interventi" & vbLf & vbLf & elenco
-        MainForm.rtb.SelectionLength = 0
+        MainForm.rtb.SelectAll()
+        MainForm.rtb.SelectionFont = New Font("arial", 10 * variabili_public.FontScale)
+        MainForm.rtb.Select(0, 0)
         MainForm.rtb.Visible = True
         MainForm.rtb.Enabled = True
         Dim x0, x1, x2, x3, x4, x5, x6 As Object
         x0 = {New Font("arial", 12 * variabili_public.FontScale, FontStyle.Bold)}
-        x1 = {70}
+        x1 = {80}
         x2 = {30}
-        x3 = {729}
-        x4 = {569}
+        x3 = {710}
+        x4 = {550}
         x5 = {Color.LightGray}
         x6 = {"Chiudi"}
         prep_cb.p_c(x2, x1, x6, x3, x4, x5, x0)

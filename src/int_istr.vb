@@ -31,13 +31,13 @@ Module int_istr
     Private Sub prep_intervento() 'preparazione dell'intervento
         MainForm.Show()
         MainForm.WindowState = FormWindowState.Maximized
-        prep_rtbox.p_rtb(500, 700, 43, 40, Color.LightYellow, "s_istruzioni", "f.i.n.e.istr")
+        prep_rtbox.p_rtb(480, 700, 50, 40, Color.LightYellow, "s_istruzioni", "f.i.n.e.istr")
         Dim x0, x1, x2, x3, x4, x5, x6 As Object
         x0 = {New Font("arial", 12 * variabili_public.FontScale, FontStyle.Bold)}
-        x1 = {70}
+        x1 = {80}
         x2 = {30}
-        x3 = {729}
-        x4 = {569}
+        x3 = {710}
+        x4 = {550}
         x5 = {Color.LightGray}
         x6 = {"Chiudi"}
         prep_cb.p_c(x2, x1, x6, x3, x4, x5, x0)

@@ -4,13 +4,6 @@ Imports System.Reflection
 Public Class NavigationTests
     Private Shared ReadOnly codice As String = Path.Combine(Directory.GetCurrentDirectory(), "codice.dll")
 
-    ''' <summary>The program's MainForm: its default instance belongs to the UI thread, so only inside Esegui.</summary>
-    Private ReadOnly Property Finestra As MainForm
-        Get
-            Return MathExercises.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
     ''' <summary>A click on a ct button, as the pupil makes it (its MouseDown writes the "c" event).</summary>
     Private Sub Clicca(c As Control)
         Esegui(Sub() GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)}))
@@ -21,7 +14,7 @@ Public Class NavigationTests
     End Function
 
     Private Function Testo() As String
-        Return Esegui(Function() If(Finestra.rtb.Visible, Finestra.rtb.Text, ""))
+        Return Esegui(Function() If(MainForm.rtb.Visible, MainForm.rtb.Text, ""))
     End Function
 
     Private Function Pulsanti() As String()
@@ -58,7 +51,7 @@ Public Class NavigationTests
         Clicca(ct(3))
         Assert.Contains("identificativo", Testo())
         Esegui(Sub() t1_t(1).Text = "0")
-        Premi(Esegui(Function() Finestra.ok))
+        Premi(MainForm.ok)
         Assert.Contains("sbagliato", Testo())
         Assert.False(File.Exists(codice))
         Clicca(ct(1))
@@ -111,10 +104,10 @@ Public Class NavigationTests
         Clicca(ct(5))
         Assert.Equal(5, Schermo())
         Esegui(Sub()
-                   Finestra.ResultPanel.Visible = True
+                   MainForm.ResultPanel.Visible = True
                    ExerciseController.inizio()
                End Sub)
-        Clicca(Esegui(Function() CType(Finestra, Control)))
+        Clicca(MainForm)
         Assert.Equal(0, Schermo())
         Assert.Equal(61, Pulsanti().Length)
     End Sub
