@@ -14,16 +14,15 @@ Public Class TextTests
         Assert.Equal(inizi, fini)
 
         Dim tagliati = Esegui(Function()
-                                  Dim f = MathExercises.My.MyProject.Forms.MainForm
                                   Dim testi As New List(Of String)
-                                  f.rtbm.LoadFile("spieg.rtf")
+                                  MainForm.rtbm.LoadFile("spieg.rtf")
                                   For Each n In inizi
-                                      Dim inizio = f.rtbm.Find("probl_" & n), fine = f.rtbm.Find("f.i.n.e." & n)
+                                      Dim inizio = MainForm.rtbm.Find("probl_" & n), fine = MainForm.rtbm.Find("f.i.n.e." & n)
                                       Assert.True(inizio >= 0 And fine > inizio + 8, "probl_" & n)
-                                      f.rtbm.SelectionStart = inizio + 8
-                                      f.rtbm.SelectionLength = fine - inizio - 8
-                                      f.rtb.Rtf = f.rtbm.SelectedRtf
-                                      testi.Add(f.rtb.Text)
+                                      MainForm.rtbm.SelectionStart = inizio + 8
+                                      MainForm.rtbm.SelectionLength = fine - inizio - 8
+                                      MainForm.rtb.Rtf = MainForm.rtbm.SelectedRtf
+                                      testi.Add(MainForm.rtb.Text)
                                   Next
                                   Return testi
                               End Function)
