@@ -17,7 +17,7 @@ Module Exercises
                             Else
                                 testo = nr * nc & " oggetti divisi in " & nc & " colonne: quanti in ogni colonna?"
                             End If
-                            p_cons8(testo, 90, 12, 12, 9, True, spieg_scrivi_tab_t4_3, 2)
+                            p_cons8(testo, 90, 12, 12, 9, True, spieg_scrivi_tab_t_3, 2)
                             r0x = mag_imm_picturebox(401)
                             p_schier(50, 560, 60, 56, 8, 8, nr, nc, r0x, 0.7, Color.BlueViolet, Brushes.Black, 401, 10, 3)
                             p_t4({40}, {150}, {""}, {400}, {90}, {Color.Yellow}, {Color.Black}, {New Font("arial", 24 * FontScale, FontStyle.Bold)})
@@ -46,7 +46,7 @@ Module Exercises
                             Else
                                 testo = nr * nc & " oggetti in file da " & nc & ": quante file?"
                             End If
-                            p_cons8(testo, 90, 12, 12, 9, True, spieg_scrivi_tab_t4_3, 2)
+                            p_cons8(testo, 90, 12, 12, 9, True, spieg_scrivi_tab_t_3, 2)
                             r0x = mag_imm_picturebox(402)
                             p_schier(50, 550, 55, 55, 8, 8, nr, nc, r0x, 0.2, Color.Red, Brushes.Black, 402, 10, 3)
                             p_t4({40}, {150}, {""}, {400}, {90}, {Color.Yellow}, {Color.Black}, {New Font("arial", 24 * FontScale, FontStyle.Bold)})
@@ -106,7 +106,7 @@ Module Exercises
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
                             scarica_es()
                             Dim testo As String = "Scrivi nella colonna di destra la divisione che risolve ogni situazione, con il risultato (esempio: 12:3=4)."
-                            p_cons8(testo, 110, 14, 12, 6, True, spieg_scrivi, 1)
+                            p_cons8(testo, 110, 14, 12, 6, True, spieg_scrivi_tab_t4_3, 1)
                             p_t({40}, {330, 180, 330, 180, 330, 180, 330, 180}, {"20 figurine fra 4 amici", "", "35 mele in cesti da 5", "", "27 fogli a 3 alunni", "", "32 ruote, 4 per auto", ""},
                                 calc_posx(20, 340, 4, 2), calc_posy(150, 70, 4, 2),
                                 {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
