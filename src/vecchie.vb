@@ -1,5 +1,9 @@
 Module vecchie
-    Public Sub att_scrivi_etich_mezzo_t(Optional a1 = Nothing, Optional a2 = Nothing, Optional a3 = Nothing, Optional a4 = Nothing, Optional a5 = Nothing)
-        Throw New NotImplementedException("Typed answers")
+    ''' <summary>
+    ''' One answer in the box casella (a TableData), in place of the n_punti dots before coda. The
+    ''' last flag changes nothing.
+    ''' </summary>
+    Public Sub att_scrivi_etich_mezzo_t(Optional risposta = Nothing, Optional casella = Nothing, Optional coda = Nothing, Optional n_punti = Nothing, Optional flag = Nothing)
+        attiva_scrivi.att_scrivi_tab_mezzo_t_6({risposta}, {Array.IndexOf(TableData, casella)}, TableData, {coda}, {n_punti}, True)
     End Sub
 End Module
