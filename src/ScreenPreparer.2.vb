@@ -6,6 +6,18 @@ Partial Module ScreenPreparer
     Public Sub p_calc_vel(operazioni, larg)
         Dim n = UBound(operazioni) + 1
         For i = 1 To n
+            With TableData(i)
+                .Text = ""
+                .Font = New Font("arial", 16 * FontScale, FontStyle.Bold)
+                .BackColor = Color.Yellow
+                .ForeColor = Color.Black
+                .Left = (50 + larg) * Scale
+                .Top = (100 + (i - 1) * 45) * FontScale
+                .Width = 100 * Scale
+                .Height = 36 * FontScale
+                .Visible = True
+                .BringToFront()
+            End With
             With lt(i)
                 .Text = operazioni(i - 1)
                 .Font = New Font("arial", 16 * FontScale, FontStyle.Bold)
@@ -16,19 +28,8 @@ Partial Module ScreenPreparer
                 .Left = 40 * Scale
                 .Top = (100 + (i - 1) * 45) * FontScale
                 .Width = larg * Scale
-                .Height = 36 * FontScale
+                .Height = TableData(i).Height
                 .Visible = True
-            End With
-            With TableData(i)
-                .Text = ""
-                .Font = New Font("arial", 16 * FontScale, FontStyle.Bold)
-                .BackColor = Color.Yellow
-                .ForeColor = Color.Black
-                .Left = (50 + larg) * Scale
-                .Top = (100 + (i - 1) * 45) * FontScale
-                .Width = 100 * Scale
-                .Visible = True
-                .BringToFront()
             End With
         Next
         With lt(n + 1)
