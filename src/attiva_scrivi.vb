@@ -188,8 +188,8 @@ Module attiva_scrivi
 
     ''' <summary>
     ''' A key stands for its own character, for the same letter with an accent (i for ì on
-    ''' keyboards without it) and, a point, for the decimal comma; in the ucase checker for
-    ''' either case as well.
+    ''' keyboards without it); a point stands for the decimal comma and e for €. In the ucase
+    ''' checker either case will do.
     ''' </summary>
     Private Function stesso_tasto(c As String, atteso As String) As Boolean
         If maiuscole Then
@@ -198,6 +198,7 @@ Module attiva_scrivi
         End If
         If c = atteso Then Return True
         If atteso = "," Then Return c = "."
+        If atteso = "€" Then Return UCase(c) = "E"
         Return c = Left(atteso.Normalize(System.Text.NormalizationForm.FormD), 1)
     End Function
 

@@ -85,7 +85,8 @@ Public Class TypingTests
                             Mostra(TableData(1), "Il numero 2 è un divisore del 6 (sì/no)?  ", 1)
                             Mostra(TableData(2), "Il numero 2 è un divisore del 7?  ", 2)
                             Mostra(TableData(3), "Vero o falso? ", 3)
-                            att_scrivi_tab_ucase_t_3({"sì", "no", "Vero"}, {1, 2, 3}, TableData, True)
+                            Mostra(TableData(4), "Spesa: ", 4)
+                            att_scrivi_tab_ucase_t_3({"sì", "no", "Vero", "42€"}, {1, 2, 3, 4}, TableData, True)
                         End Sub)
         Batti(TableData(1), "SI" & vbCr)
         Batti(TableData(2), "No" & vbCr)
@@ -94,6 +95,9 @@ Public Class TypingTests
         Assert.Equal("Il numero 2 è un divisore del 7?  no", Esegui(Function() TableData(2).Text))
         Assert.Equal("Vero o falso? Vero", Esegui(Function() TableData(3).Text))
         Batti(TableData(3), "x" & vbCr)
+        ' e for the euro sign
+        Batti(TableData(4), "42E" & vbCr)
+        Assert.Equal("Spesa: 42€", Esegui(Function() TableData(4).Text))
         Assert.Equal("3 1 Avanti True", Stato())
     End Sub
 
