@@ -1,6 +1,15 @@
 Partial Module attiva
+    ''' <summary>
+    ''' Screens with nothing to answer: the inizio button comes back at once and its press moves on.
+    ''' </summary>
     Public Sub att_niente()
-        Throw New NotImplementedException("Click, drag and other checkers")
+        If sotto_es = 1 Then
+            Dim scritta = MainForm.inizio.Text
+            ScreenPreparer.p_inizio(2, True)
+            If scritta <> "" Then MainForm.inizio.Text = scritta
+        ElseIf Game.memorizza(, , , , , , , , , , , True) = "inizio" Then
+            Game.Finish()
+        End If
     End Sub
     Public Sub att_ass_l2(Optional a1 = Nothing)
         Throw New NotImplementedException("Click, drag and other checkers")
