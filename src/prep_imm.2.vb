@@ -18,7 +18,7 @@ Partial Module prep_imm
             pt(k).Image = img
             pt(k).SizeMode = PictureBoxSizeMode.StretchImage
             pt(k).BorderStyle = voce_im2(bordo, i)
-            pt(k).SetBounds(posx(i) * Scale, posy(i) * FontScale, img.Width * voce_im2(scala, i) * Scale, img.Height * voce_im2(scala, i) * FontScale)
+            pt(k).SetBounds(posx(i) * Scale, voce_im2(posy, i) * FontScale, img.Width * voce_im2(scala, i) * Scale, img.Height * voce_im2(scala, i) * FontScale)
             pt(k).Tag = slot
             pt(k).Enabled = True
             pt(k).Visible = True
@@ -53,7 +53,7 @@ Partial Module prep_imm
         Dim bmp As New Bitmap(w, h)
         Dim g = Graphics.FromImage(bmp)
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        g.DrawEllipse(New Pen(CType(colore, Color), spess), spess / 2, spess / 2, w - spess - 1, h - spess - 1)
+        g.DrawEllipse(New Pen(CType(colore, Color), CSng(spess)), CSng(spess / 2), CSng(spess / 2), CSng(w - spess - 1), CSng(h - spess - 1))
         g.Dispose()
         With LineLabels(k)
             .Image = bmp
@@ -287,10 +287,10 @@ Partial Module prep_imm
                 g.DrawImage(img, CSng(cx + (passo_x * Scale - iw) / 2), CSng(cy + (passo_y * FontScale - ih) / 2), CSng(iw), CSng(ih))
                 g.DrawRectangle(penna, CSng(cx), CSng(cy), CSng(passo_x * Scale), CSng(passo_y * FontScale))
             Next
-            g.DrawString(r + 1, carattere, pennello, 0, CSng((margine + r * passo_y + passo_y / 2 - dim_font) * FontScale))
+            g.DrawString(CStr(r + 1), carattere, CType(pennello, Brush), 0, CSng((margine + r * passo_y + passo_y / 2 - dim_font) * FontScale))
         Next
         For c = 0 To colonne - 1
-            g.DrawString(c + 1, carattere, pennello, CSng((margine + c * passo_x + passo_x / 2 - dim_font / 2) * Scale), 0)
+            g.DrawString(CStr(c + 1), carattere, CType(pennello, Brush), CSng((margine + c * passo_x + passo_x / 2 - dim_font / 2) * Scale), 0)
         Next
         g.Dispose()
         Dim k = 1
