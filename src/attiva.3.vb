@@ -92,10 +92,11 @@ Partial Module attiva
             Case 2
                 Dim controllo = Game.memorizza(, , , , , , , , , , , True)
                 If controllo = "form" Then
-                    Dim x = Game.memorizza(, , , , , , , , , True), y = Game.memorizza(, , , , , , , , , , True)
+                    'le tessere e il rettangolo sono disabilitati: la pressione arriva al form, e il punto si prende dal puntatore
+                    Dim punto = MainForm.PointToClient(Control.MousePosition)
                     Dim bottone = Game.memorizza(, , , , , , , True)
                     For k = primo_ric To primo_ric + n_ric - 1
-                        If tessere_ric(k).Bounds.Contains(x, y) Then
+                        If tessere_ric(k).Bounds.Contains(punto) Then
                             If bottone = 1 Then tessere_ric(k).Visible = True
                             If bottone = 2 Then tessere_ric(k).Visible = False
                         End If

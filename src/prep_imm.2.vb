@@ -226,6 +226,11 @@ Partial Module prep_imm
     ''' </summary>
     Public Sub p_carte(x, y, scala, colonne, righe, passo_x, passo_y, immagini)
         Dim n = colonne * righe
+        n_carte = n
+        If Not carte_in_ascolto Then
+            AddHandler MainForm.MouseDown, AddressOf clic_su_carta_coperta
+            carte_in_ascolto = True
+        End If
         For i = 0 To n - 1
             Dim img As Image = mag_imm_picturebox(immagini(i)).Image
             Dim px = (x + (i Mod colonne) * passo_x) * Scale, py = (y + (i \ colonne) * passo_y) * FontScale
@@ -245,6 +250,29 @@ Partial Module prep_imm
                 .SetBounds(px, py, w, h)
                 .Visible = False
             End With
+        Next
+    End Sub
+
+    Private n_carte As Integer, carte_in_ascolto As Boolean
+
+    ''' <summary>
+    ''' A press on a disabled cover reaches the form under Mono, while Windows gives it to the card
+    ''' beneath, as the lesson expects: it is handed on to that card as an "im" press.
+    ''' </summary>
+    Private Sub clic_su_carta_coperta(sender As Object, e As MouseEventArgs)
+        Dim punto = MainForm.PointToClient(Control.MousePosition)
+        Dim coperta = False
+        For k = n_carte + 1 To 2 * n_carte
+            If pt(k).Visible And Not pt(k).Enabled And pt(k).Bounds.Contains(punto) Then coperta = True
+        Next
+        If Not coperta Then Exit Sub
+        For k = 1 To n_carte
+            If pt(k).Visible And pt(k).Enabled And pt(k).Bounds.Contains(punto) Then
+                Dim bottone = If(e.Button = MouseButtons.Left, 1, If(e.Button = MouseButtons.Right, 2, 0))
+                memorizza(True, bottone, "im", k, punto.X - pt(k).Left, punto.Y - pt(k).Top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousedown", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                entrata.ritorno()
+                Exit Sub
+            End If
         Next
     End Sub
 

@@ -241,6 +241,12 @@ Public Class ClickTests
         Assert.Equal(New String() {"0001350/True", "3400000", "0001100/2/1/1", "0001000/3/1/1"}, r)
     End Sub
 
+    'una pressione che arriva al form, con il puntatore nel punto (x, y) del form
+    Private Shared Sub Premi_form(x As Integer, y As Integer, b As MouseButtons)
+        Cursor.Position = MainForm.PointToScreen(New Point(x, y))
+        Mouse(MainForm, "Down", 0, 0, b)
+    End Sub
+
     <Fact>
     Public Sub superficie_coperta_dalle_tessere_e_palline_colorate_di_verde()
         Dim r = Esegui(Function()
@@ -253,13 +259,13 @@ Public Class ClickTests
                            Next
                            attiva.att_ricopri_superf_ok(variabili_public.pt, 1, 4, True)
                            For Each c In {New Object() {1, MouseButtons.Left}, New Object() {2, MouseButtons.Left}, New Object() {3, MouseButtons.Left}, New Object() {2, MouseButtons.Right}, New Object() {4, MouseButtons.Left}}
-                               Mouse(MainForm, "Down", 120 + 41 * c(0), 220, c(1))
+                               Premi_form(120 + 41 * c(0), 220, c(1))
                                attiva.att_ricopri_superf_ok(0, 0, 0, 0)
                            Next
                            MainForm.ok.PerformClick()
                            attiva.att_ricopri_superf_ok(0, 0, 0, 0)
                            visti.Add(Stato())
-                           Mouse(MainForm, "Down", 120 + 82, 220)
+                           Premi_form(120 + 82, 220, MouseButtons.Left)
                            attiva.att_ricopri_superf_ok(0, 0, 0, 0)
                            MainForm.ok.PerformClick()
                            attiva.att_ricopri_superf_ok(0, 0, 0, 0)
@@ -287,7 +293,7 @@ Public Class ClickTests
     End Sub
 
     <Fact>
-    Public Sub niente_da_rispondere_carte_mescolate_e_numero_compreso_in_un_elenco()
+    Public Sub niente_da_rispondere_carte_mescolate_girate_da_sotto_la_copertura_e_numero_in_un_elenco()
         Dim r = Esegui(Function()
                            Dim visti As New List(Of String)
                            Prepara()
@@ -308,9 +314,18 @@ Public Class ClickTests
                            Dim prima = posti()
                            mescola_carte({1, 2, 3, 4, 5, 6, 7, 8, 9, 10})
                            visti.Add((posti() = prima) & "/" & (variabili_public.pt(11).Bounds = New Rectangle(CInt(5 * Scale), CInt(270 * FontScale), variabili_public.pt(11).Width, variabili_public.pt(11).Height)) & "/" & variabili_public.pt(11).Visible)
+                           For k = 11 To 20
+                               variabili_public.pt(k).Visible = True
+                               variabili_public.pt(k).Enabled = False
+                               variabili_public.pt(k).BringToFront()
+                           Next
+                           Dim centro = New Point(variabili_public.pt(13).Left + 20, variabili_public.pt(13).Top + 20)
+                           Premi_form(centro.X, centro.Y, MouseButtons.Left)
+                           Dim carta = Game.memorizza(, , , , , , , , True)
+                           visti.Add(Game.memorizza(, , , , , , , , , , , True) & "/" & variabili_public.pt(carta).Bounds.Contains(centro))
                            visti.Add(val_x_incl_y(6, {3, 6}) & "/" & val_x_incl_y("7", {3, 6}))
                            Return visti
                        End Function)
-        Assert.Equal(New String() {"2/0/1/True", "1/0/2", "True/True/False", "True/False"}, r)
+        Assert.Equal(New String() {"2/0/1/True", "1/0/2", "True/True/False", "im/True", "True/False"}, r)
     End Sub
 End Class
