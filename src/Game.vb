@@ -129,7 +129,7 @@ Module Game
     End Sub
 
     ''' <summary>
-    ''' Moves on to the next item, or to the next exercise after the last item; after the last
+    ''' Moves on to the next item, or to the next exercise (its screen cleared) after the last item; after the last
     ''' exercise the lesson ends and the menu opens. The "inizio" still in memory builds the next
     ''' screen.
     ''' </summary>
@@ -140,6 +140,7 @@ Module Game
         If CurrentExercise > eserc(esercx) Then
             esercx += 1
             CurrentExercise = 1
+            scarica_es()
         End If
         MainForm.inizio.Text = ""
         MainForm.inizio.Enabled = False
