@@ -129,9 +129,9 @@ Module Game
     End Sub
 
     ''' <summary>
-    ''' Moves on to the next item, or to the next exercise (its screen cleared) after the last item; after the last
-    ''' exercise the lesson ends and the menu opens. The "inizio" still in memory builds the next
-    ''' screen.
+    ''' Moves on to the next item, or to the next exercise after the last item, on a cleared screen;
+    ''' after the last exercise the lesson ends and the menu opens. The "inizio" still in memory
+    ''' builds the next screen.
     ''' </summary>
     Public Sub Finish()
         CurrentExercise += 1
