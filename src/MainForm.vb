@@ -48,6 +48,8 @@ Public Class MainForm
     Public Sub New()
         Text = "MathExercises"
         BackColor = Color.White
+        StartPosition = FormStartPosition.Manual
+        Bounds = Screen.PrimaryScreen.Bounds
         WindowState = FormWindowState.Maximized
         For Each c As Control In New Control() {SourceControl, ok, inizio, t, ResultPanel, ResultLabel, conta_es, curs, ang, porta_cons, porta_spieg, Button1, rtb, rtbm}
             c.Visible = False
