@@ -131,9 +131,9 @@ Module Game
     End Sub
 
     ''' <summary>
-    ''' Moves on to the next item, or to the next exercise after the last item; after the last
-    ''' exercise the lesson ends and the menu opens. The "inizio" still in memory builds the next
-    ''' screen.
+    ''' Moves on to the next item, or to the next exercise after the last item, on a cleared screen;
+    ''' after the last exercise the lesson ends and the menu opens. The "inizio" still in memory
+    ''' builds the next screen.
     ''' </summary>
     Public Sub Finish()
         CurrentExercise += 1
@@ -142,6 +142,7 @@ Module Game
         If CurrentExercise > eserc(esercx) Then
             esercx += 1
             CurrentExercise = 1
+            scarica_es()
         End If
         MainForm.inizio.Text = ""
         MainForm.inizio.Enabled = False
