@@ -5,10 +5,6 @@ Imports System.Reflection
 ''' memorizza and entrata.ritorno, and so to the lesson that calls the checker.
 ''' </summary>
 Public Class TypingTests
-    Private Shared Function F() As MainForm
-        Return MathExercises.My.MyProject.Forms.MainForm
-    End Function
-
     ''' <summary>
     ''' Opens the lesson and brings it to the step that calls the checker, as the inizio press
     ''' leaves it; scrivi shows the boxes and starts the checker.
@@ -16,7 +12,7 @@ Public Class TypingTests
     Private Shared Sub Passo(lezione As Integer, esercizio As Integer, passo As Integer, scrivi As Action)
         Apri(lezione)
         Esegui(Sub()
-                   F().ResultPanel.Visible = True
+                   MainForm.ResultPanel.Visible = True
                    esercx = esercizio : CurrentExercise = passo : sotto_es = 1
                    Game.errori = 0
                    memorizza(True, 1, "inizio", 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousedown", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -38,7 +34,7 @@ Public Class TypingTests
     End Sub
 
     Private Shared Function Stato() As String
-        Return Esegui(Function() sotto_es & " " & Game.errori & " " & F().inizio.Text & " " & F().inizio.Enabled)
+        Return Esegui(Function() sotto_es & " " & Game.errori & " " & MainForm.inizio.Text & " " & MainForm.inizio.Enabled)
     End Function
 
     <Fact>
@@ -48,13 +44,13 @@ Public Class TypingTests
                             Mostra(TableData(2), "14x2=", 2)
                             Mostra(TableData(3), "1 e 2/10 = ", 3)
                             Mostra(TableData(4), "Pari? ", 4)
-                            F().ok.Visible = True : F().ok.Enabled = True
-                            F().AcceptButton = F().ok
+                            MainForm.ok.Visible = True : MainForm.ok.Enabled = True
+                            MainForm.AcceptButton = MainForm.ok
                             ' more boxes than answers: the answers count
                             att_scrivi_tab_t_3({"28", "1,2", "sì"}, {2, 3, 4, 5}, TableData, True)
                         End Sub)
         ' an AcceptButton left set would take the Invio meant for the boxes
-        Assert.Null(Esegui(Function() F().AcceptButton))
+        Assert.Null(Esegui(Function() MainForm.AcceptButton))
         Batti(TableData(2), "2")
         Batti(TableData(2), "5")
         Assert.Equal("14x2=2", Esegui(Function() TableData(2).Text))
@@ -72,7 +68,7 @@ Public Class TypingTests
         Assert.Equal("2 3  False", Stato())
         Batti(TableData(4), vbCr)
         Assert.Equal("3 3 Avanti True", Stato())
-        Assert.Equal(Color.LightGreen, Esegui(Function() F().conta_es.BackColor))
+        Assert.Equal(Color.LightGreen, Esegui(Function() MainForm.conta_es.BackColor))
         ' after the last box the keys write nothing
         Batti(TableData(4), "x")
         Assert.Equal("Pari? sì", Esegui(Function() TableData(4).Text))
@@ -187,41 +183,41 @@ Public Class TypingTests
 
     <Fact>
     Public Sub calc_vel_conta_il_tempo_e_rifiuta_le_risposte_scadute()
-        Dim scatta = Sub() Esegui(Sub() GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F().timer, {EventArgs.Empty}))
+        Dim scatta = Sub() Esegui(Sub() GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(MainForm.timer, {EventArgs.Empty}))
         Dim risposte = {"24", "12", "30", "54", "48", "36", "42", "18", "6", "60"}
         Dim avvia = Sub()
                         ScreenPreparer.p_calc_vel({"6x4=", "6x2=", "6x5=", "6x9=", "6x8=", "6x6=", "6x7=", "6x3=", "6x1=", "6x10="}, 130)
                         attiva.att_calc_vel(30, risposte)
                         ' the test's own ticks only
-                        F().timer.Interval = 1000000
+                        MainForm.timer.Interval = 1000000
                     End Sub
         Passo(58, 1, 1, avvia)
-        Assert.Equal("6x9= Tempo: 30 s True", Esegui(Function() lt(4).Text & " " & lt(11).Text & " " & F().timer.Enabled))
+        Assert.Equal("6x9= Tempo: 30 s True", Esegui(Function() lt(4).Text & " " & lt(11).Text & " " & MainForm.timer.Enabled))
         scatta()
         Assert.Equal("Tempo: 29 s", Esegui(Function() lt(11).Text))
         For i = 1 To 10
             Batti(TableData(i), risposte(i - 1) & vbCr)
         Next
         Assert.Equal("60", Esegui(Function() TableData(10).Text))
-        Assert.Equal("3 0 Avanti True False", Stato() & " " & Esegui(Function() F().timer.Enabled))
+        Assert.Equal("3 0 Avanti True False", Stato() & " " & Esegui(Function() MainForm.timer.Enabled))
         ' time runs out
         Passo(58, 1, 1, avvia)
         Batti(TableData(1), "2")
         For i = 1 To 30
             scatta()
         Next
-        Assert.Equal("Tempo scaduto False", Esegui(Function() lt(11).Text & " " & F().timer.Enabled))
+        Assert.Equal("Tempo scaduto False", Esegui(Function() lt(11).Text & " " & MainForm.timer.Enabled))
         Assert.Equal("2 1 Riprova True", Stato())
         Batti(TableData(1), "4" & vbCr)
         Assert.Equal("2", Esegui(Function() TableData(1).Text))
         Assert.Equal(1, Esegui(Function() Game.errori))
         ' Riprova: empty boxes, the whole time again
-        Esegui(Sub() F().inizio.PerformClick())
-        Assert.Equal(" Tempo: 30 s True", Esegui(Function() TableData(1).Text & " " & lt(11).Text & " " & F().timer.Enabled))
-        Esegui(Sub() F().timer.Interval = 1000000)
+        Esegui(Sub() MainForm.inizio.PerformClick())
+        Assert.Equal(" Tempo: 30 s True", Esegui(Function() TableData(1).Text & " " & lt(11).Text & " " & MainForm.timer.Enabled))
+        Esegui(Sub() MainForm.timer.Interval = 1000000)
         Batti(TableData(1), "24")
         Assert.Equal("24", Esegui(Function() TableData(1).Text))
         Assert.Equal("2 1  False", Stato())
-        Esegui(Sub() F().timer.Enabled = False)
+        Esegui(Sub() MainForm.timer.Enabled = False)
     End Sub
 End Class
