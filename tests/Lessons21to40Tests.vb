@@ -1,0 +1,113 @@
+Imports System.Reflection
+
+''' <summary>
+''' Lessons 21 to 40, each opened from the menu and started with inizio: its first exercise,
+''' answered right through the real controls (after one wrong answer, refused and counted), moves
+''' on when Avanti is pressed.
+''' </summary>
+Public Class Lessons21to40Tests
+    Private Shared Sub Evento(c As Control, metodo As String, e As EventArgs)
+        GetType(Control).GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    Private Shared Sub Clic(c As Control, Optional metodo As String = "OnMouseDown", Optional x As Integer = 5, Optional y As Integer = 5)
+        Evento(c, metodo, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+    End Sub
+
+    ' The lesson's button on the menu, clicked as the pupil clicks it, then inizio.
+    Private Sub Dal_menu(n As Integer)
+        Apri(0)
+        Esegui(Sub() Clic(ct(n)))
+        Assert.Equal(n, Esegui(Function() CInt(n_intervento)))
+        Premi(MainForm.inizio)
+        Assert.Equal(0, Esegui(Function() Game.errori))
+    End Sub
+
+    ' Each answer typed in its box through the box's own KeyPress handler, each followed by Invio.
+    Private Sub Scrivi(caselle As Array, indici As Integer(), ParamArray risposte As String())
+        Esegui(Sub()
+                   For i = 0 To UBound(risposte)
+                       For Each ch In risposte(i) & vbCr
+                           Evento(caselle(indici(i)), "OnKeyPress", New KeyPressEventArgs(ch))
+                       Next
+                   Next
+               End Sub)
+    End Sub
+
+    ' One wrong key in a box, without Invio.
+    Private Sub Sbaglia(casella As Control, ch As Char)
+        Esegui(Sub() Evento(casella, "OnKeyPress", New KeyPressEventArgs(ch)))
+    End Sub
+
+    ' Keys on the squared paper (MainForm.t).
+    Private Sub Griglia(testo As String)
+        Esegui(Sub()
+                   For Each ch In testo
+                       Dim k = If(ch = "-"c, Keys.OemMinus, If(ch = "r"c, Keys.R, If(ch = ","c, Keys.Oemcomma, Keys.D0 + AscW(ch) - 48)))
+                       Evento(MainForm.t, "OnKeyDown", New KeyEventArgs(k))
+                   Next
+               End Sub)
+    End Sub
+
+    ' Pairs of cards of p_ass_vert_l2_12: right card, then its left partner.
+    Private Sub Coppie(primo As Integer, ParamArray sinistre As Integer())
+        Esegui(Sub()
+                   For k = 0 To UBound(sinistre)
+                       Clic(SetTwoLabels(primo + k), "OnMouseUp")
+                       Clic(SetTwoLabels(sinistre(k)), "OnMouseUp")
+                   Next
+               End Sub)
+    End Sub
+
+    Private Function Errori() As Integer
+        Return Esegui(Function() Game.errori)
+    End Function
+
+    ' Avanti, then where the lesson is: exercise.item errors.
+    Private Function Avanti() As String
+        Assert.Equal("Avanti", Esegui(Function() MainForm.inizio.Text))
+        Premi(MainForm.inizio)
+        Return Esegui(Function() esercx & "." & CurrentExercise & " " & Game.errori)
+    End Function
+
+    <Fact>
+    Public Sub Lezione21_simboli_e_quantita_in_coppia()
+        Dal_menu(21)
+        Coppie(8, 1)
+        Assert.Equal(1, Errori())
+        Coppie(8, 2, 5, 3, 1, 4, 7, 6)
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione22_diagramma_delle_operazioni_inverse()
+        Dal_menu(22)
+        Sbaglia(t8_t(3), "8"c)
+        Assert.Equal(1, Errori())
+        Scrivi(t8_t, {3, 4}, "9", "4")
+        Assert.Equal("1.2 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione23_tabella_dell_addizione()
+        Dal_menu(23)
+        Sbaglia(t4_t(1), "1"c)
+        Assert.Equal(1, Errori())
+        Dim celle(24) As Integer, risposte(24) As String
+        For k = 0 To 24
+            celle(k) = k + 1
+            risposte(k) = CStr(k \ 5 + k Mod 5)
+        Next
+        Scrivi(t4_t, celle, risposte)
+        Assert.Equal("1.2 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione24_proprieta_distributiva()
+        Dal_menu(24)
+        Sbaglia(TableData(2), "3"c)
+        Assert.Equal(1, Errori())
+        Scrivi(TableData, {2, 3, 4, 5, 6}, "20+8=28", "(10+8)x2=20+16=36", "(30+4)x3=90+12=102", "(20+5)x4=80+20=100", "(20+7)x3=60+21=81")
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
+End Class
