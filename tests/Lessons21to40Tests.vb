@@ -110,4 +110,39 @@ Public Class Lessons21to40Tests
         Scrivi(TableData, {2, 3, 4, 5, 6}, "20+8=28", "(10+8)x2=20+16=36", "(30+4)x3=90+12=102", "(20+5)x4=80+20=100", "(20+7)x3=60+21=81")
         Assert.Equal("2.1 1", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione25_domande_sul_diagramma_di_Venn()
+        Dal_menu(25)
+        Sbaglia(TableData(1), "8"c)
+        Assert.Equal(1, Errori())
+        Scrivi(TableData, {1, 2, 3, 4, 5}, "7", "7", "3", "2", "13")
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione26_testo_del_problema_e_dati()
+        Dal_menu(26)
+        Assert.Equal("1.2 0", Avanti())
+        Sbaglia(TableData(1), "3"c)
+        Scrivi(TableData, {1, 2, 3}, "2,2hg", "40g", "75")
+        Assert.Equal("1.3 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione27_testo_del_problema_e_dati()
+        Dal_menu(27)
+        Assert.Equal("1.2 0", Avanti())
+        Sbaglia(TableData(1), "3"c)
+        Scrivi(TableData, {1, 2, 3}, "2,1hg", "50g", "75")
+        Assert.Equal("1.3 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione28_moltiplicazioni_a_tempo()
+        Dal_menu(28)
+        Sbaglia(TableData(1), "5"c)
+        Scrivi(TableData, {1, 2, 3, 4, 5, 6, 7, 8, 9, 10}, "42", "96", "88", "66", "88", "99", "48", "55", "48", "86")
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
 End Class
