@@ -82,7 +82,7 @@ Partial Module attiva_disegno
                         ' is accepted. With step 20, a width of 100 gives 5 and a target of 98
                         ' gives 4.9, which also rounds to 5.
                         If CInt(_controlArray(_selectedIndex).Width / _scaleStep) - CInt(_scaledWidth / _scaleStep) = 0 Then fasullo = True
-                        If CInt(_controlArray(_selectedIndex).Height / _scaleStep) - CInt(_scaledHeight / _scaleStep) = 0 Then giusto = True
+                        If CInt(_controlArray(_selectedIndex).Height / (_scaleStep * FontScale / Scale)) - CInt(_scaledHeight / (_scaleStep * FontScale / Scale)) = 0 Then giusto = True
                         ' The answer is right only if both the width and the height counts match.
                         If fasullo = True And giusto = True Then ok = True
 
