@@ -145,4 +145,46 @@ Public Class Lessons21to40Tests
         Scrivi(TableData, {1, 2, 3, 4, 5, 6, 7, 8, 9, 10}, "42", "96", "88", "66", "88", "99", "48", "55", "48", "86")
         Assert.Equal("2.1 1", Avanti())
     End Sub
+
+    ' Presses on ct buttons, each its own event.
+    Private Sub Bottoni(ParamArray n As Integer())
+        For Each k In n
+            Esegui(Sub() Clic(ct(k)))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Lezione29_figure_da_scegliere()
+        Dal_menu(29)
+        Bottoni(2)
+        Assert.Equal(1, Errori())
+        Bottoni(1, 4)
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione30_distanze_dall_asse_di_simmetria()
+        Dal_menu(30)
+        Sbaglia(TableData(1), "5"c)
+        Scrivi(TableData, {1, 2, 3, 4}, "3", "3", "1", "1")
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione31_operazione_inversa_della_divisione()
+        Dal_menu(31)
+        Bottoni(1)
+        Assert.Equal(1, Errori())
+        Bottoni(7)
+        Assert.Equal("1.2 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione32_prima_scelta()
+        Dal_menu(32)
+        Bottoni(1)
+        Assert.Equal(1, Errori())
+        Bottoni(2)
+        Assert.Equal("1.2 1", Avanti())
+    End Sub
 End Class
