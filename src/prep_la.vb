@@ -72,15 +72,24 @@ Module prep_la
         c.Visible = True
         c.Enabled = True
         ' Under Mono a control that appears is drawn above all the others: once the event is over,
-        ' moving it one place and back puts it again where its z-order says.
-        MainForm.BeginInvoke(New MethodInvoker(Sub() riordina(c)))
+        ' moving it one place and back puts it again where its z-order says, under the shown
+        ' control before it; so the controls shown are moved from the top one down.
+        If da_riordinare.Count = 0 Then MainForm.BeginInvoke(New MethodInvoker(AddressOf riordina))
+        If Not da_riordinare.Contains(c) Then da_riordinare.Add(c)
     End Sub
 
-    Private Sub riordina(c)
-        Dim posto = c.Parent.Controls.GetChildIndex(c)
-        If posto > 0 Then
-            c.Parent.Controls.SetChildIndex(c, posto - 1)
-            c.Parent.Controls.SetChildIndex(c, posto)
-        End If
+    Private da_riordinare As New List(Of Control)
+
+    Private Sub riordina()
+        Dim elenco As New List(Of Control)(da_riordinare)
+        da_riordinare.Clear()
+        elenco.Sort(Function(a, b) a.Parent.Controls.GetChildIndex(a).CompareTo(b.Parent.Controls.GetChildIndex(b)))
+        For Each c In elenco
+            Dim posto = c.Parent.Controls.GetChildIndex(c)
+            If posto > 0 Then
+                c.Parent.Controls.SetChildIndex(c, posto - 1)
+                c.Parent.Controls.SetChildIndex(c, posto)
+            End If
+        Next
     End Sub
 End Module
