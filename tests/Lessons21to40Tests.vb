@@ -187,4 +187,47 @@ Public Class Lessons21to40Tests
         Bottoni(2)
         Assert.Equal("1.2 1", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione33_divisione_in_colonna()
+        Dal_menu(33)
+        Griglia("7")
+        Assert.Equal(1, Errori())
+        Griglia("8692-r")
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione34_moltiplicazione_inversa()
+        Dal_menu(34)
+        Sbaglia(t8_t(3), "3"c)
+        Scrivi(t8_t, {3, 4}, "24", "4")
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
+
+    ' Ten rounds: Mescola, a press on a covered card where the pointer is, Registra.
+    <Fact>
+    Public Sub Lezione35_carte_mescolate_e_registrate()
+        Dal_menu(35)
+        For i = 1 To 10
+            Bottoni(1)
+            Esegui(Sub()
+                       Dim r = pt(11).Bounds
+                       Cursor.Position = MainForm.PointToScreen(New Point(r.Left + r.Width \ 2, r.Top + r.Height \ 2))
+                       Clic(MainForm, "OnMouseDown", r.Left + r.Width \ 2, r.Top + r.Height \ 2)
+                   End Sub)
+            Bottoni(2)
+        Next
+        Assert.Equal("10", Esegui(Function() l1_t(44).Text))
+        Assert.Equal("1.2 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione36_testo_del_problema_e_dati()
+        Dal_menu(36)
+        Assert.Equal("1.2 0", Avanti())
+        Sbaglia(TableData(1), "3"c)
+        Scrivi(TableData, {1, 2, 3, 4}, "27", "3", "24", "15")
+        Assert.Equal("1.3 1", Avanti())
+    End Sub
 End Class
