@@ -98,6 +98,8 @@ Module Game
             .SourceControl.Visible = False
             .Refresh()
         End With
+        'sotto Mono le aree scoperte si ridipingono dopo: prima che la schermata nuova disegni sul form
+        Application.DoEvents()
     End Sub
 
     ''' <summary>
