@@ -6,6 +6,8 @@ Partial Module prep_disegno
         posiziona(MainForm.SourceControl, x, y, larg, alt)
         MainForm.SourceControl.BackColor = back_c
         MainForm.SourceControl.BorderStyle = If(bordo, BorderStyle.FixedSingle, BorderStyle.None)
+        'sul foglio nuovo gli spostamenti della figura (att_trasl_pol_reg_ret_ok) si contano da zero
+        Cont1 = 0 : cont2 = 0
     End Sub
     Public Sub p_p_prova(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
         p_p(alt, larg, x, y, back_c, bordo)
