@@ -230,4 +230,43 @@ Public Class Lessons21to40Tests
         Scrivi(TableData, {1, 2, 3, 4}, "27", "3", "24", "15")
         Assert.Equal("1.3 1", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione37_testo_del_problema_e_dati()
+        Dal_menu(37)
+        Assert.Equal("1.2 0", Avanti())
+        Sbaglia(TableData(1), "3"c)
+        Scrivi(TableData, {1, 2}, "12DM", "12e")
+        Assert.Equal("1.3 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione38_moltiplicazioni_a_tempo()
+        Dal_menu(38)
+        Sbaglia(TableData(1), "5"c)
+        Scrivi(TableData, {1, 2, 3, 4, 5, 6, 7, 8, 9, 10}, "320", "350", "480", "400", "360", "180", "420", "490", "560", "630")
+        Assert.Equal("2.1 1", Avanti())
+    End Sub
+
+    ' Presses on the form at the crossings (x, y) of the grid of p_reticolo3(20, 245, 18, 18, ...).
+    <Fact>
+    Public Sub Lezione39_punti_sul_piano_cartesiano()
+        Dal_menu(39)
+        For Each p In {New Point(4, 4), New Point(1, 1), New Point(1, 8), New Point(8, 8), New Point(8, 1)}
+            Esegui(Sub() Clic(MainForm, "OnMouseDown", CInt((20 + p.X * 18) * Scale), CInt((245 - p.Y * 18) * FontScale)))
+        Next
+        Assert.Equal(1, Errori())
+        Premi(MainForm.ok)
+        Assert.Equal("1.2 1", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione40_traslazione_di_5_quadretti_in_alto()
+        Dal_menu(40)
+        Dim tasti = {Keys.Enter, Keys.Up, Keys.Up, Keys.Up, Keys.Up, Keys.Up, Keys.Enter}
+        For Each k In tasti
+            Esegui(Sub() Evento(MainForm.t, "OnKeyDown", New KeyEventArgs(k)))
+        Next
+        Assert.Equal("1.2 1", Avanti())
+    End Sub
 End Class
