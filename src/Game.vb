@@ -98,8 +98,17 @@ Module Game
             .SourceControl.Visible = False
             .Refresh()
         End With
-        'sotto Mono le aree scoperte si ridipingono dopo: prima che la schermata nuova disegni sul form
+        dipingi()
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono the areas just uncovered or shown are painted later: they are painted now, before
+    ''' the screen draws on them; the event in memory stays as it was.
+    ''' </summary>
+    Public Sub dipingi()
+        Dim salvato = evento.Clone()
         Application.DoEvents()
+        evento = salvato
     End Sub
 
     ''' <summary>

@@ -8,8 +8,7 @@ Partial Module prep_disegno
         MainForm.SourceControl.BorderStyle = If(bordo, BorderStyle.FixedSingle, BorderStyle.None)
         'sul foglio nuovo gli spostamenti della figura (att_trasl_pol_reg_ret_ok) si contano da zero
         Cont1 = 0 : cont2 = 0
-        'sotto Mono il foglio appena mostrato si dipinge dopo: prima che la lezione vi disegni sopra
-        Application.DoEvents()
+        Game.dipingi()
     End Sub
     Public Sub p_p_prova(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
         p_p(alt, larg, x, y, back_c, bordo)
