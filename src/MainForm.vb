@@ -51,7 +51,7 @@ Public Class MainForm
         StartPosition = FormStartPosition.Manual
         Bounds = Screen.PrimaryScreen.Bounds
         WindowState = FormWindowState.Maximized
-        For Each c As Control In New Control() {SourceControl, ok, inizio, t, ResultPanel, ResultLabel, conta_es, curs, ang, porta_cons, porta_spieg, Button1, rtb, rtbm}
+        For Each c As Control In New Control() {SourceControl, ok, inizio, t, ResultPanel, ResultLabel, conta_es, curs, ang, porta_spieg, Button1, rtb, rtbm, porta_cons}
             c.Visible = False
             Controls.Add(c)
         Next
