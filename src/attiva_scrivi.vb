@@ -116,6 +116,7 @@ Module attiva_scrivi
 
     Private Sub fuoco()
         Dim c As TextBox = caselle_s(n_corrente)
+        c.Enabled = True
         c.Focus()
         c.SelectionStart = Len(c.Text) - Len(code(n_corrente))
     End Sub
