@@ -2,8 +2,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Lessons 21 to 40, each opened from the menu and started with inizio: its first exercise,
-''' answered right through the real controls (after one wrong answer, refused and counted), moves
-''' on when Avanti is pressed.
+''' answered right through the real controls (mostly after a wrong answer, refused and counted),
+''' moves on when Avanti is pressed.
 ''' </summary>
 Public Class Lessons21to40Tests
     Private Shared Sub Evento(c As Control, metodo As String, e As EventArgs)
