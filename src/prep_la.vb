@@ -71,16 +71,17 @@ Module prep_la
         c.Height = alt * FontScale
         c.Visible = True
         c.Enabled = True
-        ' Under Mono a control that appears is drawn above all the others: once the event is over,
-        ' moving it one place and back puts it again where its z-order says.
-        MainForm.BeginInvoke(New MethodInvoker(Sub() riordina(c)))
+        ' Under Mono a control that appears can be drawn above the others whatever its z-order;
+        ' once it is on screen, moving it one place and back puts it again where it belongs.
+        AddHandler CType(c, Control).Paint, AddressOf al_primo_disegno
     End Sub
 
-    Private Sub riordina(c)
-        Dim posto = c.Parent.Controls.GetChildIndex(c)
+    Private Sub al_primo_disegno(sender As Object, e As PaintEventArgs)
+        RemoveHandler CType(sender, Control).Paint, AddressOf al_primo_disegno
+        Dim posto = sender.Parent.Controls.GetChildIndex(sender)
         If posto > 0 Then
-            c.Parent.Controls.SetChildIndex(c, posto - 1)
-            c.Parent.Controls.SetChildIndex(c, posto)
+            sender.Parent.Controls.SetChildIndex(sender, posto - 1)
+            sender.Parent.Controls.SetChildIndex(sender, posto)
         End If
     End Sub
 End Module
