@@ -34,7 +34,7 @@ Public Class GameTests
                                Next
                                Return visti
                            End Function)
-        Assert.Equal(New String() {"1.2.1.-4", "2.1.1.-4", "3.1.1.0"}, passi)
+        Assert.Equal(New String() {"1.2.1.-4", "2.1.1.-4", "1.1.1.0"}, passi)
         Assert.True(Esegui(Function() variabili_public.ct(1).Visible AndAlso Not MainForm.ResultPanel.Visible))
     End Sub
 

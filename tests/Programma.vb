@@ -1,4 +1,5 @@
 Imports System.Threading
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Runs the real program on its own UI thread, as its start does: MainForm's Load runs
