@@ -52,4 +52,19 @@ Public Class LayoutTests
                            End Function)
         Assert.Equal(New Object() {True, 0, CInt(80 * variabili_public.FontScale), True, "Scrivi e premi Invio.", True, "Secondo passo.", 20.0F, False, "Terzo passo."}, letti)
     End Sub
+
+    <Fact>
+    Public Sub il_testo_e_la_sezione_di_spieg_rtf_fra_i_due_segni()
+        Dim letti = Esegui(Function()
+                               Game.scarica_tutto()
+                               Dim f = MathExercises.My.MyProject.Forms.MainForm
+                               Dim r As New RichTextBox
+                               r.LoadFile("spieg.rtf")
+                               Dim da = r.Text.IndexOf("s_r_codice") + Len("s_r_codice")
+                               Dim sezione = r.Text.Substring(da, r.Text.IndexOf("f.i.n.e.1.b") - da)
+                               prep_rtbox.p_rtb(120, 560,,, Color.Yellow, "s_r_codice", "f.i.n.e.1.b")
+                               Return New Object() {f.rtb.Visible, f.rtb.Left, f.rtb.Top, f.rtb.Width, f.rtb.BackColor, f.rtb.Text.Trim() = sezione.Trim(), sezione.Trim() <> ""}
+                           End Function)
+        Assert.Equal(New Object() {True, 0, CInt(90 * variabili_public.FontScale), CInt(560 * variabili_public.Scale), Color.Yellow, True, True}, letti)
+    End Sub
 End Class
