@@ -63,14 +63,22 @@ Partial Module ScreenPreparer
         With MainForm.inizio
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
             .Left = 690 * Scale
-            .Top = 550 * FontScale
+            .Top = 545 * FontScale
             .Width = 100 * Scale
-            .Height = 40 * FontScale
+            .Height = 35 * FontScale
+        End With
+        With MainForm.ok
+            .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
+            .Left = 580 * Scale
+            .Top = 545 * FontScale
+            .Width = 100 * Scale
+            .Height = 35 * FontScale
+            .Text = "ok"
         End With
         With MainForm.conta_es
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
             .Left = 650 * Scale
-            .Top = 560 * FontScale
+            .Top = 550 * FontScale
             .Visible = n_intervento >= 1
             .BringToFront()
         End With
