@@ -34,6 +34,11 @@ Public Class MainForm
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Return True
         End Function
+        'disegna subito: quanto si disegna dopo con CreateGraphics non viene poi cancellato
+        Public Overrides Sub Refresh()
+            MyBase.Refresh()
+            Application.DoEvents()
+        End Sub
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Focus()
             MyBase.OnMouseDown(e)

@@ -69,15 +69,15 @@ Partial Module ScreenPreparer
         End With
         With MainForm.ok
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
-            .Left = 580 * Scale
+            .Left = 570 * Scale
             .Top = 545 * FontScale
-            .Width = 100 * Scale
+            .Width = 90 * Scale
             .Height = 35 * FontScale
             .Text = "ok"
         End With
         With MainForm.conta_es
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
-            .Left = 650 * Scale
+            .Left = 665 * Scale
             .Top = 550 * FontScale
             .Visible = n_intervento >= 1
             .BringToFront()
