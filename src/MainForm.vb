@@ -53,6 +53,7 @@ Public Class MainForm
     Public Sub New()
         Text = "MathExercises"
         BackColor = Color.White
+        FormBorderStyle = FormBorderStyle.None
         StartPosition = FormStartPosition.Manual
         Bounds = Screen.PrimaryScreen.Bounds
         WindowState = FormWindowState.Maximized
