@@ -34,6 +34,16 @@ Public Class TextTests
     End Sub
 
     <Fact>
+    Public Sub la_lezione_mostra_il_testo_del_problema_con_i_dati_da_copiare()
+        Apri(7)
+        Premi(MainForm.inizio)
+        Dim testo = Esegui(Function() MainForm.rtb.Text)
+        Assert.Contains("37 magliette", testo)
+        Assert.Contains("42€", testo)
+        Assert.Contains("24€", testo)
+    End Sub
+
+    <Fact>
     Public Sub prep_testi_non_lascia_vuota_nessuna_spiegazione()
         Dim testi = Esegui(Function()
                                entrata.inizializza()
