@@ -111,6 +111,8 @@ Module Game
             .ok.Enabled = False
             .inizio.Enabled = False
             .inizio.Visible = False
+            .porta_cons.Visible = False
+            .porta_spieg.Visible = False
         End With
     End Sub
 
@@ -129,9 +131,9 @@ Module Game
     End Sub
 
     ''' <summary>
-    ''' Moves on to the next item, or to the next exercise after the last item; after the last
-    ''' exercise the lesson ends and the menu opens. The "inizio" still in memory builds the next
-    ''' screen.
+    ''' Moves on to the next item, or to the next exercise after the last item, on a cleared screen;
+    ''' after the last exercise the lesson ends and the menu opens. The "inizio" still in memory
+    ''' builds the next screen.
     ''' </summary>
     Public Sub Finish()
         CurrentExercise += 1
@@ -140,6 +142,7 @@ Module Game
         If CurrentExercise > eserc(esercx) Then
             esercx += 1
             CurrentExercise = 1
+            scarica_es()
         End If
         MainForm.inizio.Text = ""
         MainForm.inizio.Enabled = False
