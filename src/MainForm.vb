@@ -102,6 +102,11 @@ Public Class MainForm
         entrata.ritorno()
     End Sub
 
+    Private Sub t_KeyPress(sender As Object, e As KeyPressEventArgs) Handles t.KeyPress
+        memorizza(True, Nothing, "t", 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keypress", Nothing, Nothing, Nothing, AscW(e.KeyChar), Nothing, Nothing)
+        entrata.ritorno()
+    End Sub
+
     Private Sub ok_Click(sender As Object, e As EventArgs) Handles ok.Click
         memorizza(True, 1, "ok", 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousedown", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         entrata.ritorno()

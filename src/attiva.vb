@@ -5,7 +5,7 @@ Partial Module attiva
 
     ''' <summary>
     ''' The pupil types the characters of cifre, in working order, each into its cell (col, rig) of
-    ''' the squared paper p_operaz laid out, where the cursor is. Keys are read as "t" keydown.
+    ''' the squared paper p_operaz laid out, where the cursor is. Keys are read as "t" keypress.
     ''' messaggi(i) becomes the prompt after quando(i) characters; the last lines of p_operaz, one
     ''' for each count in linee between the first and the last character, appear after that count,
     ''' the others at once. colonne, righe and tipo repeat p_operaz's, whose grid is used.
@@ -65,14 +65,13 @@ Partial Module attiva
             Case 2
                 Dim controllo = Game.memorizza(, , , , , , , , , , , True)
                 Dim evento = Game.memorizza(, , , , , , , , , , , , , True)
-                Dim tasto = Game.memorizza(, , , , , , , , , , , , , , , True)
+                Dim codice = Game.memorizza(, , , , , , , , , , , , , , , , , True)
                 If controllo <> "t" Then
                     MainForm.t.Focus()
                     Exit Sub
                 End If
-                If evento <> "keydown" Then Exit Sub
-                Dim carattere = carattere_tasto(tasto)
-                If carattere Is Nothing Then Exit Sub
+                If evento <> "keypress" OrElse codice < 32 Then Exit Sub
+                Dim carattere = ChrW(codice).ToString
 
                 If carattere <> op_cifre(op_scritti) Then
                     Game.errore()
@@ -136,26 +135,4 @@ Partial Module attiva
             .BringToFront()
         End With
     End Sub
-
-    ''' <summary>
-    ''' The character of a key: digits from either row, letters in lower case, "-" and "," also from
-    ''' the keypad, "."; Nothing for the keys that write nothing.
-    ''' </summary>
-    Private Function carattere_tasto(tasto)
-        Select Case tasto
-            Case Keys.D0 To Keys.D9
-                Return CStr(ChrW(tasto))
-            Case Keys.NumPad0 To Keys.NumPad9
-                Return CStr(ChrW(tasto - Keys.NumPad0 + Keys.D0))
-            Case Keys.A To Keys.Z
-                Return LCase(ChrW(tasto))
-            Case Keys.OemMinus, Keys.Subtract
-                Return "-"
-            Case Keys.Oemcomma, Keys.Decimal
-                Return ","
-            Case Keys.OemPeriod
-                Return "."
-        End Select
-        Return Nothing
-    End Function
 End Module

@@ -18,10 +18,11 @@ Public Class OperationTests
     End Sub
 
     ' Keys as the pupil presses them, on the box the checker focuses.
-    Private Sub Tasti(ParamArray tasti() As Keys)
+    Private Sub Tasti(tasti As String)
         Esegui(Sub()
-                   For Each k In tasti
-                       GetType(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(MainForm.t, {New KeyEventArgs(k)})
+                   For Each c In tasti
+                       GetType(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(MainForm.t, {New KeyEventArgs(Keys.A)})
+                       GetType(Control).GetMethod("OnKeyPress", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(MainForm.t, {New KeyPressEventArgs(c)})
                    Next
                End Sub)
     End Sub
@@ -53,9 +54,9 @@ Public Class OperationTests
         Prepara_98_12()
         Dim inizio = Esegui(Function() New Object() {MainForm.t.Focused, MainForm.curs.Visible, MainForm.curs.Left > variabili_public.op_t(17).Left, MainForm.curs.Right < variabili_public.op_t(17).Right, MainForm.curs.Bottom < variabili_public.op_t(17).Bottom, MainForm.curs.Top > variabili_public.op_t(17).Top})
         Assert.Equal(New Object() {True, True, True, True, True, True}, inizio)
-        Tasti(Keys.D5, Keys.ShiftKey)
+        Tasti("5" & vbCr)
         Assert.Equal(New Object() {1, ""}, Esegui(Function() New Object() {Game.errori, variabili_public.op_t(17).Text}))
-        Tasti(Keys.NumPad8)
+        Tasti("8")
         Dim dopo = Esegui(Function() New Object() {Game.errori, variabili_public.op_t(17).Text, MainForm.curs.Left > variabili_public.op_t(21).Left, MainForm.curs.Right < variabili_public.op_t(21).Right, variabili_public.sotto_es})
         Assert.Equal(New Object() {1, "8", True, True, 2}, dopo)
     End Sub
@@ -64,15 +65,15 @@ Public Class OperationTests
     Public Sub trattino_erre_la_linea_al_suo_conteggio_e_la_fine()
         Prepara_98_12()
         Dim linea = Esegui(Function() variabili_public.LineLabels(prep_operaz.linee_operaz(0)))
-        Tasti(Keys.D8, Keys.D6)
+        Tasti("86")
         Assert.False(Esegui(Function() linea.Visible))
-        Tasti(Keys.D9)
+        Tasti("9")
         Assert.True(Esegui(Function() linea.Visible))
-        Tasti(Keys.D2, Keys.R, Keys.OemMinus, Keys.R)
+        Tasti("2r-r")
         Dim fine = Esegui(Function() New Object() {Game.errori, variabili_public.op_t(29).Text, variabili_public.op_t(30).Text, variabili_public.op_t(31).Text,
                                                    variabili_public.sotto_es, MainForm.curs.Visible, MainForm.conta_es.BackColor, MainForm.inizio.Text, MainForm.inizio.Enabled})
         Assert.Equal(New Object() {1, "-", "2", "r", 3, False, Color.LightGreen, "Avanti", True}, fine)
-        Tasti(Keys.D1)
+        Tasti("1")
         Assert.Equal(1, Esegui(Function() variabili_public.CurrentExercise))
         Premi(Esegui(Function() MainForm.inizio))
         Assert.Equal(New Object() {2, 1}, Esegui(Function() New Object() {variabili_public.CurrentExercise, variabili_public.sotto_es}))
@@ -90,9 +91,9 @@ Public Class OperationTests
                    attiva.att_operaz_virgola({"9", "1", ",", "5"}, {9, 3, 9, 10}, {2, 3, 2, 2}, New Integer(0) {}, New Object() {}, New Object() {}, 12, 6, 0)
                End Sub)
         Assert.True(Esegui(Function() variabili_public.LineLabels(prep_operaz.linee_operaz(0)).Visible))
-        Tasti(Keys.D9, Keys.D1, Keys.Oemcomma)
+        Tasti("91,")
         Assert.Equal(New Object() {"9,", "1", "", 2}, Esegui(Function() New Object() {variabili_public.op_t(21).Text, variabili_public.op_t(27).Text, variabili_public.op_t(22).Text, variabili_public.sotto_es}))
-        Tasti(Keys.Decimal, Keys.D5)
+        Tasti(",5")
         Assert.Equal(New Object() {"9,", "5", 3}, Esegui(Function() New Object() {variabili_public.op_t(21).Text, variabili_public.op_t(22).Text, variabili_public.sotto_es}))
     End Sub
 
@@ -110,11 +111,11 @@ Public Class OperationTests
                End Sub)
         Dim linee = Esegui(Function() prep_operaz.linee_operaz.Select(Function(n) variabili_public.LineLabels(n)).ToArray())
         Assert.Equal(New Object() {True, False, "Esegui"}, Esegui(Function() New Object() {linee(0).Visible, linee(1).Visible, MainForm.porta_cons.Text}))
-        Tasti(Keys.D2)
+        Tasti("2")
         Assert.Equal("primo", Esegui(Function() MainForm.porta_cons.Text))
-        Tasti(Keys.D7, Keys.D4, Keys.OemMinus, Keys.D6, Keys.D3)
+        Tasti("74-63")
         Assert.False(Esegui(Function() linee(1).Visible))
-        Tasti(Keys.D2)
+        Tasti("2")
         Assert.Equal(New Object() {True, "secondo"}, Esegui(Function() New Object() {linee(1).Visible, MainForm.porta_cons.Text}))
     End Sub
 End Class
