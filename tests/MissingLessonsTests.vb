@@ -26,10 +26,9 @@ Public Class MissingLessonsTests
     ' Each character as a key pressed on the squared paper (MainForm.t).
     Private Sub Griglia(testo As String)
         Esegui(Sub()
-                   Dim m = GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   Dim m = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
                    For Each ch In testo
-                       Dim k = If(ch = "-"c, Keys.OemMinus, If(ch = "r"c, Keys.R, Keys.D0 + AscW(ch) - 48))
-                       m.Invoke(MainForm.t, {New KeyEventArgs(k)})
+                       m.Invoke(MainForm.t, {New KeyPressEventArgs(ch)})
                    Next
                End Sub)
     End Sub
