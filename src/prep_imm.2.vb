@@ -221,8 +221,8 @@ Partial Module prep_imm
     End Sub
 
     ''' <summary>
-    ''' The cards of a game: faces in pt(1..n) with the given pictures, row by row, and over the same
-    ''' places their covers pt(n+1..2n), hidden.
+    ''' The cards of a game: faces in pt(1..n) with the given pictures, row by row, the last row at y
+    ''' and the others above it, and over the same places their covers pt(n+1..2n), hidden.
     ''' </summary>
     Public Sub p_carte(x, y, scala, colonne, righe, passo_x, passo_y, immagini)
         Dim n = colonne * righe
@@ -233,7 +233,7 @@ Partial Module prep_imm
         End If
         For i = 0 To n - 1
             Dim img As Image = mag_imm_picturebox(immagini(i)).Image
-            Dim px = (x + (i Mod colonne) * passo_x) * Scale, py = (y + (i \ colonne) * passo_y) * FontScale
+            Dim px = (x + (i Mod colonne) * passo_x) * Scale, py = (y - (righe - 1 - i \ colonne) * passo_y) * FontScale
             Dim w = img.Width * scala * Scale, h = img.Height * scala * FontScale
             With pt(i + 1)
                 .Image = img

@@ -313,7 +313,7 @@ Public Class ClickTests
                                        End Function
                            Dim prima = posti()
                            mescola_carte({1, 2, 3, 4, 5, 6, 7, 8, 9, 10})
-                           visti.Add((posti() = prima) & "/" & (variabili_public.pt(11).Bounds = New Rectangle(CInt(5 * Scale), CInt(270 * FontScale), variabili_public.pt(11).Width, variabili_public.pt(11).Height)) & "/" & variabili_public.pt(11).Visible)
+                           visti.Add((posti() = prima) & "/" & (variabili_public.pt(11).Bounds = New Rectangle(CInt(5 * Scale), CInt(120 * FontScale), variabili_public.pt(11).Width, variabili_public.pt(11).Height)) & "/" & variabili_public.pt(11).Visible)
                            For k = 11 To 20
                                variabili_public.pt(k).Visible = True
                                variabili_public.pt(k).Enabled = False
