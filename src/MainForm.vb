@@ -16,6 +16,7 @@ Public Class MainForm
     Friend curs As New Label
     Friend ang As New Label
     Friend porta_cons As New Label
+    Friend porta_spieg As New Label
     Friend Button1 As New Button
     Friend rtb As New RichTextBox
     Friend rtbm As New RichTextBox
@@ -33,6 +34,11 @@ Public Class MainForm
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Return True
         End Function
+        'disegna subito: quanto si disegna dopo con CreateGraphics non viene poi cancellato
+        Public Overrides Sub Refresh()
+            MyBase.Refresh()
+            Application.DoEvents()
+        End Sub
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Focus()
             MyBase.OnMouseDown(e)
@@ -47,8 +53,11 @@ Public Class MainForm
     Public Sub New()
         Text = "MathExercises"
         BackColor = Color.White
+        FormBorderStyle = FormBorderStyle.None
+        StartPosition = FormStartPosition.Manual
+        Bounds = Screen.PrimaryScreen.Bounds
         WindowState = FormWindowState.Maximized
-        For Each c As Control In New Control() {SourceControl, ok, inizio, t, ResultPanel, ResultLabel, conta_es, curs, ang, porta_cons, Button1, rtb, rtbm}
+        For Each c As Control In New Control() {SourceControl, ok, inizio, t, ResultPanel, ResultLabel, conta_es, curs, ang, porta_cons, porta_spieg, Button1, rtb, rtbm}
             c.Visible = False
             Controls.Add(c)
         Next
