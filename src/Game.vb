@@ -131,7 +131,7 @@ Module Game
     End Sub
 
     ''' <summary>
-    ''' Moves on to the next item, or to the next exercise after the last item, on a cleared screen;
+    ''' Moves on to the next item, or after the last item to the next exercise on a cleared screen;
     ''' after the last exercise the lesson ends and the menu opens. The "inizio" still in memory
     ''' builds the next screen.
     ''' </summary>
