@@ -6,6 +6,8 @@ Partial Module prep_disegno
         posiziona(MainForm.SourceControl, x, y, larg, alt)
         MainForm.SourceControl.BackColor = back_c
         MainForm.SourceControl.BorderStyle = If(bordo, BorderStyle.FixedSingle, BorderStyle.None)
+        'sotto Mono il foglio che appare si ridipinge dopo l'evento e cancellerebbe quanto vi si disegna subito
+        Application.DoEvents()
     End Sub
     Public Sub p_p_prova(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
         p_p(alt, larg, x, y, back_c, bordo)
