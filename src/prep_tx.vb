@@ -28,10 +28,13 @@ Module prep_tx
     ''' A fraction: numerator box, bar (LineLabels) and denominator box, one under the other.
     ''' </summary>
     Public Sub p_fraz_t7(x, y, larg, alt, numeratore, denominatore, backcol, font, forecol)
+        Dim n1 = libero(t7_t, 0), n2 = libero(t7_t, n1)
         caselle(t7_t, {alt}, {larg}, {numeratore, denominatore}, {x, x}, {y, y + alt + 4}, {backcol}, {forecol}, {font})
         Dim k = libero(LineLabels, 0)
         posiziona(LineLabels(k), x, y + alt + 1, larg, 2)
         LineLabels(k).BackColor = forecol
+        'la frazione sta sopra i cartellini su cui è scritta
+        t7_t(n1).BringToFront() : t7_t(n2).BringToFront() : LineLabels(k).BringToFront()
     End Sub
 
     ''' <summary>
