@@ -67,6 +67,11 @@ Partial Module ScreenPreparer
             .Width = 100 * Scale
             .Height = 40 * FontScale
         End With
+        With MainForm.ok
+            .Text = "OK"
+            .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
+            .SetBounds(560 * Scale, 550 * FontScale, 80 * Scale, 40 * FontScale)
+        End With
         With MainForm.conta_es
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
             .Left = 650 * Scale
