@@ -1,0 +1,69 @@
+Imports System.Reflection
+
+''' <summary>
+''' Lessons 1 to 20, each opened from the menu and started with inizio: the first exercise,
+''' answered right through the real controls' handlers, moves on.
+''' </summary>
+Public Class Lessons01to20Tests
+    Private Shared Sub Evento(c As Control, nome As String, e As EventArgs)
+        GetType(Control).GetMethod(nome, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    ' The lesson's button on the menu, then inizio.
+    Private Sub Dal_menu(n As Integer)
+        Apri(0)
+        Esegui(Sub() Evento(ct(n), "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+        Assert.Equal(n, Esegui(Function() CInt(n_intervento)))
+        Premi(MainForm.inizio)
+    End Sub
+
+    ' Each character through the box's own KeyPress handler, then Invio.
+    Private Sub Scrivi(c As Control, testo As String)
+        Esegui(Sub()
+                   For Each ch In testo & vbCr
+                       Evento(c, "OnKeyPress", New KeyPressEventArgs(ch))
+                   Next
+               End Sub)
+    End Sub
+
+    ' A press and a release of the left button at (x, y) on the control.
+    Private Sub Clic(c As Control, Optional x As Integer = 5, Optional y As Integer = 5)
+        Esegui(Sub()
+                   Evento(c, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+                   Evento(c, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+               End Sub)
+    End Sub
+
+    ' The first n sectors of the circle of ten centred at (cx, cy) in design units, radius 50.
+    Private Sub Spicchi(cx As Integer, cy As Integer, n As Integer)
+        For k = 0 To n - 1
+            Dim a = (90 - (k + 0.5) * 36) * Math.PI / 180
+            Clic(MainForm.SourceControl, CInt((cx + 30 * Math.Cos(a)) * Scale), CInt((cy - 30 * Math.Sin(a)) * Scale))
+        Next
+    End Sub
+
+    ' Avanti, then where the lesson is: exercise.item errors.
+    Private Function Avanti() As String
+        Premi(MainForm.inizio)
+        Return Esegui(Function() esercx & "." & CurrentExercise & " " & Game.errori)
+    End Function
+
+    <Fact>
+    Public Sub Lezione01_colora_dodici_decimi()
+        Dal_menu(1)
+        Spicchi(140, 100, 10)
+        Spicchi(420, 100, 2)
+        Premi(MainForm.ok)
+        Assert.Equal("1.2 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione02_numeri_misti_in_decimali()
+        Dal_menu(2)
+        Dim r = {"1,2", "0,6", "3,8", "0,2", "2,1", "3,1", "1,7"}
+        For i = 0 To 6
+            Scrivi(t4_t(i + 2), r(i))
+        Next
+        Assert.Equal("2.1 0", Avanti())
+    End Sub
+End Class
