@@ -1,9 +1,10 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The click, drag and other checkers, fed through the real controls' handlers. The screen number
-''' -4 has no lesson, so each event reaches only the checker the test calls after it, as a lesson
-''' calls it from its ritorno.
+''' The click, drag and other checkers, fed through the real controls' handlers: inside lesson 10
+''' where it calls the checker twice per event, elsewhere on screen -4, which has no lesson, so
+''' each event reaches only the checker the test calls after it, as a lesson calls it from its
+''' ritorno.
 ''' </summary>
 Public Class ClickTests
 
@@ -75,23 +76,24 @@ Public Class ClickTests
 
     <Fact>
     Public Sub clic_su_immagini_e_caselle_un_evento_giudicato_una_volta_sola()
+        'lezione 10, esercizio 2: la lezione chiama att_risposte_im due volte per ogni evento
         Dim visti As New List(Of String)
+        Apri(10)
+        Premi(MainForm.inizio)
         Esegui(Sub()
-                   Prepara()
-                   For k = 1 To 6
-                       Mostra(variabili_public.pt(k), 100 * k, 200, 90, 90)
-                   Next
-                   att_risp.att_risposte_im({1, 2, 3, 4}, {2, 4}, True, True)
+                   variabili_public.esercx = 2
+                   variabili_public.sotto_es = 1
+                   entrata.ritorno()
                End Sub)
-        For Each k In {3, 5, 2, 4}
+        For Each k In {3, 7, 2}
             visti.Add(Esegui(Function()
                                  Mouse(variabili_public.pt(k), "Down", 5, 5)
-                                 att_risp.att_risposte_im(0, 0, 0, 0)
-                                 att_risp.att_risposte_im(0, 0, 0, 0)
                                  Return Stato()
                              End Function))
         Next
         visti.Add(Esegui(Function() variabili_public.pt(2).BackColor.Name & "/" & variabili_public.pt(2).Enabled))
+        Premi(MainForm.inizio)
+        visti.Add(Esegui(Function() Stato() & "/" & variabili_public.pt(2).Enabled))
         Esegui(Sub()
                    Prepara()
                    For k = 1 To 4
@@ -107,7 +109,7 @@ Public Class ClickTests
                              End Function))
         Next
         visti.Add(Esegui(Function() variabili_public.t4_t(1).BackColor.Name))
-        Assert.Equal(New String() {"2/1/1", "2/1/1", "2/1/1", "3/1/1", "Lime/False", "2/0/1", "2/0/1", "2/1/1", "3/1/1", "Lime"}, visti)
+        Assert.Equal(New String() {"2/1/1", "2/1/1", "3/1/1", "Lime/False", "2/1/2/True", "2/0/1", "2/0/1", "2/1/1", "3/1/1", "Lime"}, visti)
     End Sub
     'trascina c con il sinistro finché il suo centro sta nel punto (x, y) di progetto; dopo ogni evento chiama il controllo
     Private Shared Sub Trascina(c As Control, x As Double, y As Double, controllo As Action)
