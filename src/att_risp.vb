@@ -1,6 +1,7 @@
 Module att_risp
 
-    'variabili a livello di modulo: risposte giuste, controlli cliccabili, giuste ancora da trovare
+    'variabili a livello di modulo: risposta giusta, controlli cliccabili, giuste ancora da trovare,
+    'evento già giudicato, controlli segnati con il loro colore di prima
     Private giuste_r, cliccabili_r, da_trovare
     Private giudicato As Boolean
     Private segnati As New Dictionary(Of Control, Color)
@@ -78,7 +79,6 @@ Module att_risp
             If c.BackColor = Color.Lime Then c.BackColor = segnati(c)
         Next
         segnati.Clear()
-        giuste_r = giuste
         da_trovare = New List(Of Integer)
         For Each g In giuste
             If Not da_trovare.Contains(g) Then da_trovare.Add(g)
