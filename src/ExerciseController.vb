@@ -33,8 +33,8 @@ Module ExerciseController
 
                             Dim lblaltezza = {100}
                             Dim lblbordo = {20}
-                            Dim lblposx = {230}
-                            Dim lblposy = {370}
+                            Dim lblposx As Object = {230}
+                            Dim lblposy As Object = {370}
                             Dim lblcolfondo = {Color.LightCyan}
                             Dim lblnome = {"Risposte"}
                             Dim lblfont = 10
@@ -114,8 +114,8 @@ Module ExerciseController
 
                             Dim lblaltezza = {100}
                             Dim lblbordo = {20}
-                            Dim lblposx = {230}
-                            Dim lblposy = {370}
+                            Dim lblposx As Object = {230}
+                            Dim lblposy As Object = {370}
                             Dim lblcolfondo = {Color.LightCyan}
                             Dim lblnome = {"Risposte"}
                             Dim lblfont = 10
@@ -188,8 +188,8 @@ Module ExerciseController
 
                             Dim lblaltezza = {100}
                             Dim lblbordo = {20}
-                            Dim lblposx = {230}
-                            Dim lblposy = {370}
+                            Dim lblposx As Object = {230}
+                            Dim lblposy As Object = {370}
                             Dim lblcolfondo = {Color.LightCyan}
                             Dim lblnome = {"Risposte"}
                             Dim lblfont = 10
@@ -260,8 +260,8 @@ Module ExerciseController
 
                             Dim lblaltezza = {100}
                             Dim lblbordo = {20}
-                            Dim lblposx = {230}
-                            Dim lblposy = {370}
+                            Dim lblposx As Object = {230}
+                            Dim lblposy As Object = {370}
                             Dim lblcolfondo = {Color.LightCyan}
                             Dim lblnome = {"Risposte"}
                             Dim lblfont = 10
@@ -334,8 +334,8 @@ Module ExerciseController
 
                             Dim lblaltezza = {100}
                             Dim lblbordo = {20}
-                            Dim lblposx = {230}
-                            Dim lblposy = {370}
+                            Dim lblposx As Object = {230}
+                            Dim lblposy As Object = {370}
                             Dim lblcolfondo = {Color.LightCyan}
                             Dim lblnome = {"Risposte"}
                             Dim lblfont = 10
@@ -409,8 +409,8 @@ Module ExerciseController
 
                             Dim lblaltezza = {100}
                             Dim lblbordo = {20}
-                            Dim lblposx = {230}
-                            Dim lblposy = {370}
+                            Dim lblposx As Object = {230}
+                            Dim lblposy As Object = {370}
                             Dim lblcolfondo = {Color.LightCyan}
                             Dim lblnome = {"Risposte"}
                             Dim lblfont = 10
