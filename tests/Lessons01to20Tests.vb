@@ -66,4 +66,20 @@ Public Class Lessons01to20Tests
         Next
         Assert.Equal("2.1 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione04_divisione_dallo_schieramento()
+        Dal_menu(4)
+        Scrivi(t4_t(1), "15:5=3")
+        Assert.Equal("1.2 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione05_connettivo_e_si_no()
+        Dal_menu(5)
+        Scrivi(TableData(1), "no")
+        Scrivi(TableData(2), "si")
+        Scrivi(TableData(3), "no")
+        Assert.Equal("2.1 0", Avanti())
+    End Sub
 End Class
