@@ -17,6 +17,8 @@ Module prep_cons
     End Sub
     Public Sub p_cons3(testo, spieg, Optional modo = 0)
         p_cons1(testo)
+        'nel modo 3 la consegna chiede di premere 'Continua'
+        If modo = 3 Then MainForm.inizio.Text = "Continua"
         posiziona(MainForm.porta_spieg, 565, 0, 230, 540)
         MainForm.porta_spieg.BackColor = Color.AliceBlue
         MainForm.porta_spieg.BorderStyle = BorderStyle.FixedSingle
