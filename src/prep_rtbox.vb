@@ -9,7 +9,8 @@ Module prep_rtbox
         fine = MainForm.rtbm.Find(tag_fine)
         MainForm.rtbm.SelectionStart = inizio
         MainForm.rtbm.SelectionLength = fine - inizio
-        MainForm.rtb.Rtf = MainForm.rtbm.SelectedRtf
+        'Mono scrive l'euro come \'20AC, che si rilegge " AC"
+        MainForm.rtb.Rtf = Replace(MainForm.rtbm.SelectedRtf, "\'20AC", "\u8364?")
         MainForm.rtb.SelectionLength = 0
         MainForm.rtb.BackColor = backcol
         posiziona(MainForm.rtb, x, y, larg, alt)
