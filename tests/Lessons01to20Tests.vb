@@ -82,4 +82,24 @@ Public Class Lessons01to20Tests
         Scrivi(TableData(3), "no")
         Assert.Equal("2.1 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione06_ricavo_e_guadagno()
+        Dal_menu(6)
+        Assert.Equal("Continua", Esegui(Function() MainForm.inizio.Text))
+        Assert.Equal("1.2 0", Avanti())
+        Scrivi(t2_t(1), "0,4-0,3=0,1")
+        Assert.Equal("1.3 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione07_dati_del_problema_con_l_euro()
+        Dal_menu(7)
+        Assert.Contains("42€", Esegui(Function() MainForm.rtb.Text))
+        Assert.Equal("1.2 0", Avanti())
+        Scrivi(TableData(1), "37")
+        Scrivi(TableData(2), "42e")
+        Scrivi(TableData(3), "24e")
+        Assert.Equal("1.3 0", Avanti())
+    End Sub
 End Class
