@@ -102,4 +102,21 @@ Public Class Lessons01to20Tests
         Scrivi(TableData(3), "24e")
         Assert.Equal("1.3 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione09_triangoli_equilateri_nell_insieme()
+        Dal_menu(9)
+        For Each k In {7, 14}
+            Esegui(Sub()
+                       Dim c = pt(k)
+                       Dim dx = CInt((prep_imm.insieme_x(1) + 250) * Scale - c.Left - c.Width / 2) + k
+                       Dim dy = CInt((prep_imm.insieme_y(1) + 100) * FontScale - c.Top - c.Height / 2)
+                       Evento(c, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                       Evento(c, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 1, 5 + dx, 5 + dy, 0))
+                       Evento(c, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5 + dx, 5 + dy, 0))
+                   End Sub)
+        Next
+        Premi(MainForm.ok)
+        Assert.Equal("2.1 0", Avanti())
+    End Sub
 End Class
