@@ -119,4 +119,12 @@ Public Class Lessons01to20Tests
         Premi(MainForm.ok)
         Assert.Equal("2.1 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione10_triangolo_isoscele_e_acutangolo()
+        Dal_menu(10)
+        Clic(ct(2))
+        Clic(ct(4))
+        Assert.Equal("1.2 0", Avanti())
+    End Sub
 End Class
