@@ -127,4 +127,31 @@ Public Class Lessons01to20Tests
         Clic(ct(4))
         Assert.Equal("1.2 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione11_diviso_dieci_togliendo_lo_zero()
+        Dal_menu(11)
+        Scrivi(t8_t(2), "32")
+        Assert.Equal("1.2 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione12_prima_la_parentesi()
+        Dal_menu(12)
+        Dim r = {"12:2=6", "15:3=5", "16:2=8", "21:3=7"}
+        For i = 0 To 3
+            Scrivi(TableData(i + 2), r(i))
+        Next
+        Assert.Equal("2.1 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione13_proprieta_invariantiva()
+        Dal_menu(13)
+        Dim r = {"12:4=", "12:6=", "16:8=", "18:6="}
+        For i = 0 To 3
+            Scrivi(TableData(2 * i + 4), r(i))
+        Next
+        Assert.Equal("1.2 0", Avanti())
+    End Sub
 End Class
