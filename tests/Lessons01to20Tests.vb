@@ -154,4 +154,11 @@ Public Class Lessons01to20Tests
         Next
         Assert.Equal("1.2 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione14_decina_di_migliaia()
+        Dal_menu(14)
+        Clic(ct(1))
+        Assert.Equal("1.2 0", Avanti())
+    End Sub
 End Class
