@@ -71,6 +71,7 @@ Partial Module ScreenPreparer
             .Text = "OK"
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
             .SetBounds(560 * Scale, 550 * FontScale, 80 * Scale, 40 * FontScale)
+            .BringToFront()
         End With
         With MainForm.conta_es
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
