@@ -161,4 +161,14 @@ Public Class Lessons01to20Tests
         Clic(ct(1))
         Assert.Equal("1.2 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione15_leggere_il_grafico()
+        Dal_menu(15)
+        Dim r = {"37", "40", "38"}
+        For i = 0 To 2
+            Scrivi(TableData(i + 1), r(i))
+        Next
+        Assert.Equal("2.1 0", Avanti())
+    End Sub
 End Class
