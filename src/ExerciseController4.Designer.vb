@@ -199,7 +199,7 @@ Module ExerciseController4
                         Select Case memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                             Case "inizio"
                                 Dim dati As String = "Risolvi questo problema a due operazioni. Premi 'Continua' per incominciare."
-                                p_cons8(dati, 110, 18, 12, 9, True, "", 3)
+                                p_cons8(dati, 90, 18, 12, 9, True, "", 3)
 
                                 '*********************************** STAMPA DEL TESTO **********************************************************
 
