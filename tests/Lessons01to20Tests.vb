@@ -171,4 +171,43 @@ Public Class Lessons01to20Tests
         Next
         Assert.Equal("2.1 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione16_dati_del_perimetro()
+        Dal_menu(16)
+        Assert.Equal("1.2 0", Avanti())
+        Scrivi(TableData(1), "3m")
+        Scrivi(TableData(2), "30m")
+        Scrivi(TableData(3), "20m")
+        Assert.Equal("1.3 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione17_dati_con_le_marche()
+        Dal_menu(17)
+        Assert.Equal("1.2 0", Avanti())
+        Scrivi(TableData(1), "40dm")
+        Scrivi(TableData(2), "3m")
+        Scrivi(TableData(3), "24e")
+        Assert.Equal("1.3 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione18_tabellina_del_6_entro_il_tempo()
+        Dal_menu(18)
+        Dim r = {"24", "12", "30", "54", "48", "36", "42", "18", "6", "60"}
+        For i = 0 To 9
+            Scrivi(TableData(i + 1), r(i))
+        Next
+        Assert.Equal("2.1 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione19_per_dieci_o_diviso_cento()
+        Dal_menu(19)
+        For i = 0 To 9
+            Scrivi(t8_t(i + 3), {":100", "x100", ":10", "x10"}(i Mod 4))
+        Next
+        Assert.Equal("1.2 0", Avanti())
+    End Sub
 End Class
