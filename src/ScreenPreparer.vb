@@ -68,14 +68,6 @@ Partial Module ScreenPreparer
             .Height = 35 * FontScale
         End With
         With MainForm.ok
-            .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
-            .Left = 570 * Scale
-            .Top = 545 * FontScale
-            .Width = 90 * Scale
-            .Height = 35 * FontScale
-            .Text = "ok"
-        End With
-        With MainForm.ok
             .Text = "OK"
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
             .SetBounds(560 * Scale, 550 * FontScale, 80 * Scale, 40 * FontScale)

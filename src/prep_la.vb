@@ -71,17 +71,25 @@ Module prep_la
         c.Height = alt * FontScale
         c.Visible = True
         c.Enabled = True
-        ' Under Mono a control that appears can be drawn above the others whatever its z-order;
-        ' once it is on screen, moving it one place and back puts it again where it belongs.
-        AddHandler CType(c, Control).Paint, AddressOf al_primo_disegno
+        ' Under Mono a control that appears is drawn above all the others: once the event is over,
+        ' moving it one place and back puts it again where its z-order says, under the shown
+        ' control before it; so the controls shown are moved from the top one down.
+        If da_riordinare.Count = 0 Then MainForm.BeginInvoke(New MethodInvoker(AddressOf riordina))
+        If Not da_riordinare.Contains(c) Then da_riordinare.Add(c)
     End Sub
 
-    Private Sub al_primo_disegno(sender As Object, e As PaintEventArgs)
-        RemoveHandler CType(sender, Control).Paint, AddressOf al_primo_disegno
-        Dim posto = sender.Parent.Controls.GetChildIndex(sender)
-        If posto > 0 Then
-            sender.Parent.Controls.SetChildIndex(sender, posto - 1)
-            sender.Parent.Controls.SetChildIndex(sender, posto)
-        End If
+    Private da_riordinare As New List(Of Control)
+
+    Private Sub riordina()
+        Dim elenco As New List(Of Control)(da_riordinare)
+        da_riordinare.Clear()
+        elenco.Sort(Function(a, b) a.Parent.Controls.GetChildIndex(a).CompareTo(b.Parent.Controls.GetChildIndex(b)))
+        For Each c In elenco
+            Dim posto = c.Parent.Controls.GetChildIndex(c)
+            If posto > 0 Then
+                c.Parent.Controls.SetChildIndex(c, posto - 1)
+                c.Parent.Controls.SetChildIndex(c, posto)
+            End If
+        Next
     End Sub
 End Module
