@@ -57,6 +57,14 @@ Module InterventionMinus1
         prep_int()
     End Sub
     Public Sub prep_int() 'preparazione di questo intervento
+        prep_stato()
+        If IsNothing(variabili_public.n_identificativo_vero) Then identificativo()
+        prep_intervento()
+    End Sub
+    ''' <summary>
+    ''' The state of a one-step screen, shared with the screens -2, -3, -6 and -7.
+    ''' </summary>
+    Friend Sub prep_stato()
         variabili_public.eserc(1) = 1
         For i = 2 To 12
             variabili_public.eserc(i) = 0
@@ -67,12 +75,32 @@ Module InterventionMinus1
         variabili_public.sotto_es = 1
         variabili_public.sotto_sotto_es = 1
         variabili_public.NumberCount = 0
-        If IsNothing(variabili_public.n_identificativo_vero) Then identificativo()
-        prep_intervento()
-    End Sub
-    Private Sub prep_intervento() 'preparazione dell'intervento
         MainForm.Show()
         MainForm.WindowState = FormWindowState.Maximized
+    End Sub
+    ''' <summary>
+    ''' The button Chiudi of the screens -2, -3, -6 and -7, which ritorno_chiudi takes back here.
+    ''' </summary>
+    Friend Sub prep_chiudi()
+        Dim x0, x1, x2, x3, x4, x5, x6 As Object
+        x0 = {New Font("arial", 12 * variabili_public.FontScale, FontStyle.Bold)}
+        x1 = {80}
+        x2 = {30}
+        x3 = {710}
+        x4 = {550}
+        x5 = {Color.LightGray}
+        x6 = {"Chiudi"}
+        prep_cb.p_c(x2, x1, x6, x3, x4, x5, x0)
+    End Sub
+    Friend Sub ritorno_chiudi()
+        MainForm.conta_es.text = variabili_public.ult_eserc - variabili_public.esercx
+        If Game.memorizza(, , , , , , , , , , , True) = "c" And Game.memorizza(, , , , , , , , True) = 1 Then
+            variabili_public.n_intervento = -1 'torna alla prima schermata
+            Game.scarica_tutto()
+            entrata.comincia()
+        End If
+    End Sub
+    Private Sub prep_intervento() 'preparazione dell'intervento
         Dim x0, x1, x2, x3, x4, x6, x7, x8, x9, x10 As Object
         x2 = {70}
         x1 = {700}
