@@ -17,7 +17,7 @@ Partial Module attiva
     Private legati_ass() As Boolean
     Private elenchi_ins, mobili_ins, presa_x_ins, presa_y_ins
     Private trascinato_ins As Control
-    Private tessere_ric, primo_ric, n_ric, n_verdi_sc, primo_sc, n_meta_sc, numero_ab, n_aste_ab
+    Private tessere_ric, primo_ric, n_ric, n_verdi_sc, primo_sc, n_meta_sc, ultima_sc, numero_ab, n_aste_ab
 
     ''' <summary>
     ''' Links the cards of p_ass_vert_l2_12: a click on a card and one on a card of the other
@@ -114,14 +114,14 @@ Partial Module attiva
     End Sub
 
     ''' <summary>
-    ''' Two stacked layers of n_tot/2 balls from pt(primo): moving the pointer over a ball of the
-    ''' upper layer hides it and shows the green one beneath; with the right button held it comes
-    ''' back. ok is right when n_verdi balls show green.
+    ''' Two stacked layers of n_tot/2 balls from pt(primo): the pointer entering a ball of the upper
+    ''' layer hides it and shows the green one beneath; with the right button held it comes back.
+    ''' ok is right when n_verdi balls show green.
     ''' </summary>
     Public Sub att_scambia_im_ok(Optional n_verdi = Nothing, Optional primo = Nothing, Optional n_tot = Nothing, Optional azzera = Nothing)
         Select Case sotto_es
             Case 1
-                n_verdi_sc = n_verdi : primo_sc = primo : n_meta_sc = n_tot \ 2
+                n_verdi_sc = n_verdi : primo_sc = primo : n_meta_sc = n_tot \ 2 : ultima_sc = 0
                 For k = primo To primo + n_meta_sc - 1
                     pt(k).BringToFront()
                 Next
@@ -138,7 +138,9 @@ Partial Module attiva
                         Dim d = (px - pt(k).Left - pt(k).Width / 2) ^ 2 + (py - pt(k).Top - pt(k).Height / 2) ^ 2
                         If pt(k).Bounds.Contains(px, py) And d < distanza Then vicina = k : distanza = d
                     Next
-                    If vicina = 0 Then Exit Sub
+                    'una pallina cambia quando il puntatore vi entra o quando vi si preme il pulsante
+                    If vicina = 0 Or (vicina = ultima_sc And evento = "mousemove") Then Exit Sub
+                    ultima_sc = vicina
                     pt(vicina).Visible = Game.memorizza(, , , , , , , True) = 2
                 ElseIf controllo = "ok" Then
                     Dim verdi = 0

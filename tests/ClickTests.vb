@@ -277,8 +277,8 @@ Public Class ClickTests
                            p_im2_tag({100, 300, 500}, {300}, {29}, {0.5}, {0})
                            p_im2_tag({100, 300, 500}, {300}, {28}, {0.5}, {0})
                            attiva.att_scambia_im_ok(2, 1, 6, True)
-                           For Each c In {New Object() {1, MouseButtons.None}, New Object() {2, MouseButtons.None}, New Object() {5, MouseButtons.Right}}
-                               Mouse(variabili_public.pt(c(0)), "Move", 10, 10, c(1))
+                           For Each c In {New Object() {1, "Move", MouseButtons.None}, New Object() {2, "Move", MouseButtons.None}, New Object() {5, "Down", MouseButtons.Right}, New Object() {2, "Move", MouseButtons.None}}
+                               Mouse(variabili_public.pt(c(0)), c(1), 10, 10, c(2))
                                attiva.att_scambia_im_ok(0, 0, 0, 0)
                            Next
                            MainForm.ok.PerformClick()
