@@ -72,15 +72,23 @@ Module prep_la
         c.Visible = True
         c.Enabled = True
         ' Under Mono a control that appears is drawn above all the others: once the event is over,
-        ' moving it one place and back puts it again where its z-order says.
-        MainForm.BeginInvoke(New MethodInvoker(Sub() riordina(c)))
+        ' moving each shown control one place and back puts it again where its z-order says.
+        If Not riordino_atteso Then MainForm.BeginInvoke(New MethodInvoker(AddressOf riordina))
+        riordino_atteso = True
     End Sub
 
-    Private Sub riordina(c)
-        Dim posto = c.Parent.Controls.GetChildIndex(c)
-        If posto > 0 Then
-            c.Parent.Controls.SetChildIndex(c, posto - 1)
-            c.Parent.Controls.SetChildIndex(c, posto)
-        End If
+    Private riordino_atteso As Boolean
+
+    Private Sub riordina()
+        riordino_atteso = False
+        'Mono mette in ordine una finestra solo rispetto a quelle già apparse: prima le si lascia apparire
+        Application.DoEvents()
+        For posto = 1 To MainForm.Controls.Count - 1
+            Dim c = MainForm.Controls(posto)
+            If c.Visible Then
+                MainForm.Controls.SetChildIndex(c, posto - 1)
+                MainForm.Controls.SetChildIndex(c, posto)
+            End If
+        Next
     End Sub
 End Module
