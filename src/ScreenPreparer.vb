@@ -73,6 +73,8 @@ Partial Module ScreenPreparer
             .SetBounds(560 * Scale, 550 * FontScale, 80 * Scale, 40 * FontScale)
             .BringToFront()
         End With
+        'il foglio da disegno sta sotto ciò che vi si posa sopra
+        MainForm.SourceControl.SendToBack()
         With MainForm.conta_es
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
             .Left = 650 * Scale
