@@ -210,4 +210,14 @@ Public Class Lessons01to20Tests
         Next
         Assert.Equal("1.2 0", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione20_quadretti_delle_figure()
+        Dal_menu(20)
+        Dim r = {"12", "15", "18"}
+        For i = 0 To 2
+            Scrivi(TableData(i + 1), r(i))
+        Next
+        Assert.Equal("2.1 0", Avanti())
+    End Sub
 End Class
