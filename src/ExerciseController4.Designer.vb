@@ -259,7 +259,7 @@ Module ExerciseController4
                                 dimens_y = {100}
                                 dimens_x = {20}
                                 rettang = {1, 1, 1}
-                                pos_x = {260, 400, 520}
+                                pos_x = {230, 400, 520}
                                 Dim frasi1 As String() = {"Dati", "Operazioni", "Risposta"}
                                 Dim colore_prim() As Color = {Color.LightCyan}
                                 Dim font_p As Integer = 10
