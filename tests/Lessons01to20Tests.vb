@@ -51,6 +51,7 @@ Public Class Lessons01to20Tests
     <Fact>
     Public Sub Lezione01_colora_dodici_decimi()
         Dal_menu(1)
+        Assert.True(Esegui(Function() MainForm.Controls.GetChildIndex(MainForm.ok) < MainForm.Controls.GetChildIndex(MainForm.SourceControl)))
         Spicchi(140, 100, 10)
         Spicchi(420, 100, 2)
         Premi(MainForm.ok)
