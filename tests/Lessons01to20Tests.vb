@@ -51,6 +51,7 @@ Public Class Lessons01to20Tests
     <Fact>
     Public Sub Lezione01_colora_dodici_decimi()
         Dal_menu(1)
+        Assert.True(Esegui(Function() MainForm.Controls.GetChildIndex(MainForm.ok) < MainForm.Controls.GetChildIndex(MainForm.SourceControl)))
         Spicchi(140, 100, 10)
         Spicchi(420, 100, 2)
         Premi(MainForm.ok)
@@ -209,5 +210,15 @@ Public Class Lessons01to20Tests
             Scrivi(t8_t(i + 3), {":100", "x100", ":10", "x10"}(i Mod 4))
         Next
         Assert.Equal("1.2 0", Avanti())
+    End Sub
+
+    <Fact>
+    Public Sub Lezione20_quadretti_delle_figure()
+        Dal_menu(20)
+        Dim r = {"12", "15", "18"}
+        For i = 0 To 2
+            Scrivi(TableData(i + 1), r(i))
+        Next
+        Assert.Equal("2.1 0", Avanti())
     End Sub
 End Class
