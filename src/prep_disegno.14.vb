@@ -6,7 +6,9 @@ Partial Module prep_disegno
         posiziona(MainForm.SourceControl, x, y, larg, alt)
         MainForm.SourceControl.BackColor = back_c
         MainForm.SourceControl.BorderStyle = If(bordo, BorderStyle.FixedSingle, BorderStyle.None)
-        'sotto Mono il foglio che appare si ridipinge dopo l'evento e cancellerebbe quanto vi si disegna subito
+        'sul foglio nuovo gli spostamenti della figura (att_trasl_pol_reg_ret_ok) si contano da zero
+        Cont1 = 0 : cont2 = 0
+        'sotto Mono il foglio appena mostrato si dipinge dopo: prima che la lezione vi disegni sopra
         Application.DoEvents()
     End Sub
     Public Sub p_p_prova(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
