@@ -42,10 +42,11 @@ Module prep_la
     End Sub
 
     ''' <summary>
-    ''' Element i of a parallel array; a one-element array applies to every item.
+    ''' Element i of a parallel array; a one-element array applies to every item, and past the end
+    ''' of a shorter one the first element does.
     ''' </summary>
     Friend Function el(dati, i)
-        If UBound(dati) = 0 Then Return dati(0)
+        If UBound(dati) = 0 Or i > UBound(dati) Then Return dati(0)
         Return dati(i)
     End Function
 
