@@ -139,7 +139,7 @@ Partial Module attiva
 
     ''' <summary>
     ''' The character of a key: digits from either row, letters in lower case, "-" and "," also from
-    ''' the keypad, "."; Nothing for the keys that write nothing.
+    ''' the keypad, ".", ":" (also the keypad's /) and "="; Nothing for the keys that write nothing.
     ''' </summary>
     Private Function carattere_tasto(tasto)
         Select Case tasto
@@ -155,6 +155,10 @@ Partial Module attiva
                 Return ","
             Case Keys.OemPeriod
                 Return "."
+            Case Keys.OemSemicolon, Keys.Divide
+                Return ":"
+            Case Keys.Oemplus
+                Return "="
         End Select
         Return Nothing
     End Function
