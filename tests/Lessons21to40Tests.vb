@@ -43,8 +43,7 @@ Public Class Lessons21to40Tests
     Private Sub Griglia(testo As String)
         Esegui(Sub()
                    For Each ch In testo
-                       Dim k = If(ch = "-"c, Keys.OemMinus, If(ch = "r"c, Keys.R, If(ch = ","c, Keys.Oemcomma, Keys.D0 + AscW(ch) - 48)))
-                       Evento(MainForm.t, "OnKeyDown", New KeyEventArgs(k))
+                       Evento(MainForm.t, "OnKeyPress", New KeyPressEventArgs(ch))
                    Next
                End Sub)
     End Sub

@@ -44,15 +44,9 @@ Public Class Lessons41to60Tests
     ' Each character as a key pressed on the squared paper (MainForm.t).
     Private Sub Griglia(testo As String)
         Esegui(Sub()
-                   Dim m = GetType(Control).GetMethod("OnKeyDown", NP)
+                   Dim m = GetType(Control).GetMethod("OnKeyPress", NP)
                    For Each ch In testo
-                       Dim k = Keys.D0 + AscW(ch) - 48
-                       If ch = "-"c Then k = Keys.OemMinus
-                       If ch = ","c Then k = Keys.Oemcomma
-                       If ch = ":"c Then k = Keys.OemSemicolon
-                       If ch = "="c Then k = Keys.Oemplus
-                       If ch = "r"c Then k = Keys.R
-                       m.Invoke(MainForm.t, {New KeyEventArgs(k)})
+                       m.Invoke(MainForm.t, {New KeyPressEventArgs(ch)})
                    Next
                End Sub)
     End Sub
