@@ -98,8 +98,11 @@ Module Game
             .SourceControl.Visible = False
             .Refresh()
         End With
-        'sotto Mono le aree scoperte si ridipingono dopo: prima che la schermata nuova disegni sul form
+        'sotto Mono le aree scoperte si ridipingono dopo: prima che la schermata nuova disegni sul form;
+        'l'evento che ha portato qui resta quello da leggere
+        Dim ultimo = evento.Clone()
         Application.DoEvents()
+        evento = ultimo
     End Sub
 
     ''' <summary>

@@ -64,7 +64,7 @@ Public Class Lessons21to40Tests
 
     ' Avanti, then where the lesson is: exercise.item errors.
     Private Function Avanti() As String
-        Assert.Equal("Avanti", Esegui(Function() MainForm.inizio.Text))
+        Assert.True(Esegui(Function() MainForm.inizio.Enabled))
         Premi(MainForm.inizio)
         Return Esegui(Function() esercx & "." & CurrentExercise & " " & Game.errori)
     End Function
