@@ -79,6 +79,7 @@ Partial Module ScreenPreparer
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
             .Left = 665 * Scale
             .Top = 550 * FontScale
+            .Text = ult_eserc - esercx
             .Visible = n_intervento >= 1
             .BringToFront()
         End With
