@@ -98,11 +98,17 @@ Module Game
             .SourceControl.Visible = False
             .Refresh()
         End With
-        'sotto Mono le aree scoperte si ridipingono dopo: prima che la schermata nuova disegni sul form;
-        'l'evento che ha portato qui resta quello da leggere
-        Dim ultimo = evento.Clone()
+        dipingi()
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono the areas just uncovered or shown are painted later: they are painted now, before
+    ''' the screen draws on them; the event in memory stays as it was.
+    ''' </summary>
+    Public Sub dipingi()
+        Dim salvato = evento.Clone()
         Application.DoEvents()
-        evento = ultimo
+        evento = salvato
     End Sub
 
     ''' <summary>
