@@ -74,5 +74,8 @@ Partial Module ScreenPreparer
             .Visible = n_intervento >= 1
             .BringToFront()
         End With
+        'ok, raggiunto con Invio, sta fuori schermo come in int_codice, dove una lezione non lo mette
+        MainForm.ok.Left = 0
+        MainForm.ok.Top = 660 * FontScale
     End Sub
 End Module
