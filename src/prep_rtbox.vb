@@ -9,7 +9,8 @@ Module prep_rtbox
         fine = MainForm.rtbm.Find(tag_fine)
         MainForm.rtbm.SelectionStart = inizio
         MainForm.rtbm.SelectionLength = fine - inizio
-        MainForm.rtb.Rtf = MainForm.rtbm.SelectedRtf
+        ' Mono writes the euro sign as \'20AC, which it then reads back as "AC"
+        MainForm.rtb.Rtf = Replace(MainForm.rtbm.SelectedRtf, "\'20AC", "\u8364?")
         MainForm.rtb.SelectionLength = 0
         MainForm.rtb.BackColor = backcol
         posiziona(MainForm.rtb, x, y, larg, alt)
