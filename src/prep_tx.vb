@@ -35,11 +35,12 @@ Module prep_tx
     End Sub
 
     ''' <summary>
-    ''' As p_fraz_t7, on a card of the boxes' colour (SetTwoLabels) that the callers send back.
+    ''' As p_fraz_t7, on a card of the boxes' colour (SetTwoLabels) sent behind them.
     ''' </summary>
     Public Sub p_fraz_t7_2(x, y, larg, alt, numeratore, denominatore, backcol, font, forecol)
         Dim k = libero(SetTwoLabels, 0)
         posiziona(SetTwoLabels(k), x - 2, y - 2, larg + 4, 2 * alt + 6)
+        SetTwoLabels(k).SendToBack()
         SetTwoLabels(k).Text = ""
         SetTwoLabels(k).BorderStyle = BorderStyle.None
         SetTwoLabels(k).BackColor = backcol
