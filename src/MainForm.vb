@@ -66,6 +66,27 @@ Public Class MainForm
         t.Top = 700
     End Sub
 
+    Private da_riordinare As Boolean
+
+    Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
+        MyBase.OnControlAdded(e)
+        AddHandler e.Control.VisibleChanged, AddressOf figlio_visibile
+    End Sub
+
+    ' Under Mono a child that appears is drawn above all the others: once the event is over, the
+    ' children shown are raised again from the back, so that they are drawn in their z-order.
+    Private Sub figlio_visibile(sender As Object, e As EventArgs)
+        If Not sender.Visible Or da_riordinare Then Return
+        da_riordinare = True
+        BeginInvoke(New MethodInvoker(Sub()
+                                          da_riordinare = False
+                                          Dim visibili = Controls.Cast(Of Control).Where(Function(c) c.Visible).Reverse().ToList()
+                                          For Each c In visibili
+                                              c.BringToFront()
+                                          Next
+                                      End Sub))
+    End Sub
+
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         entrata.partenza()
     End Sub
