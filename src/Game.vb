@@ -98,6 +98,11 @@ Module Game
             .SourceControl.Visible = False
             .Refresh()
         End With
+        'sotto Mono le aree scoperte si ridipingono dopo: prima che la schermata nuova disegni sul form;
+        'l'evento che ha portato qui resta quello da leggere
+        Dim ultimo = evento.Clone()
+        Application.DoEvents()
+        evento = ultimo
     End Sub
 
     ''' <summary>
@@ -131,7 +136,7 @@ Module Game
     End Sub
 
     ''' <summary>
-    ''' Moves on to the next item, or to the next exercise after the last item, on a cleared screen;
+    ''' Moves on to the next item, or after the last item to the next exercise on a cleared screen;
     ''' after the last exercise the lesson ends and the menu opens. The "inizio" still in memory
     ''' builds the next screen.
     ''' </summary>

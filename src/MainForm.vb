@@ -34,6 +34,11 @@ Public Class MainForm
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Return True
         End Function
+        'disegna subito: quanto si disegna dopo con CreateGraphics non viene poi cancellato
+        Public Overrides Sub Refresh()
+            MyBase.Refresh()
+            Application.DoEvents()
+        End Sub
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Focus()
             MyBase.OnMouseDown(e)
@@ -48,6 +53,7 @@ Public Class MainForm
     Public Sub New()
         Text = "MathExercises"
         BackColor = Color.White
+        FormBorderStyle = FormBorderStyle.None
         StartPosition = FormStartPosition.Manual
         Bounds = Screen.PrimaryScreen.Bounds
         WindowState = FormWindowState.Maximized
@@ -64,27 +70,6 @@ Public Class MainForm
         curs.AutoSize = True
         rtb.ReadOnly = True
         t.Top = 700
-    End Sub
-
-    Private da_riordinare As Boolean
-
-    Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
-        MyBase.OnControlAdded(e)
-        AddHandler e.Control.VisibleChanged, AddressOf figlio_visibile
-    End Sub
-
-    ' Under Mono a child that appears is drawn above all the others: once the event is over, the
-    ' children shown are raised again from the back, so that they are drawn in their z-order.
-    Private Sub figlio_visibile(sender As Object, e As EventArgs)
-        If Not sender.Visible Or da_riordinare Then Return
-        da_riordinare = True
-        BeginInvoke(New MethodInvoker(Sub()
-                                          da_riordinare = False
-                                          Dim visibili = Controls.Cast(Of Control).Where(Function(c) c.Visible).Reverse().ToList()
-                                          For Each c In visibili
-                                              c.BringToFront()
-                                          Next
-                                      End Sub))
     End Sub
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -120,6 +105,11 @@ Public Class MainForm
 
     Private Sub t_KeyDown(sender As Object, e As KeyEventArgs) Handles t.KeyDown
         memorizza(True, Nothing, "t", 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keydown", Nothing, CInt(e.KeyCode), Nothing, Nothing, Nothing, Nothing)
+        entrata.ritorno()
+    End Sub
+
+    Private Sub t_KeyPress(sender As Object, e As KeyPressEventArgs) Handles t.KeyPress
+        memorizza(True, Nothing, "t", 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keypress", Nothing, Nothing, Nothing, AscW(e.KeyChar), Nothing, Nothing)
         entrata.ritorno()
     End Sub
 

@@ -63,19 +63,24 @@ Partial Module ScreenPreparer
         With MainForm.inizio
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
             .Left = 690 * Scale
-            .Top = 550 * FontScale
+            .Top = 545 * FontScale
             .Width = 100 * Scale
-            .Height = 40 * FontScale
+            .Height = 35 * FontScale
         End With
+        With MainForm.ok
+            .Text = "OK"
+            .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
+            .SetBounds(560 * Scale, 550 * FontScale, 80 * Scale, 40 * FontScale)
+            .BringToFront()
+        End With
+        'il foglio da disegno sta sotto ciò che vi si posa sopra
+        MainForm.SourceControl.SendToBack()
         With MainForm.conta_es
             .Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
-            .Left = 650 * Scale
-            .Top = 560 * FontScale
+            .Left = 665 * Scale
+            .Top = 550 * FontScale
             .Visible = n_intervento >= 1
             .BringToFront()
         End With
-        'ok, raggiunto con Invio, sta fuori schermo come in int_codice, dove una lezione non lo mette
-        MainForm.ok.Left = 0
-        MainForm.ok.Top = 660 * FontScale
     End Sub
 End Module
