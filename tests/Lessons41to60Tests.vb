@@ -205,7 +205,7 @@ Public Class Lessons41to60Tests
             Threading.Thread.Sleep(100)
             chiusa = Esegui(Function()
                                 For Each f As Form In Application.OpenForms
-                                    If f IsNot MainForm Then f.Close() : Return True
+                                    If f.Modal Then f.Close() : Return True
                                 Next
                                 Return False
                             End Function)
