@@ -212,6 +212,11 @@ Public Class Lessons41to60Tests
             If chiusa Then Exit For
         Next
         Assert.True(chiusa)
+        ' the modal loop is over when Avanti comes back
+        For t = 1 To 50
+            If Esegui(Function() MainForm.inizio.Enabled) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
         Premi(MainForm.inizio)
         Assert.Equal(0, Esegui(Function() CInt(n_intervento)))
     End Sub
