@@ -205,13 +205,14 @@ Public Class Lessons41to60Tests
             Threading.Thread.Sleep(100)
             chiusa = Esegui(Function()
                                 For Each f As Form In Application.OpenForms
-                                    If f IsNot MainForm Then f.Close() : Return True
+                                    If f.Modal Then f.Close() : Return True
                                 Next
                                 Return False
                             End Function)
             If chiusa Then Exit For
         Next
         Assert.True(chiusa)
+        ' the modal loop is over when Avanti comes back
         For t = 1 To 50
             If Esegui(Function() MainForm.inizio.Enabled) Then Exit For
             Threading.Thread.Sleep(100)
