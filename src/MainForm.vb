@@ -34,6 +34,11 @@ Public Class MainForm
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Return True
         End Function
+        'disegna subito: quanto si disegna dopo con CreateGraphics non viene poi cancellato
+        Public Overrides Sub Refresh()
+            MyBase.Refresh()
+            Application.DoEvents()
+        End Sub
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Focus()
             MyBase.OnMouseDown(e)
@@ -48,6 +53,7 @@ Public Class MainForm
     Public Sub New()
         Text = "MathExercises"
         BackColor = Color.White
+        FormBorderStyle = FormBorderStyle.None
         StartPosition = FormStartPosition.Manual
         Bounds = Screen.PrimaryScreen.Bounds
         WindowState = FormWindowState.Maximized
@@ -99,6 +105,11 @@ Public Class MainForm
 
     Private Sub t_KeyDown(sender As Object, e As KeyEventArgs) Handles t.KeyDown
         memorizza(True, Nothing, "t", 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keydown", Nothing, CInt(e.KeyCode), Nothing, Nothing, Nothing, Nothing)
+        entrata.ritorno()
+    End Sub
+
+    Private Sub t_KeyPress(sender As Object, e As KeyPressEventArgs) Handles t.KeyPress
+        memorizza(True, Nothing, "t", 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keypress", Nothing, Nothing, Nothing, AscW(e.KeyChar), Nothing, Nothing)
         entrata.ritorno()
     End Sub
 
