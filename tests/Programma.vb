@@ -30,15 +30,25 @@ Public Module Programma
     Private Sub Avvia()
         SyncLock pronto
             If form IsNot Nothing Then Return
+            Dim errore As Exception = Nothing
             Dim th As New Thread(Sub()
-                                     form = MathExercises.My.MyProject.Forms.MainForm
-                                     AddHandler form.Shown, Sub() pronto.Set()
-                                     Application.Run(form)
+                                     Try
+                                         form = MathExercises.My.MyProject.Forms.MainForm
+                                         AddHandler form.Shown, Sub() pronto.Set()
+                                         Application.Run(form)
+                                     Catch ex As Exception
+                                         errore = ex
+                                         pronto.Set()
+                                     End Try
                                  End Sub)
             th.SetApartmentState(ApartmentState.STA)
             th.IsBackground = True
             th.Start()
-            If Not pronto.WaitOne(60000) Then Throw New TimeoutException("MainForm non si è aperta")
+            If Not pronto.WaitOne(60000) Or errore IsNot Nothing Then
+                form = Nothing
+                pronto.Reset()
+                Throw New InvalidOperationException("MainForm non si è aperta", errore)
+            End If
         End SyncLock
     End Sub
 
