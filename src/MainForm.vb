@@ -37,7 +37,7 @@ Public Class MainForm
         'disegna subito: quanto si disegna dopo con CreateGraphics non viene poi cancellato
         Public Overrides Sub Refresh()
             MyBase.Refresh()
-            Application.DoEvents()
+            Game.dipingi()
         End Sub
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Focus()
