@@ -27,6 +27,18 @@ Module Game
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Writes a mouse event of a control (its kind, its slot, the button and the point in the
+    ''' control) and hands it to the screen.
+    ''' </summary>
+    Public Sub evento_mouse(tipo As String, indice As Object, e As MouseEventArgs, nome_evento As String)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+        memorizza(True, bott_int, tipo, indice, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, nome_evento, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        entrata.ritorno()
+    End Sub
+
     Private Function vero(v As Object) As Boolean
         Return TypeOf v Is Boolean AndAlso CBool(v)
     End Function

@@ -76,25 +76,16 @@ Public Class MainForm
         entrata.partenza()
     End Sub
 
-    Private Function bottone(b As MouseButtons) As Integer
-        If b = MouseButtons.Left Then Return 1
-        If b = MouseButtons.Right Then Return 2
-        Return 0
-    End Function
-
     Private Sub SourceControl_MouseDown(sender As Object, e As MouseEventArgs) Handles SourceControl.MouseDown
-        memorizza(True, bottone(e.Button), "p", 0, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousedown", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        entrata.ritorno()
+        evento_mouse("p", 0, e, "mousedown")
     End Sub
 
     Private Sub SourceControl_MouseMove(sender As Object, e As MouseEventArgs) Handles SourceControl.MouseMove
-        memorizza(True, bottone(e.Button), "p", 0, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousemove", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        entrata.ritorno()
+        evento_mouse("p", 0, e, "mousemove")
     End Sub
 
     Private Sub SourceControl_MouseUp(sender As Object, e As MouseEventArgs) Handles SourceControl.MouseUp
-        memorizza(True, bottone(e.Button), "p", 0, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        entrata.ritorno()
+        evento_mouse("p", 0, e, "mouseup")
     End Sub
 
     Private Sub SourceControl_KeyDown(sender As Object, e As KeyEventArgs) Handles SourceControl.KeyDown
@@ -137,8 +128,7 @@ Public Class MainForm
     End Sub
 
     Private Sub MainForm_MouseDown(sender As Object, e As MouseEventArgs) Handles MyBase.MouseDown
-        memorizza(True, bottone(e.Button), "form", 0, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousedown", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        entrata.ritorno()
+        evento_mouse("form", 0, e, "mousedown")
     End Sub
 
     Private Sub inizio_intervento()

@@ -10,10 +10,6 @@ Module carica_ct
     End Sub
 
     Private Sub puls_c_mousedown(sender As Object, e As MouseEventArgs)
-        Dim bott_int As Integer
-        If e.Button = MouseButtons.Left Then bott_int = 1
-        If e.Button = MouseButtons.Right Then bott_int = 2
-        memorizza(True, bott_int, "c", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousedown", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        ritorno()
+        evento_mouse("c", sender.Tag, e, "mousedown")
     End Sub
 End Module

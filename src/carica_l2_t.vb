@@ -12,26 +12,14 @@ Module carica_l2_t
     End Sub
 
     Private Sub puls_l2_mousedown(sender As Object, e As MouseEventArgs)
-        Dim bott_int As Integer
-        If e.Button = MouseButtons.Left Then bott_int = 1
-        If e.Button = MouseButtons.Right Then bott_int = 2
-        memorizza(True, bott_int, "l2", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousedown", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        ritorno()
+        evento_mouse("l2", sender.Tag, e, "mousedown")
     End Sub
 
     Private Sub puls_l2_mousemove(sender As Object, e As MouseEventArgs)
-        Dim bott_int As Integer
-        If e.Button = MouseButtons.Left Then bott_int = 1
-        If e.Button = MouseButtons.Right Then bott_int = 2
-        memorizza(True, bott_int, "l2", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mousemove", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        ritorno()
+        evento_mouse("l2", sender.Tag, e, "mousemove")
     End Sub
 
     Private Sub puls_l2_mouseup(sender As Object, e As MouseEventArgs)
-        Dim bott_int As Integer
-        If e.Button = MouseButtons.Left Then bott_int = 1
-        If e.Button = MouseButtons.Right Then bott_int = 2
-        memorizza(True, bott_int, "l2", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        ritorno()
+        evento_mouse("l2", sender.Tag, e, "mouseup")
     End Sub
 End Module

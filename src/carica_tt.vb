@@ -18,10 +18,6 @@ Module carica_tt
     End Sub
 
     Private Sub puls_tt_mouseup(sender As Object, e As MouseEventArgs)
-        Dim bott_int As Integer
-        If e.Button = MouseButtons.Left Then bott_int = 1
-        If e.Button = MouseButtons.Right Then bott_int = 2
-        memorizza(True, bott_int, "tt", sender.Tag, e.X, e.Y, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        ritorno()
+        evento_mouse("tt", sender.Tag, e, "mouseup")
     End Sub
 End Module
