@@ -40,8 +40,8 @@ Module int_codice
                     cod_dig_esatto = trova_codice(cod_crif)
                     ' Only the last two characters of the typed text count, converted implicitly
                     ' to Integer. For example, "12345" compares as 45. Empty or non-numeric text
-                    ' fails the conversion and throws.
-                    cod_dig = Right(variabili_public.t1_t(1).Text, 2)
+                    ' gives -1, which matches no code.
+                    cod_dig = IIf(IsNumeric(Right(variabili_public.t1_t(1).Text, 2)), Right(variabili_public.t1_t(1).Text, 2), -1)
                     If cod_dig_esatto = cod_dig Then
                         ' Binary mode does not truncate. FilePut of an Integer writes 4 bytes at
                         ' the start of the file, so any longer earlier content stays after them.
@@ -379,8 +379,8 @@ Module int_codice
         x0 = {New Font("arial", 12 * variabili_public.FontScale, FontStyle.Bold)}
         x1 = {70, 100}
         x2 = {30, 30}
-        x3 = {729, 699}
-        x4 = {569, 700}
+        x3 = {729, 620}
+        x4 = {569, 569}
         x5 = {Color.LightGray}
         x6 = {"Chiudi", "Istruzioni"}
         prep_cb.p_c(x2, x1, x6, x3, x4, x5, x0)

@@ -46,14 +46,16 @@ Public Class NavigationTests
     End Sub
 
     <Fact>
-    Public Sub Codice_sbagliato_Chiudi_e_Istruzioni()
+    Public Sub Codice_vuoto_rifiutato_Chiudi_e_Istruzioni()
         Apri(-1)
         Clicca(ct(3))
         Assert.Contains("identificativo", Testo())
-        Esegui(Sub() t1_t(1).Text = "0")
+        Esegui(Sub() t1_t(1).Text = "")
         Premi(MainForm.ok)
         Assert.Contains("sbagliato", Testo())
+        Assert.Equal(-5, Schermo())
         Assert.False(File.Exists(codice))
+        Assert.True(Esegui(Function() ct(2).Bottom <= MainForm.ClientSize.Height))
         Clicca(ct(1))
         Assert.Equal(-1, Schermo())
         Clicca(ct(3))
