@@ -72,6 +72,7 @@ Module ExerciseModule5
                     ' Mescola stays disabled until Registra is pressed, which allows one shuffle
                     ' per trial.
                     ct(1).Enabled = False
+                    wa = 0
                 End If
                 If o = "im" AndAlso r = "mousedown" AndAlso s >= 1 AndAlso s <= 10 Then
                     p = "Ora registra la carta che hai girato con un clic sul pulsante 'Registra'. Se hai trovato il re  viene colorata la casella relativa al re se invece hai trovato la regina si colora la casella relativa alla regina."
@@ -226,6 +227,7 @@ Module ExerciseModule5
                     Next
                     mescola_carte(elenco)
                     ct(1).Enabled = False
+                    wd = 0
                 End If
                 If o = "im" AndAlso r = "mousedown" AndAlso s >= 1 AndAlso s <= 10 Then
                     p = "Ora registra la carta che hai girato con un clic sul pulsante 'Registra'. Se hai trovato il re  viene colorata la casella relativa al re se invece hai trovato il buffone si colora la casella relativa al buffone."

@@ -204,21 +204,40 @@ Public Class Lessons21to40Tests
         Assert.Equal("2.1 1", Avanti())
     End Sub
 
-    ' Ten rounds: Mescola, a press on a covered card where the pointer is, Registra.
+    ' A press on a covered card where the pointer is.
+    Private Sub Gira(carta As Integer)
+        Esegui(Sub()
+                   Dim r = pt(carta).Bounds
+                   Cursor.Position = MainForm.PointToScreen(New Point(r.Left + r.Width \ 2, r.Top + r.Height \ 2))
+                   Clic(MainForm, "OnMouseDown", r.Left + r.Width \ 2, r.Top + r.Height \ 2)
+               End Sub)
+    End Sub
+
+    ' Ten rounds: Mescola, a card, Registra.
     <Fact>
     Public Sub Lezione35_carte_mescolate_e_registrate()
         Dal_menu(35)
         For i = 1 To 10
             Bottoni(1)
-            Esegui(Sub()
-                       Dim r = pt(11).Bounds
-                       Cursor.Position = MainForm.PointToScreen(New Point(r.Left + r.Width \ 2, r.Top + r.Height \ 2))
-                       Clic(MainForm, "OnMouseDown", r.Left + r.Width \ 2, r.Top + r.Height \ 2)
-                   End Sub)
+            Gira(11)
             Bottoni(2)
         Next
         Assert.Equal("10", Esegui(Function() l1_t(44).Text))
         Assert.Equal("1.2 0", Avanti())
+    End Sub
+
+    ' A king turned before the shuffle, a queen after it: the queen is recorded.
+    <Fact>
+    Public Sub Lezione35_registra_la_prima_carta_dopo_Mescola()
+        Dal_menu(35)
+        Bottoni(1)
+        Gira(1)
+        Bottoni(2)
+        Gira(2)
+        Bottoni(1)
+        Gira(9)
+        Bottoni(2)
+        Assert.Equal({Color.Red, Color.Transparent, Color.Magenta}, Esegui(Function() {l1_t(1).BackColor, l1_t(2).BackColor, l1_t(21).BackColor}))
     End Sub
 
     <Fact>
