@@ -17,8 +17,11 @@ Module prep_la
     Public Sub p_l_trasp(alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
         etichette(lt, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
     End Sub
-    Public Sub p_l_traspbis(alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+    Public Sub p_l_traspbis(posx, posy, testo, larg, alt, font, align, bordo, backcol, forecol)
+        Dim k = libero(l1_t, 0)
         etichette(l1_t, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+        'come lt(1) sulla stessa schermata: disabilitata non prende il mouse, e il clic va alla tessera sotto
+        l1_t(k).Enabled = False
     End Sub
     ''' <summary>
     ''' The card of a mixed number: its whole part on the left; the fraction goes on it at x+55.

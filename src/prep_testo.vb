@@ -24,7 +24,7 @@ Module prep_testo
 
         spieg_abaco = "Per mettere una pallina su un'asta si fa clic sull'asta con il tasto sinistro del mouse; per togliere una pallina si fa clic sull'asta con il tasto destro. Quando sull'abaco è rappresentato il numero richiesto premere 'Invio'."
 
-        spieg_ricopri_superf_ok = "Per mettere una tessera quadrata si fa clic con il tasto sinistro del mouse sul rettangolo, oppure si passa sopra il rettangolo tenendo premuto il tasto; per togliere una tessera si usa allo stesso modo il tasto destro. Quando la superficie è tutta ricoperta premere 'Invio'. Nei cartellini gialli si scrive la risposta e poi si preme 'Invio'; ogni errore di battitura viene registrato."
+        spieg_ricopri_superf_ok = "Per mettere una tessera quadrata si fa clic con il tasto sinistro del mouse sul rettangolo, nel posto dove va la tessera; per togliere una tessera si fa clic su di essa con il tasto destro. Quando la superficie è tutta ricoperta premere 'Invio'. Nei cartellini gialli si scrive la risposta e poi si preme 'Invio'; ogni errore di battitura viene registrato."
 
         spieg_spost_im = "Per spostare un oggetto si preme il tasto sinistro del mouse sopra l'oggetto e, tenendolo premuto, si muove il mouse fino al posto giusto; lì si lascia il tasto. Quando ogni oggetto è al suo posto premere 'Invio'."
 

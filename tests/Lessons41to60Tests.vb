@@ -59,14 +59,16 @@ Public Class Lessons41to60Tests
         Premi(MainForm.ok)
     End Sub
 
-    ' A left press on the form where each tile pt(1..n) lies (the tiles are disabled), then ok.
+    ' A left press where each tile pt(n..1) lies, last tile first, as the pupil's click reaches it, then ok.
     Private Sub Ricopri(n As Integer)
-        For k = 1 To n
+        For k = n To 1 Step -1
             Dim kk = k
             Esegui(Sub()
                        Dim c = New Point(pt(kk).Left + pt(kk).Width \ 2, pt(kk).Top + pt(kk).Height \ 2)
                        Cursor.Position = MainForm.PointToScreen(c)
-                       GetType(Control).GetMethod("OnMouseDown", NP).Invoke(MainForm, {New MouseEventArgs(MouseButtons.Left, 1, c.X, c.Y, 0)})
+                       Dim sopra As Control = If(MainForm.GetChildAtPoint(c, GetChildAtPointSkip.Invisible Or GetChildAtPointSkip.Disabled), MainForm)
+                       c = sopra.PointToClient(MainForm.PointToScreen(c))
+                       GetType(Control).GetMethod("OnMouseDown", NP).Invoke(sopra, {New MouseEventArgs(MouseButtons.Left, 1, c.X, c.Y, 0)})
                    End Sub)
         Next
         Premi(MainForm.ok)
