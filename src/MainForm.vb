@@ -89,6 +89,8 @@ Public Class MainForm
     End Sub
 
     Private Sub SourceControl_KeyDown(sender As Object, e As KeyEventArgs) Handles SourceControl.KeyDown
+        'dove c'è il pulsante ok, l'Invio sul foglio lo preme, come dicono le consegne
+        If e.KeyCode = Keys.Enter AndAlso ok.Visible AndAlso ok.Enabled Then ok.PerformClick() : Return
         memorizza(True, Nothing, "p", 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keydown", Nothing, CInt(e.KeyCode), Nothing, Nothing, Nothing, Nothing)
         e.Handled = True
         entrata.ritorno()

@@ -49,13 +49,17 @@ Public Class Lessons01to20Tests
     End Function
 
     <Fact>
-    Public Sub Lezione01_colora_dodici_decimi()
+    Public Sub Lezione01_dodici_decimi_confermati_con_Invio()
         Dal_menu(1)
         Assert.True(Esegui(Function() MainForm.Controls.GetChildIndex(MainForm.ok) < MainForm.Controls.GetChildIndex(MainForm.SourceControl)))
         Spicchi(140, 100, 10)
+        Spicchi(420, 100, 1)
+        ' Invio where the clicks left the focus, on the sheet: 11 tenths are refused, 12 pass
+        Esegui(Sub() Evento(MainForm.SourceControl, "OnKeyDown", New KeyEventArgs(Keys.Enter)))
+        Assert.Equal(1, Esegui(Function() Game.errori))
         Spicchi(420, 100, 2)
-        Premi(MainForm.ok)
-        Assert.Equal("1.2 0", Avanti())
+        Esegui(Sub() Evento(MainForm.SourceControl, "OnKeyDown", New KeyEventArgs(Keys.Enter)))
+        Assert.Equal("1.2 1", Avanti())
     End Sub
 
     <Fact>
