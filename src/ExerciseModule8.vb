@@ -4,7 +4,6 @@ Module ExerciseModule8
 		If CurrentExercise = 1 Then
 			If sotto_es = 1 Then
 				Dim esito = memorizza(, , , , , , , , , , , True)
-				Dim esito2 = memorizza(, , , , , , , , , , , , , True)
 
 				If esito = "inizio" Then
 					Dim consegna = "Esegui questa divisione."
@@ -24,7 +23,6 @@ Module ExerciseModule8
 		If CurrentExercise = 1 Then
 			If sotto_es = 1 Then
 				Dim esito = memorizza(, , , , , , , , , , , True)
-				Dim esito2 = memorizza(, , , , , , , , , , , , , True)
 
 				If esito = "inizio" Then
 					Dim consegna = "Esegui questa divisione."
@@ -44,7 +42,6 @@ Module ExerciseModule8
 		If CurrentExercise = 1 Then
 			If sotto_es = 1 Then
 				Dim esito = memorizza(, , , , , , , , , , , True)
-				Dim esito2 = memorizza(, , , , , , , , , , , , , True)
 
 				If esito = "inizio" Then
 					Dim consegna = "Esegui questa divisione."
@@ -64,7 +61,6 @@ Module ExerciseModule8
 		If CurrentExercise = 1 Then
 			If sotto_es = 1 Then
 				Dim esito = memorizza(, , , , , , , , , , , True)
-				Dim esito2 = memorizza(, , , , , , , , , , , , , True)
 
 				If esito = "inizio" Then
 					Dim consegna = "Esegui questa divisione."
@@ -84,7 +80,6 @@ Module ExerciseModule8
 		If CurrentExercise = 1 Then
 			If sotto_es = 1 Then
 				Dim esito = memorizza(, , , , , , , , , , , True)
-				Dim esito2 = memorizza(, , , , , , , , , , , , , True)
 
 				If esito = "inizio" Then
 					Dim consegna = "Esegui questa divisione."
@@ -104,7 +99,6 @@ Module ExerciseModule8
 		If CurrentExercise = 1 Then
 			If sotto_es = 1 Then
 				Dim esito = memorizza(, , , , , , , , , , , True)
-				Dim esito2 = memorizza(, , , , , , , , , , , , , True)
 
 				If esito = "inizio" Then
 					Dim consegna = "Esegui questa divisione."
@@ -124,7 +118,6 @@ Module ExerciseModule8
 		If CurrentExercise = 1 Then
 			If sotto_es = 1 Then
 				Dim esito = memorizza(, , , , , , , , , , , True)
-				Dim esito2 = memorizza(, , , , , , , , , , , , , True)
 
 				If esito = "inizio" Then
 					Dim consegna = "Esegui questa divisione."
@@ -144,7 +137,6 @@ Module ExerciseModule8
 		If CurrentExercise = 1 Then
 			If sotto_es = 1 Then
 				Dim esito = memorizza(, , , , , , , , , , , True)
-				Dim esito2 = memorizza(, , , , , , , , , , , , , True)
 
 				If esito = "inizio" Then
 					Dim consegna = "Esegui questa divisione."

@@ -18,10 +18,8 @@ Module prep_la
         etichette(lt, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
     End Sub
     Public Sub p_l_traspbis(posx, posy, testo, larg, alt, font, align, bordo, backcol, forecol)
-        Dim k = libero(l1_t, 0)
-        etichette(l1_t, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
         'come lt(1) sulla stessa schermata: disabilitata non prende il mouse, e il clic va alla tessera sotto
-        l1_t(k).Enabled = False
+        l1_t(etichette(l1_t, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)).Enabled = False
     End Sub
     ''' <summary>
     ''' The card of a mixed number: its whole part on the left; the fraction goes on it at x+55.
@@ -30,7 +28,8 @@ Module prep_la
         etichette(SetTwoLabels, {alt}, {larg}, {testo}, {x}, {y}, {New Font("arial", dim_car * FontScale, FontStyle.Bold)}, {ContentAlignment.MiddleLeft}, {1}, {backcol}, {forecol})
     End Sub
 
-    Private Sub etichette(vettore, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
+    ''' <summary>Places the labels in the lowest hidden slots; returns the last slot taken.</summary>
+    Private Function etichette(vettore, alt, larg, testo, posx, posy, font, align, bordo, backcol, forecol)
         Dim k = 0
         For i = 0 To UBound(posx)
             k = libero(vettore, k)
@@ -42,7 +41,8 @@ Module prep_la
             vettore(k).BackColor = el(backcol, i)
             vettore(k).ForeColor = el(forecol, i)
         Next
-    End Sub
+        Return k
+    End Function
 
     ''' <summary>
     ''' Element i of a parallel array; a one-element array applies to every item, and past the end
