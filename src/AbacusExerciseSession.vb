@@ -224,7 +224,7 @@ Module AbacusExerciseSession
                         scarica_es()
                         Dim titolo
                         If CurrentExercise = 1 Then
-                            titolo = "Scrivi nell cartellino giallo, in fondo, il numero rappresentato sull'abaco (metti il puntino che separa le migliaia come nel cartellino arancio in alto) e poi premi 'Invio'."
+                            titolo = "Scrivi nell cartellino giallo, in fondo, il numero rappresentato sull'abaco (metti il puntino che separa le migliaia) e poi premi 'Invio'."
                         End If
                         If CurrentExercise > 1 Then
                             titolo = "Scrivi il numero rappresentato sull'abaco e poi premi 'Invio'."
