@@ -52,7 +52,7 @@ Module DivisionExerciseRunner
                             Dim t6, t7, t8 As Object
                             t6 = "Ora, che non c,è più la virgola nel divisore esegui la divisione normalmente (ricordati di mettere la virgola quando abbassi il 5)."
                             t7 = "Ora devi mettere la virgola nel risultato perchè hai abbassato una cifra decimale. Poi la divisione prosegue normalmente."
-                            t8 = "Abbassa il 6 vicino al resto."
+                            t8 = "Abbassa il 3 vicino al resto."
                             ' After multiplying by 10 the comma becomes its own token but reuses
                             ' the column of the digit before it. "3" and "," both sit at column 4,
                             ' so 763,5 still spans four columns, 2 to 5.
@@ -103,7 +103,7 @@ Module DivisionExerciseRunner
                             p_operaz(20, 160, 40, 40, t11, t12, t3, t4, t5, t6, t7, t8, t10, t9)
                             'operazione virgola
                             Dim t16, t17, t18 As Object
-                            Dim t19 As Object = "Abbassa il 6 vicino al resto."
+                            Dim t19 As Object = "Abbassa il 3 vicino al resto."
                             ' t3, t4 and t5 are reused for the rewritten division after p_operaz
                             ' has already received the original arrays. All three must keep the
                             ' same length, 16 here.
@@ -152,7 +152,7 @@ Module DivisionExerciseRunner
                             p_operaz(20, 160, 40, 40, t11, t12, t3, t4, t5, t6, t7, t8, t10, t9)
                             'operazione virgola
                             Dim t16, t17, t18 As Object
-                            Dim t19 As Object = "Abbassa il 6 vicino al resto."
+                            Dim t19 As Object = "Abbassa il 5 vicino al resto."
                             ' 18 tokens, matched by 18 columns in t4 and 18 rows in t5.
                             t3 = {"3", "2", "5", ":", "1", "5", "=", "2", "0", "3", "2", "-", "5", "1", "5", "1", "0", "1"}
                             t4 = {2, 3, 4, 5, 6, 7, 8, 9, 3, 2, 3, 2, 4, 10, 4, 3, 4, 3}
@@ -197,7 +197,7 @@ Module DivisionExerciseRunner
                             p_operaz(20, 160, 40, 40, t11, t12, t3, t4, t5, t6, t7, t8, t10, t9)
                             'operazione virgola
                             Dim t16, t17, t18 As Object
-                            Dim t19 As Object = "Abbassa il 6 vicino al resto."
+                            Dim t19 As Object = "Abbassa il 7 vicino al resto."
                             ' 20 tokens; the comma shares column 3 with the "2" before it, as in
                             ' exercise 1.
                             t3 = {"8", "2", ",", "7", ":", "2", "5", "=", "3", "5", "7", "7", "-", "7", ",", "3", "5", "7", "2", "-"}
@@ -243,7 +243,7 @@ Module DivisionExerciseRunner
                             p_operaz(20, 160, 40, 40, t11, t12, t3, t4, t5, t6, t7, t8, t10, t9)
                             'operazione virgola
                             Dim t16, t17, t18 As Object
-                            Dim t19 As Object = "Abbassa il 6 vicino al resto."
+                            Dim t19 As Object = "Abbassa il 7 vicino al resto."
                             ' 20 tokens, matched by 20 columns in t4 and 20 rows in t5.
                             t3 = {"8", "2", "7", ":", "2", "2", "=", "3", "6", "6", "6", "1", "7", "7", "4", "5", "1", "3", "1", "-"}
                             t4 = {2, 3, 4, 5, 6, 7, 8, 9, 3, 2, 3, 2, 4, 10, 4, 3, 2, 4, 3, 2}
