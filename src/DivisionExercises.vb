@@ -266,7 +266,7 @@ Module DivisionExercises
                             ' at column 3, row 4. The tens digit 7-7=0 is entered as "-" at column
                             ' 2, and "r" goes at column 4. The hint list and the position list
                             ' must have the same length.
-                            att_operaz_2({"6", "7", "2", "2", "-", "r"}, {8, 2, 3, 3, 2, 4}, {2, 3, 3, 4, 4, 4}, {3}, {bbK, bbL, bbM, bbN}, {1, 3, 4, 5}, 9, 9, 1)
+                            att_operaz_2({"6", "7", "2", "2", "-", "r"}, {8, 2, 3, 3, 2, 4}, {2, 3, 3, 4, 4, 4}, {3}, {bbK, bbL, bbM, bbN}, {1, 3, 4, 5}, 9, 5, 1)
                         End If
                     Case Is > 1
                         att_operaz_2(0, 0, 0, 0, 0, 0, 0, 0, 0)
@@ -545,6 +545,7 @@ Module DivisionExercises
                         bb1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         bb2 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If bb1 = "inizio" Then
+                            scarica_es()
                             Dim bb3, bb4
                             bb3 = "Sotto ad ognuna di queste divisioni c'è la relativa tabellina, ma senza risultati. Calcola mentalmente i risultati e scegli con un clic l'operazione inversa."
                             bb4 = ""
@@ -609,6 +610,7 @@ Module DivisionExercises
                         bb1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         bb2 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If bb1 = "inizio" Then
+                            scarica_es()
                             Dim bb3, bb4
                             bb3 = "Sotto ad ognuna di queste divisioni c'è la relativa tabellina, ma senza risultati. Calcola mentalmente i risultati e scegli con un clic l'operazione inversa."
                             bb4 = ""
