@@ -216,7 +216,7 @@ Module DivisionExercises2
                             w = 0 'Tolta Colonna
 
                             ncifre1 = 12
-                            ncifre2 = 7
+                            ncifre2 = 6
                             h = 20
 
                             Call p_operaz(80, 200, 40, 40, ncifre1, ncifre2, v_numeri, v_x_num, v_y_num, v_x_num_sign, v_y_num_sign, spost_sign, h, w)
@@ -226,7 +226,7 @@ Module DivisionExercises2
                             'Abbassa una cifra
                             Dim v_abbassate(0) As Integer
 
-                            frase_agg = "Abbassa il 6 vicino al resto."
+                            frase_agg = "Abbassa il 5 vicino al resto."
                             ' Worked example: 135,4 : 4 gives 33,8 with a remainder of 2. The
                             ' comma follows 34, where the decimal 4 is brought down.
                             v_numeri = {"3", "1", "5", "3", "3", "4", ",", "8", "2"}
@@ -294,7 +294,7 @@ Module DivisionExercises2
                             'Abbassa una cifra
                             Dim v_abbassate(0) As Integer
 
-                            frase_agg = "Abbassa il 6 vicino al resto."
+                            frase_agg = "Abbassa il 3 vicino al resto."
                             ' The whole part 2 is smaller than 4, so the quotient opens with "0",
                             ' and the comma follows right after 23. Worked example: 2,345 : 4
                             ' gives 0,586, with partial dividends 23, 34 and 25 and a remainder of
@@ -363,7 +363,7 @@ Module DivisionExercises2
                             'Abbassa una cifra
                             Dim v_abbassate(0) As Integer
 
-                            frase_agg = "Abbassa il 6 vicino al resto."
+                            frase_agg = "Abbassa il 2 vicino al resto."
                             ' Same layout as esercizio04. 3,243 : 5 gives 0,648, with partial
                             ' dividends 32, 24 and 43 and a remainder of 3.
                             v_numeri = {"0", "3", "2", ",", "6", "2", "4", "4", "4", "3", "8", "3"}
@@ -429,7 +429,7 @@ Module DivisionExercises2
                             'Abbassa una cifra
                             Dim v_abbassate(0) As Integer
 
-                            frase_agg = "Abbassa il 6 vicino al resto."
+                            frase_agg = "Abbassa il 3 vicino al resto."
                             ' Same layout as esercizio04. 1,345 : 6 gives 0,224, with partial
                             ' dividends 13, 14 and 25 and a remainder of 1.
                             v_numeri = {"0", "1", "3", ",", "2", "1", "4", "2", "2", "5", "4", "1"}
