@@ -80,7 +80,6 @@ Module ExerciseController3
                 End Select
             Case Is > 1
                 att_risposte_im(0, 0, 0, 0)
-                att_risposte_im(0, 0, 0, 0)
         End Select
     End Sub
     Private Sub esercizio03()
