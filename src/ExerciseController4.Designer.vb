@@ -313,7 +313,7 @@ Module ExerciseController4
                         End Select
                     Case Is > 1
                         Dim [let](3) As String
-                        [let](0) = "25x13" : [let](1) = "25x13=" : [let](2) = "13x25" : [let](3) = "13x25="
+                        [let](0) = "76x4=" : [let](1) = "76x4" : [let](2) = "4x76=" : [let](3) = "4x76"
 
 
                         att_scrivi_etich_mult_t2_3([let], 1, True)
