@@ -105,7 +105,7 @@ Module ExerciseController6
                                 tex = "Completa la sezione dati scrivendo il numero relativo a quel dato."
                                 p_cons3(tex, spieg_scrivi, 2)
 
-                                t2 = {1, 2, 3, 4}
+                                t2 = {1, 2}
 
                                 ' The data to copy are the price 524€ and the fraction 3/4.
                                 t3 = ({"524€", "3/4"})
