@@ -157,7 +157,7 @@ Module ExerciseFlow4
                     End Select
                 ' Later sub-steps only re-arm answer checking; nothing is redrawn.
                 Case Is > 1
-                    att_risp.att_risposte_c({4}, True)
+                    att_risp.att_risposte_c({1, 4}, True)
             End Select
         End If
 
@@ -648,7 +648,7 @@ Module ExerciseFlow4
                     End Select
                 Case Is > 1
                     'attiva/disattiva bottone invio
-                    Call attiva.att_ricopri_superf_ok(pt, 1, 54, True)
+                    Call attiva.att_ricopri_superf_ok(pt, 1, 24, True)
             End Select
         ElseIf CurrentExercise = 2 Then
             c = sotto_es
@@ -752,7 +752,7 @@ Module ExerciseFlow4
                     End Select
                 Case Is > 1
                     'attiva/disattiva bottone invio
-                    Call attiva.att_ricopri_superf_ok(pt, 1, 54, True)
+                    Call attiva.att_ricopri_superf_ok(pt, 1, 24, True)
             End Select
         ElseIf CurrentExercise = 2 Then
             c = sotto_es
