@@ -458,7 +458,7 @@ Module ExerciseModule2
 
                         Game.scarica_es()
 
-                        Dim cons As String = "Osserva la lunghezza dei lati di questo triangolo. Di quale tipo di triangolo si tratta? Scegli la giusta risposta."
+                        Dim cons As String = "Osserva gli angoli di questo triangolo. Di quale tipo di triangolo si tratta? Scegli la giusta risposta."
                         Dim nt As String = ""
 
                         p_cons8(cons, 80, 14, 10, 2, True, nt, 2)
