@@ -280,7 +280,7 @@ Partial Module ExerciseModule6
                                 pp1(2) = New Point((12 * RETICOLO_LARG_C + RETICOLO_X) * Scale, (RETICOLO_Y - 24 * RETICOLO_ALT_C) * FontScale)
                                 pp1(3) = New Point((21 * RETICOLO_LARG_C + RETICOLO_X) * Scale, (RETICOLO_Y - 18 * RETICOLO_ALT_C) * FontScale)
                                 pp1(4) = New Point((21 * RETICOLO_LARG_C + RETICOLO_X) * Scale, (RETICOLO_Y - 3 * RETICOLO_ALT_C) * FontScale)
-                                pp1(5) = New Point((21 * RETICOLO_LARG_C + RETICOLO_X) * Scale, (RETICOLO_Y - 3 * RETICOLO_ALT_C) * FontScale)
+                                pp1(5) = New Point((3 * RETICOLO_LARG_C + RETICOLO_X) * Scale, (RETICOLO_Y - 3 * RETICOLO_ALT_C) * FontScale)
 
                                 ' Orange fill, matching the orange cards, keeps the second figure
                                 ' apart from the cyan first one.
