@@ -391,6 +391,7 @@ Module ExerciseRunner10
                         Dim rip = memorizza(, , , , , , , , , , , , , True)
 
                         If istr = "inizio" Then
+                            scarica_es()
                             Dim avv1
                             avv1 = "Ora esegui quest'operazione da solo: indica con un clic la giusta casellina e dopo esegui l'operazione scrivendo nei quadretti dove appare il cursore."
                             Dim avv2
@@ -451,6 +452,7 @@ Module ExerciseRunner10
                         Dim rip = memorizza(, , , , , , , , , , , , , True)
 
                         If istr = "inizio" Then
+                            scarica_es()
                             Dim avv1
                             avv1 = "Ora esegui quest'operazione da solo: indica con un clic la giusta casellina e dopo esegui l'operazione scrivendo nei quadretti dove appare il cursore."
                             Dim avv2
@@ -508,6 +510,7 @@ Module ExerciseRunner10
                         Dim rip = memorizza(, , , , , , , , , , , , , True)
 
                         If istr = "inizio" Then
+                            scarica_es()
                             Dim avv1
                             avv1 = "Ora esegui quest'operazione da solo: indica con un clic la giusta casellina e dopo esegui l'operazione scrivendo nei quadretti dove appare il cursore."
                             Dim avv2
@@ -566,6 +569,7 @@ Module ExerciseRunner10
                         Dim rip = memorizza(, , , , , , , , , , , , , True)
 
                         If istr = "inizio" Then
+                            scarica_es()
                             Dim avv1
                             avv1 = "Ora esegui quest'operazione da solo: indica con un clic la giusta casellina e dopo esegui l'operazione scrivendo nei quadretti dove appare il cursore."
                             Dim avv2
