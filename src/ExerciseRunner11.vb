@@ -702,7 +702,7 @@ Module ExerciseRunner11
                     ' down makes 14, giving 2 (column 9) with remainder 2 (column 3, row 4). The
                     ' last 4 brought down makes 24, giving 4 (column 10) with remainder 0 (row 5).
                     ' Quotient 124.
-                    attiva.att_operaz_2({"1", "1", "4", "2", "2", "4", "4", "0"}, {8, 2, 3, 9, 3, 4, 10, 4}, {2, 3, 3, 2, 4, 4, 2, 5}, {0}, {}, {}, 11, 5, 1)
+                    attiva.att_operaz_2({"1", "1", "4", "2", "2", "4", "4", "0"}, {8, 2, 3, 9, 3, 4, 10, 4}, {2, 3, 3, 2, 4, 4, 2, 5}, {0}, {}, {}, 11, 6, 1)
 
                 End If
             ElseIf sotto_es > 1 Then
