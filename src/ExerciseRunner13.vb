@@ -146,7 +146,7 @@ Module ExerciseRunner13
 
                     Case > 1
 
-                        att_scrivi_etich_mult_t2_3(New String() {"160+90=250", "90+160=250"}, 3, True)
+                        att_scrivi_etich_mult_t2_3(New String() {"9,6x12", "9,6x12=", "12x9,6", "12x9,6="}, 3, True)
 
                 End Select
 
