@@ -102,7 +102,7 @@ Module ExerciseRunner7
                 End If
             ElseIf sotto_es > 1 Then
                 ' Later sub-steps only send a solution through att_ass_l2; nothing is drawn again.
-                att_ass_l2({4, 5, 2, 3, 1})
+                att_ass_l2({2, 5, 7, 1, 4, 3, 6})
             End If
         End If
 
@@ -149,7 +149,7 @@ Module ExerciseRunner7
 
                 End If
             ElseIf sotto_es > 1 Then
-                att_ass_l2({4, 5, 2, 3, 1})
+                att_ass_l2({2, 5, 7, 1, 4, 3, 6})
             End If
         End If
 
@@ -199,7 +199,7 @@ Module ExerciseRunner7
 
                 End If
             ElseIf sotto_es > 1 Then
-                att_ass_l2({4, 5, 2, 3, 1})
+                att_ass_l2({2, 5, 7, 1, 4, 3, 6})
             End If
         End If
 
@@ -247,7 +247,7 @@ Module ExerciseRunner7
 
                 End If
             ElseIf sotto_es > 1 Then
-                att_ass_l2({4, 5, 2, 3, 1})
+                att_ass_l2({2, 5, 7, 1, 4, 3, 6})
             End If
         End If
 
