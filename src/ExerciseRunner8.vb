@@ -271,7 +271,7 @@ Module ExerciseRunner8
                     Case "inizio"
                         prep_cons.p_cons3("Scrivi nel secondo cartellino bianco la seconda operazione senza il risultato e poi premi 'Invio'.", "", 3)
 
-                        att_scrivi_etich_mult_t2_3({"750x34", "34x750="}, 2, True)
+                        att_scrivi_etich_mult_t2_3({"750x34", "750x34=", "34x750", "34x750="}, 2, True)
                 End Select
             ElseIf sotto_es > 1 Then
                 att_scrivi_etich_mult_t2_3(0, 0, 0)

@@ -129,6 +129,22 @@ Public Class Lessons21to40Tests
     End Sub
 
     <Fact>
+    Public Sub Lezione26_seconda_operazione_con_o_senza_uguale()
+        Dal_menu(26)
+        Esegui(Sub()
+                   CurrentExercise = eserc(esercx)
+                   Game.Finish()
+               End Sub)
+        Assert.Equal("2.2 0", Avanti())
+        Scrivi(TableData, {1, 2, 3}, "34", "500g", "250g")
+        Assert.Equal("2.3 0", Avanti())
+        Scrivi(t2_t, {1}, "500+250=750")
+        Assert.Equal("2.4 0", Avanti())
+        Scrivi(t2_t, {2}, "750x34=")
+        Assert.Equal("2.5 0", Avanti())
+    End Sub
+
+    <Fact>
     Public Sub Lezione27_testo_del_problema_e_dati()
         Dal_menu(27)
         Assert.Equal("1.2 0", Avanti())
