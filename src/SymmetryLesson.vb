@@ -355,7 +355,7 @@ Module SymmetryLesson
                             ' the repeated p2.
                             Dim p4 As Point() = {p2, p1, p3, p6, p2, p7}
                             disegna_poligono_pieno(p4, Color.Magenta, MainForm)
-                            p_reticolo2(20, 450, 25, 25, 8, 20, Color.Black, 1)
+                            p_reticolo3(20, 450, 25, 25, 12, 20, Color.Black, Brushes.Black, 10, 1)
                             p_linea_spezz_ret(New Integer() {10, 10, 13, 13, 10, 11}, New Integer() {7, 5, 2, 10, 7, 11}, Color.Black, 2)
 
                             p_inizio(4, True)
