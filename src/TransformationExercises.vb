@@ -204,7 +204,7 @@ Module TransformationExercises
                             p_cons8("Quando si effettua la TRASLAZIONE di una figura su di un piano che cosa rimane uguale? Scegli le giuste risposte.", 90, 14, 10, 1, True, "", 1)
 
                             ' Outline at the case 5 target: y 136 + 7*30 = 346.
-                            crea_poligono_pieno_bmp(260 * Scale, 346 * FontScale, Color.Black, Color.Magenta, 2, 50 * FontScale, 6, 90)
+                            crea_poligono_pieno_bmp(260 * Scale, 346 * FontScale, Color.Black, Color.Magenta, 2, 52 * FontScale, 6, 90)
                             Dim risposte As Object = {"La forma della figura.", "La grandezza della figura", "L'orientamento della figura", "La posizione della figura."}
                             p_c_6({25}, {550}, calc_posx(5, 550, 4, 1), calc_posy(490, 25, 4, 1), 12, {risposte(2), risposte(1), risposte(3), risposte(0)})
                             ' Slots 4, 2 and 1 hold risposte(0), (1) and (2): shape, size and
