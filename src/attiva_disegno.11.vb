@@ -91,7 +91,11 @@ Partial Module attiva_disegno
                             ' and 45.4 both become 45 and count as equal.
                             If CInt(ang2) - CInt(ang3) = 0 Then ii1 = True
                             If CInt(ang1) - CInt(ang2) = 0 Then ii1 = True
+                            If CInt(ang1) - CInt(ang3) = 0 Then ii1 = True
                             If CInt(ang1) = 90 Then
+                                ii2 = True
+                            End If
+                            If CInt(ang2) = 90 Then
                                 ii2 = True
                             End If
                             If CInt(ang3) = 90 Then

@@ -134,6 +134,22 @@ Public Class Lessons01to20Tests
     End Sub
 
     <Fact>
+    Public Sub Lezione10_isoscele_rettangolo_con_l_angolo_retto_nel_vertice_mosso()
+        Dal_menu(10)
+        Esegui(Sub()
+                   esercx = 3 : CurrentExercise = eserc(3)
+                   Game.Finish()
+                   For i = 1 To 22
+                       Evento(MainForm.SourceControl, "OnKeyDown", New KeyEventArgs(Keys.Right))
+                       Evento(MainForm.SourceControl, "OnKeyDown", New KeyEventArgs(Keys.Down))
+                   Next
+                   Evento(MainForm.SourceControl, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+               End Sub)
+        Assert.Equal("45 - 90 - 45", Esegui(Function() MainForm.ResultLabel.Text))
+        Assert.Equal("5.1 0", Avanti())
+    End Sub
+
+    <Fact>
     Public Sub Lezione11_diviso_dieci_togliendo_lo_zero()
         Dal_menu(11)
         Scrivi(t8_t(2), "32")
