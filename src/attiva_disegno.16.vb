@@ -48,7 +48,7 @@ Partial Module attiva_disegno
                 _canvas2.focus()
                 If mouse = "p" Then
                     If tastiera = "mousedown" Then
-                        If giox = 1 Then
+                        If giox = 1 And _pointCount2 <= UBound(_pointsX) Then
                             _pointsX(_pointCount2) = memX
                             _pointsY(_pointCount2) = memY
                             Dim gc = _canvas2.CreateGraphics
@@ -70,7 +70,10 @@ Partial Module attiva_disegno
                                 Dim p3x = _pointsX(_pointCount2)
                                 Dim p4x = _pointsY(_pointCount2)
                                 gc.DrawLine(penna, p1x, p2x, p3x, p4x)
+                                penna.Dispose()
                             End If
+                            colo_pen.Dispose()
+                            gc.Dispose()
                             _pointCount2 += 1
                         End If
                     End If
@@ -87,6 +90,8 @@ Partial Module attiva_disegno
                                 Dim spesx = _lineThickness2 * 2
                                 Dim spesy = _lineThickness2 * 2
                                 gc.FillEllipse(colo_pen, puntx, punty, spesx, spesy)
+                                colo_pen.Dispose()
+                                gc.Dispose()
                             End If
                             If _pointCount2 = 1 Then
                                 _pointCount2 = _pointCount2 - 1
@@ -107,6 +112,9 @@ Partial Module attiva_disegno
                                 Dim spesx = _lineThickness2 * 2
                                 Dim spesy = _lineThickness2 * 2
                                 gc.FillEllipse(colo_pen, puntx, punty, spesx, spesy)
+                                colo_pen.Dispose()
+                                penna.Dispose()
+                                gc.Dispose()
                                 _pointsX(_pointCount2) = Nothing
                                 _pointsY(_pointCount2) = Nothing
                             End If
