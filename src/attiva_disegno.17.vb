@@ -65,7 +65,7 @@ Partial Module attiva_disegno
 
                 If e = "p" Then
                     If t = "mousedown" Then
-                        If nome_perc = 1 Then
+                        If nome_perc = 1 AndAlso PointCount4 <= UBound(PointXs2) Then
                             PointXs2(PointCount4) = r
 
                             PointYs2(PointCount4) = o
@@ -89,7 +89,10 @@ Partial Module attiva_disegno
                                 t1 = PointXs2(PointCount4)
                                 e1 = PointYs2(PointCount4)
                                 cy.DrawLine(el, d1, i1, t1, e1)
+                                el.Dispose()
                             End If
+                            al.Dispose()
+                            cy.Dispose()
                             PointCount4 = PointCount4 + 1
 
                         End If
@@ -107,6 +110,8 @@ Partial Module attiva_disegno
                                 Dim pe As New SolidBrush(Canvas2.BackColor)
 
                                 gr.FillEllipse(pe, PointXs2(PointCount4 - 1), PointYs2(PointCount4 - 1), Thickness3 * 2, Thickness3 * 2)
+                                pe.Dispose()
+                                gr.Dispose()
                             End If
                             ' Runs after the dot is erased and brings the count to 0, so the next
                             ' block is skipped; with 0 points nothing happens.
@@ -124,6 +129,9 @@ Partial Module attiva_disegno
                                 Dim pe As New SolidBrush(Canvas2.BackColor)
 
                                 gr.FillEllipse(pe, PointXs2(PointCount4), PointYs2(PointCount4), Thickness3 * 2, Thickness3 * 2)
+                                pe.Dispose()
+                                el.Dispose()
+                                gr.Dispose()
 
 
                                 PointXs2(PointCount4) = Nothing
