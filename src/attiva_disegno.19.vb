@@ -125,6 +125,8 @@ Partial Module attiva_disegno
                         HitCount3 += 1
 
                     End If
+                    g.Dispose()
+                    w.Dispose()
 
                     ' The exercise is complete once the number of hits equals the number of
                     ' plotted points.
