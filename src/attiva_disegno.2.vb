@@ -39,7 +39,7 @@ Partial Module attiva_disegno
                 If direzione = "p" Then
                     If mossa = "mousedown" Then
                         'blocco prima riga
-                        If btn = 1 Then
+                        If btn = 1 AndAlso _pointIndex <= UBound(_xCoords) Then
                             _xCoords(_pointIndex) = xm
                             _yCoords(_pointIndex) = ym
                             Dim riga2 = xm
@@ -49,6 +49,7 @@ Partial Module attiva_disegno
                             ' The ellipse box starts at the click, so the dot sits below and right
                             ' of it; with _lineSize 3 it fills (x, y) to (x+6, y+6).
                             LAC.FillEllipse(filler, riga2, riga3, _lineSize * 2, _lineSize * 2)
+                            filler.Dispose()
                             ' The first point has nothing to join, so it gets only its dot.
                             If _pointIndex > 0 Then
                                 Dim colore_linea As Color = _lineColor
@@ -58,7 +59,9 @@ Partial Module attiva_disegno
                                 Dim nuovx = _xCoords(_pointIndex)
                                 Dim nuovy = _yCoords(_pointIndex)
                                 LAC.DrawLine(perncilsp, sottx, sotty, nuovx, nuovy)
+                                perncilsp.Dispose()
                             End If
+                            LAC.Dispose()
                             ' Incremented after storing, so _pointIndex always equals the number
                             ' of points drawn.
                             _pointIndex = _pointIndex + 1
