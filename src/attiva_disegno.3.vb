@@ -54,7 +54,7 @@ Partial Module attiva_disegno
 
                 If x = "p" Then
                     If x1 = "mousedown" Then
-                        If x3 = 1 Then
+                        If x3 = 1 AndAlso PointCount <= UBound(XPoints) Then
 
                             XPoints(PointCount) = y1
                             YPoints(PointCount) = y
@@ -73,7 +73,10 @@ Partial Module attiva_disegno
                                 x_prec = XPoints(PointCount - 1) : y_prec = YPoints(PointCount - 1)
                                 x4 = XPoints(PointCount) : y4 = YPoints(PointCount)
                                 tipo_l.DrawLine(pen_new, x_prec, y_prec, x4, y4)
+                                pen_new.Dispose()
                             End If
+                            maschero_tondo.Dispose()
+                            tipo_l.Dispose()
                             PointCount = PointCount + 1
                         End If
                     End If
