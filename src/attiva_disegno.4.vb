@@ -56,7 +56,7 @@ Partial Module attiva_disegno
             DrawSurface2.focus()
             If sourceName = "p" Then
                 If eventName = "mousedown" Then
-                    If mouseButton = 1 Then
+                    If mouseButton = 1 AndAlso PointCount2 <= UBound(XPoints2) Then
                         XPoints2(PointCount2) = clickX
                         YPoints2(PointCount2) = clickY
                         Dim cg = DrawSurface2.CreateGraphics
@@ -68,6 +68,7 @@ Partial Module attiva_disegno
                         ' The dot's top-left corner is the click point, and its width and height
                         ' are twice the line thickness.
                         cg.FillEllipse(pn, c1, d1, a2, b2)
+                        pn.Dispose()
                         ' A segment joins the previous point only from the second click on.
                         If PointCount2 > 0 Then
                             Dim cl As New Pen(CType(LineColor, Color), CSng(LineThickness))
@@ -80,21 +81,23 @@ Partial Module attiva_disegno
                             ac = XPoints2(PointCount2)
                             ad = YPoints2(PointCount2)
                             cg.DrawLine(cl, c2, d2, ac, ad)
+                            cl.Dispose()
                         End If
                         PointCount2 = PointCount2 + 1
+                        cg.Dispose()
                     End If
                 End If
             End If
 
-            Dim mm As Point = Cursor.Position
+            Dim mm As Point = MainForm.SourceControl.PointToClient(Cursor.Position)
             If sourceName = "p" Then
                 If eventName = "mousemove" Then
                     ' The angle shows only while exactly two points exist. It uses them and the
                     ' cursor as the third point.
                     If PointCount2 = 2 Then
                         MainForm.ResultLabel.Enabled = False
-                        Dim al = mm.X - MainForm.SourceControl.Left
-                        Dim ar = mm.Y - MainForm.SourceControl.Top
+                        Dim al = mm.X
+                        Dim ar = mm.Y
                         ' With two points, ax and bh are 0, and bb and bn are 1.
                         Dim ax = 0 + PointCount2 - 2
                         Dim bb = 1 + PointCount2 - 2
