@@ -37,7 +37,7 @@ Partial Module attiva_disegno
                 MainForm.SourceControl.Focus()
                 If cont_ch = "p" Then
                     If mo = "mousedown" Then
-                        If st = 1 Then
+                        If st = 1 AndAlso _pointCount <= UBound(_pointXs) Then
                             _pointXs(_pointCount) = x_c : _pointYs(_pointCount) = y_c : pn = _drawingSurface.CreateGraphics() : g = New SolidBrush(Color.Black)
                             rg = x_c
                             oo = y_c
@@ -53,8 +53,10 @@ Partial Module attiva_disegno
                                 x1 = _pointXs(_pointCount - 1) : y1 = _pointYs(_pointCount - 1)
                                 x2 = _pointXs(_pointCount) : y2 = _pointYs(_pointCount)
                                 pn.DrawLine(PEN_P, x1, y1, x2, y2)
+                                PEN_P.Dispose()
                             End If
                             _pointCount = _pointCount + 1
+                            g.Dispose() : pn.Dispose()
                         End If
                     End If
                 End If
@@ -86,6 +88,7 @@ Partial Module attiva_disegno
                                 w_e = _lineThickness * 2
                                 h_e = _lineThickness * 2
                                 pn.FillEllipse(g, x1, y1, w_e, h_e)
+                                g.Dispose() : PEN_P.Dispose() : pn.Dispose()
                                 _pointXs(_pointCount) = Nothing : _pointYs(_pointCount) = Nothing
                             End If
                         End If
