@@ -62,7 +62,7 @@ Partial Module attiva_disegno
 
             If e = "p" Then
                 If m = "mousedown" Then
-                    If v = 1 Then
+                    If v = 1 AndAlso PointCount3 <= UBound(PointsX) Then
                         PointsX(PointCount3) = x1
                         PointsY(PointCount3) = y1
                         ' The dot's bounding box starts at the click point, so with Thickness
@@ -75,6 +75,7 @@ Partial Module attiva_disegno
                         Dim w_c = Thickness * 2
                         Dim h_c = Thickness * 2
                         g1.FillEllipse(pen1, x2_c, y2_c, w_c, h_c)
+                        pen1.Dispose()
                         ' Only from the second point on is there a previous point to join.
                         If PointCount3 > 0 Then
                             Dim penna As Pen
@@ -85,7 +86,9 @@ Partial Module attiva_disegno
                             Dim ax1 = PointsX(PointCount3)
                             Dim ay1 = PointsY(PointCount3)
                             g1.DrawLine(penna, ax2, ay2, ax1, ay1)
+                            penna.Dispose()
                         End If
+                        g1.Dispose()
                         PointCount3 = PointCount3 + 1
                     End If
                 End If
@@ -105,6 +108,8 @@ Partial Module attiva_disegno
                             Dim w_c = Thickness * 2
                             Dim h_c = Thickness * 2
                             g1.FillEllipse(cb_p_CCC, x2_c, y2_c, w_c, h_c)
+                            cb_p_CCC.Dispose()
+                            g1.Dispose()
                         End If
                         If PointCount3 = 1 Then
                             PointCount3 = PointCount3 - 1
@@ -120,6 +125,7 @@ Partial Module attiva_disegno
                             Dim c_b_p_i As New Pen(colore_sfondo, CSng(Thickness))
                             g1.DrawLine(c_b_p_i, PointsX(PointCount3 - 1), PointsY(PointCount3 - 1), _
                                         PointsX(PointCount3), PointsY(PointCount3))
+                            c_b_p_i.Dispose()
                             p_reticolo(StartX, StartY, Length, Height, ReturnX, ReturnY, 5, 5, AccentColor, CornerThickness)
                             Dim cb_p_CCC As New SolidBrush(Canvas.BackColor)
                             Dim x2_c = PointsX(PointCount3)
@@ -127,6 +133,8 @@ Partial Module attiva_disegno
                             Dim w_c = Thickness * 2
                             Dim h_c = Thickness * 2
                             g1.FillEllipse(cb_p_CCC, x2_c, y2_c, w_c, h_c)
+                            cb_p_CCC.Dispose()
+                            g1.Dispose()
                             ' Clears the removed slot so the next click overwrites an empty
                             ' entry.
                             PointsX(PointCount3) = Nothing
