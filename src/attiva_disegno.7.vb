@@ -40,7 +40,7 @@ Partial Module attiva_disegno
                 ValidCount = 0
                 NoIndex = -1
                 HitIndex = NoIndex
-                StateArray = PointXs
+                StateArray = New Object(UBound(PointXs)) {}
                 For LoopIndex = 0 To UBound(StateArray)
                     StateArray(LoopIndex) = -1
                 Next
@@ -57,7 +57,7 @@ Partial Module attiva_disegno
 
                 If premuto = "p" Then
                     If op = "mousedown" Then
-                        Dim puls = StateArray
+                        Dim puls = New Object(UBound(StateArray)) {}
                         For LoopIndex = 0 To UBound(puls)
                             ' Centre and length are scaled before testing against the mouse point,
                             ' while the draw call below gets the unscaled values.
@@ -127,8 +127,8 @@ Partial Module attiva_disegno
         Static HitCount As Object
         Static NoIndexValue As Object
         Static HitIndexValue As Object
-        ' A Static local is initialised only once, so this array keeps the size taken from the
-        ' first centrox passed.
+        ' A Static local is initialised only once, so stage 1 resizes this array to the centrox
+        ' passed.
         Static StateFlags(UBound(centrox))
 
         Select Case sotto_es
@@ -147,7 +147,7 @@ Partial Module attiva_disegno
                 HitCount = 0
                 NoIndexValue = -1
                 HitIndexValue = NoIndexValue
-
+                ReDim StateFlags(UBound(centrox))
                 For LoopIndex = 0 To UBound(StateFlags)
                     StateFlags(LoopIndex) = -1
                 Next
