@@ -105,7 +105,7 @@ Partial Module attiva_disegno
 
                         Game.esatto()
 
-                        prep_disegno.p_sett_circ2(PointX1(SelectedIndex) * Scale, PointX2(SelectedIndex) * Scale, PointX3(SelectedIndex) * Scale, PointY1(SelectedIndex) * Scale, PointY2(SelectedIndex) * Scale, PointY3(SelectedIndex) * Scale, Radius, Thickness2, ColorA, ColorB)
+                        prep_disegno.p_sett_circ2(PointX1(SelectedIndex) * Scale, PointX2(SelectedIndex) * Scale, PointX3(SelectedIndex) * Scale, PointY1(SelectedIndex) * Scale, PointY2(SelectedIndex) * Scale, PointY3(SelectedIndex) * Scale, Radius * Scale, Thickness2, ColorA, ColorB)
                     End If
 
                     ' A sector is counted only the first time it is found. Clicking it again still
@@ -273,6 +273,8 @@ Partial Module attiva_disegno
                         MainForm.timer.Enabled = True
 
                         sotto_es = 3
+                    Else
+                        CurrentAngle -= StepDirection
                     End If
 
                 End If
