@@ -22,6 +22,8 @@ Partial Module attiva_disegno
                     ' Ends are scaled by FontScale, then CInt rounds half to even: x = 5 with
                     ' FontScale 1.5 gives 7.5, drawn at 8.
                     gr.DrawLine(pen1, CInt(x * FontScale), CInt(y * FontScale), CInt(x1 * FontScale), CInt(y1 * FontScale))
+                    pen1.Dispose()
+                    gr.Dispose()
                     att_linea = "esatto"
                 End If
             End If
