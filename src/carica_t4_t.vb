@@ -264,6 +264,16 @@ Module carica_t4_t
         AddHandler txt_t44c.MouseUp, AddressOf puls28_t4_mouseup
         AddHandler txt_t45c.MouseUp, AddressOf puls29_t4_mouseup
         AddHandler txt_t46c.MouseUp, AddressOf puls30_t4_mouseup
+        AddHandler txt_t47c.MouseUp, AddressOf puls31_t4_mouseup
+        AddHandler txt_t48c.MouseUp, AddressOf puls32_t4_mouseup
+        AddHandler txt_t41d.MouseUp, AddressOf puls33_t4_mouseup
+        AddHandler txt_t42d.MouseUp, AddressOf puls34_t4_mouseup
+        AddHandler txt_t43d.MouseUp, AddressOf puls35_t4_mouseup
+        AddHandler txt_t44d.MouseUp, AddressOf puls36_t4_mouseup
+        AddHandler txt_t45d.MouseUp, AddressOf puls37_t4_mouseup
+        AddHandler txt_t46d.MouseUp, AddressOf puls38_t4_mouseup
+        AddHandler txt_t47d.MouseUp, AddressOf puls39_t4_mouseup
+        AddHandler txt_t48d.MouseUp, AddressOf puls40_t4_mouseup
     End Sub
 
     ''' <summary>
@@ -562,6 +572,96 @@ Module carica_t4_t
         If e.Button = MouseButtons.Right Then bott_int = 2
 
         memorizza(True, bott_int, "t4", 30, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls31_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 31, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls32_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 32, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls33_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 33, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls34_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 34, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls35_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 35, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls36_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 36, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls37_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 37, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls38_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 38, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls39_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 39, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ritorno()
+    End Sub
+
+    Private Sub puls40_t4_mouseup(sender As Object, e As MouseEventArgs)
+        Dim bott_int As Integer
+        If e.Button = MouseButtons.Left Then bott_int = 1
+        If e.Button = MouseButtons.Right Then bott_int = 2
+
+        memorizza(True, bott_int, "t4", 40, sender.left, sender.top, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "mouseup", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ritorno()
     End Sub
 
