@@ -64,7 +64,7 @@ Module entrata
         contenuto(51) = "Frazioni -  Applicare il calcolo frazionario nell'ambito delle misure di lunghezza."
         contenuto(52) = "Multipli -  Saper individuare i divisori di un numero."
         contenuto(53) = "Operazioni -  Saper eseguire divisioni con la virgola nel dividendo."
-        contenuto(54) = "Operazioni -  Eseguire moltiplicazioni con la virgola nel divisore."
+        contenuto(54) = "Operazioni -  Eseguire divisioni con la virgola nel divisore."
         contenuto(55) = "Diagrammi di flusso - Conoscere alcune importanti convenzioni grafiche per tracciare diagrammi di flusso."
         contenuto(56) = "Problemi - Risolvere problemi con due operazioni attinenti all'area del rettangolo."
         contenuto(57) = "Problemi - Risolvere problemi con due operazioni attinenti all'area del rettangolo."
