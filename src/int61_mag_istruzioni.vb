@@ -30,6 +30,8 @@ Module int61_mag_istruzioni
 
         'qui sintassi drawpie (art 4)
         res.DrawPie(pen, p_x, p_y, i_cerchio, l_cerchio, a_init, a_sweep)
+        pen.Dispose()
+        res.Dispose()
 
     End Sub
 
@@ -59,6 +61,8 @@ Module int61_mag_istruzioni
 
         'qui sintassi e nome definitivo
         res.FillPolygon(sb, punti)
+        sb.Dispose()
+        res.Dispose()
 
     End Sub
 
