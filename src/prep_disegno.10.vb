@@ -16,6 +16,7 @@ Partial Module prep_disegno
         RETICOLO_CAR = car   'dimensione caratteri vecchia gestione VB
         RETICOLO_SPESS = spess
 
+        Dim old_bmp As Bitmap = MIA_BITMAP
         MIA_BITMAP = New Bitmap(MainForm.SourceControl.Width, MainForm.SourceControl.Height)
         Dim lund, alta, larg_totale
         Dim x1, y1, x2, y2
@@ -43,8 +44,10 @@ Partial Module prep_disegno
                 y2 = y - alta
                 gr.DrawLine(myPen, CInt(x1 * Scale), CInt(y1 * FontScale), CInt(x2 * Scale), CInt(y2 * FontScale))
             Next
+            myPen.Dispose()
         End Using
         MainForm.SourceControl.Image = MIA_BITMAP
+        If old_bmp IsNot Nothing Then old_bmp.Dispose()
         'dopo che ho disegnato le linee vado a mettere i nomi delle colonne
         Dim mio_font As New Font("Arial", car * FontScale, FontStyle.Bold)
         Dim mia_size(0 To col_ret)
@@ -69,16 +72,18 @@ Partial Module prep_disegno
         Next
         p_testo3_8_bmp(pos_x, pos_y, larg_lettera, {mio_font}, {color_a})
 
-        ' The row labels reuse the column texts and widths, so rig_ret must not exceed col_ret.
-        Dim pos_x2(0 To rig_ret), pos_y2(0 To rig_ret)
+        ' The row labels are the row numbers, each measured on its own.
+        Dim pos_x2(0 To rig_ret), pos_y2(0 To rig_ret), t_r(0 To rig_ret)
         For LoopIndex = 0 To UBound(pos_x2)
             ' Each row number ends at x, to the left of the grid.
-            pos_x2(LoopIndex) = x - (mia_size(LoopIndex) / Scale)
+            t_r(LoopIndex) = CStr(LoopIndex)
+            pos_x2(LoopIndex) = x - (TextRenderer.MeasureText(t_r(LoopIndex), mio_font).Width / Scale)
         Next
         For LoopIndex = 0 To UBound(pos_y2)
             pos_y2(LoopIndex) = (y - alt_c * LoopIndex) - (larg_totale / 2 / FontScale)
         Next
-        p_testo3_8_bmp(pos_x2, pos_y2, larg_lettera, {mio_font}, {color_a})
+        p_testo3_8_bmp(pos_x2, pos_y2, t_r, {mio_font}, {color_a})
+        mio_font.Dispose()
     End Sub
 
     Sub p_reticolo_bmp(x, y, larg_c, alt_c, rig_ret, col_ret, color_ret, spess)
@@ -91,6 +96,7 @@ Partial Module prep_disegno
         RETICOLO_COLOR = color_ret
         RETICOLO_SPESS = spess
 
+        Dim old_bmp As Bitmap = MIA_BITMAP
         MIA_BITMAP = New Bitmap(MainForm.SourceControl.Width, MainForm.SourceControl.Height)
         Dim lund, alta
         Dim x1, y1, x2, y2
@@ -114,8 +120,10 @@ Partial Module prep_disegno
                 y2 = y - alta
                 gr.DrawLine(myPen, CInt(x1 * Scale), CInt(y1 * FontScale), CInt(x2 * Scale), CInt(y2 * FontScale))
             Next
+            myPen.Dispose()
         End Using
         MainForm.SourceControl.Image = MIA_BITMAP
+        If old_bmp IsNot Nothing Then old_bmp.Dispose()
     End Sub
 
     Sub p_linea_spezz_ret(x, y, color_a, spess)
@@ -142,6 +150,8 @@ Partial Module prep_disegno
                 Dim y1_1 = CInt(pos_y(LoopIndex + 1) * FontScale)
                 gr.DrawLine(myPen, x1, y1, x1_1, y1_1)
             Next
+            myPen.Dispose()
+            gr.Dispose()
         End With
     End Sub
 
@@ -163,6 +173,8 @@ Partial Module prep_disegno
             For LoopIndex = 0 To UBound(x)
                 gr.FillEllipse(color_r, CInt((pos_x(LoopIndex)) * Scale), CInt((pos_y(LoopIndex)) * FontScale), spess, spess)
             Next
+            color_r.Dispose()
+            gr.Dispose()
         End With
     End Sub
 End Module
