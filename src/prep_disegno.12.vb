@@ -131,7 +131,9 @@ Partial Module prep_disegno
             Dim pof As New PointF(pf_ccx(LoopIndex) * Scale, pf_ccy(LoopIndex) * FontScale)
 
             p_conta.DrawString(stringaNumero, dx_font, spaz, pof)
+            spaz.Dispose()
         Next
+        p_conta.Dispose()
 
     End Sub
 
@@ -195,6 +197,8 @@ Partial Module prep_disegno
         Dim pf_ptp = contr.CreateGraphics
         Dim spe As New SolidBrush(colore)
         pf_ptp.FillPolygon(spe, punti)
+        spe.Dispose()
+        pf_ptp.Dispose()
     End Sub
 
     Public Sub crea_poligono_pieno_bmp(ByVal cx, ByVal cy, ByVal color_b, ByVal color_a, ByVal spess, ByVal raggio, ByVal n_lati, ByVal orient)
