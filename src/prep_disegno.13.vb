@@ -29,9 +29,9 @@ Partial Module prep_disegno
         ReDim grandezza(n_lati - 1), scrittaz(n_lati - 1)
 
         For LoopIndex = 0 To UBound(scrittaz)
-            ' The step is rounded by CInt. For n_lati = 7, 360/7 = 51.43 gives labels 0, 51, ...,
-            ' 306, so the rounding error builds up around the circle.
-            scrittaz(LoopIndex) = CStr(LoopIndex * CInt(360 / n_lati))
+            ' Each angle is rounded by CInt on its own. For n_lati = 7 this gives labels 0, 51,
+            ' 103, ..., 309, so the rounding error does not build up around the circle.
+            scrittaz(LoopIndex) = CStr(CInt(LoopIndex * 360 / n_lati))
         Next
 
         Dim grafico As Graphics
@@ -44,6 +44,7 @@ Partial Module prep_disegno
         ' One height, measured on "a", is shared by every label so they all line up vertically.
         misura = grafico.MeasureString("a", pannello.Font)
         altezza_caratt = misura.Height
+        grafico.Dispose()
 
         Dim p_x_st, p_y_st
         ReDim p_x_st(n_lati - 1), p_y_st(n_lati - 1)
@@ -82,12 +83,13 @@ Partial Module prep_disegno
         ReDim grandezza(n_lati - 1), scrittaz(n_lati - 1)
 
         For LoopIndex = 0 To UBound(scrittaz)
-            scrittaz(LoopIndex) = CStr(LoopIndex * CInt(360 / n_lati))
+            scrittaz(LoopIndex) = CStr(CInt(LoopIndex * 360 / n_lati))
         Next
 
         Dim grafico As Graphics
         ' A new bitmap replaces MIA_BITMAP on every call, sized to the control's current width and
         ' height.
+        Dim old_bmp As Bitmap = MIA_BITMAP
         MIA_BITMAP = New Bitmap((MainForm.SourceControl.Width), MainForm.SourceControl.Height)
         grafico = Graphics.FromImage(MIA_BITMAP)
 
@@ -97,6 +99,7 @@ Partial Module prep_disegno
         Next
         misura = grafico.MeasureString("a", pannello.Font)
         altezza_caratt = misura.Height
+        grafico.Dispose()
 
         Dim p_x_st, p_y_st
         ReDim p_x_st(n_lati - 1), p_y_st(n_lati - 1)
@@ -111,6 +114,7 @@ Partial Module prep_disegno
         Dim colorr = {color_a}
 
         Call p_testo3_8_bmp(p_x_st, p_y_st, scrittaz, fff, colorr)
+        If old_bmp IsNot Nothing Then old_bmp.Dispose()
 
     End Sub
 #End Region
