@@ -39,6 +39,7 @@ Partial Module prep_disegno
             ' = 40 gives 100.
             g.DrawString(dato, fontt, Brushes_cc, CInt(x(LoopIndex) * Scale), CInt(y(LoopIndex) * Scale))
         Next
+        g.Dispose()
 
     End Sub
     ''' <summary>
@@ -139,6 +140,8 @@ Partial Module prep_disegno
         ' Angles are in degrees, clockwise from the positive x axis; amp is the sweep from
         ' iniz_ang.
         g.FillPie(e, supersx, supersy, infdx, infdy, ia, am)
+        e.Dispose()
+        g.Dispose()
 
     End Sub
     ''' <summary>
@@ -162,6 +165,7 @@ Partial Module prep_disegno
             g.FillPie(e, supersx, supersy, infdx, infdy, ia, am)
 
         End Using
+        e.Dispose()
     End Sub
     ''' <summary>
     ''' The sweep is fin_ang - iniz_ang: 30 to 120 fills 90 degrees, and a negative difference
@@ -181,6 +185,8 @@ Partial Module prep_disegno
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
         g.FillPie(e, x0, y0, x1, y1, ia, fa - ia)
+        e.Dispose()
+        g.Dispose()
     End Sub
     ''' <summary>
     ''' Both axes use only Scale, so the shape stays a circle whatever RPV is.
@@ -197,6 +203,8 @@ Partial Module prep_disegno
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
         g.FillPie(e, x0, y0, x1, y1, ia, fa - ia)
+        e.Dispose()
+        g.Dispose()
     End Sub
     Public Sub p_sett_circ_vuoto(centrox, centroy, raggio, color_a, iniz_ang, fin_ang, spess_linea)
         Dim g As System.Drawing.Graphics = MainForm.SourceControl.CreateGraphics
@@ -213,6 +221,8 @@ Partial Module prep_disegno
         fa = CSng(fin_ang)
 
         g.DrawPie(e, x0, y0, x1, y1, ia, fa - ia)
+        e.Dispose()
+        g.Dispose()
 
     End Sub
     Public Sub p_sett_circ_vuoto_2(centrox, centroy, raggio, color_a, iniz_ang, fin_ang, spess_linea)
@@ -232,6 +242,8 @@ Partial Module prep_disegno
 
 
         g.DrawPie(e, x0, y0, x1, y1, ia, fa - ia)
+        e.Dispose()
+        g.Dispose()
 
     End Sub
     Public Sub p_arco(centrox, centroy, raggio, color_a, iniz_ang, fin_ang, spess_linea)
@@ -249,6 +261,8 @@ Partial Module prep_disegno
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
         g.DrawArc(e, x0, y0, x1, y1, ia, fa - ia)
+        e.Dispose()
+        g.Dispose()
 
     End Sub
     Public Sub p_arco_2(centrox, centroy, raggio, color_a, iniz_ang, fin_ang, spess_linea)
@@ -266,6 +280,8 @@ Partial Module prep_disegno
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
         g.DrawArc(e, x0, y0, x1, y1, ia, fa - ia)
+        e.Dispose()
+        g.Dispose()
 
     End Sub
     ''' <summary>
