@@ -43,6 +43,8 @@ Partial Module prep_disegno
         xb = Math.Ceiling(x(0) * Scale)
         yb = Math.Ceiling(y(0) * Scale)
         e.DrawLine(penna, xa, ya, xb, yb)
+        penna.Dispose()
+        e.Dispose()
     End Sub
     ''' <summary>
     ''' Same as DrawPolyline, but uses the given colour and FontScale instead of Scale.
@@ -65,6 +67,8 @@ Partial Module prep_disegno
         xb = Math.Ceiling(x(0) * FontScale)
         yb = Math.Ceiling(y(0) * FontScale)
         e.DrawLine(penna, xa, ya, xb, yb)
+        penna.Dispose()
+        e.Dispose()
     End Sub
     Public Sub DrawPolylineWithRpv(ByVal x, ByVal y, colore, spess)
         Dim e = MainForm.SourceControl.CreateGraphics
@@ -86,5 +90,7 @@ Partial Module prep_disegno
         xb = Math.Ceiling(x(0) * FontScale)
         yb = Math.Ceiling((y(0) * FontScale) * RPV)
         e.DrawLine(penna, xa, ya, xb, yb)
+        penna.Dispose()
+        e.Dispose()
     End Sub
 End Module
