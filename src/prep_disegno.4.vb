@@ -50,9 +50,12 @@ Partial Module prep_disegno
             xe = Math.Abs(raggio * 0.8 * Scale)
             ye = Math.Abs(raggio * 0.8 * Scale * RPV)
             x0e = cx * Scale - xe / 2
-            y0e = (cy * Scale - ye / 2) * RPV
+            y0e = cy * Scale * RPV - ye / 2
             g.FillEllipse(SolidBrush, x0e, y0e, xe, ye)
+            SolidBrush.Dispose()
         End If
+        pen.Dispose()
+        g.Dispose()
     End Sub
     Public Sub p_pol_reg4_bmp(ByVal cx, ByVal cy, ByVal color_b, ByVal color_a, ByVal spess, ByVal raggio, ByVal n_lati, ByVal orient)
         POL_REG_CX = cx
@@ -103,9 +106,11 @@ Partial Module prep_disegno
                 xe = Math.Abs(raggio * 0.8 * Scale)
                 ye = Math.Abs(raggio * 0.8 * Scale * RPV)
                 x0e = cx * Scale - xe / 2
-                y0e = (cy * Scale - ye / 2) * RPV
+                y0e = cy * Scale * RPV - ye / 2
                 g.FillEllipse(SolidBrush, x0e, y0e, xe, ye)
+                SolidBrush.Dispose()
             End If
+            pen.Dispose()
         End Using
         ' The Using block has already disposed the Graphics, so the bitmap is complete when the
         ' control repaints.
