@@ -88,11 +88,14 @@ Partial Module prep_disegno
             Dim d3 As Integer = Math.Abs(raggio * 0.8 * Scale)
             Dim dd3 As Integer = Math.Abs(raggio * 0.8 * Scale * RPV)
             xtemp = cx * Scale - d3 / 2
-            ytemp = (cy * Scale - dd3 / 2) * RPV
+            ytemp = cy * Scale * RPV - dd3 / 2
             graph.FillEllipse(B3, xtemp, ytemp, d3, dd3)
+            B3.Dispose()
 
         End If
 
+        W.Dispose()
+        graph.Dispose()
     End Sub
     Public Sub p_pol_reg_vuoto(cx, cy, color_b, color_a, spess, raggio, n_lati, orient)
 
@@ -139,7 +142,8 @@ Partial Module prep_disegno
 
         graph.DrawLine(W, xi, yi, xf, yf)
 
-
+        W.Dispose()
+        graph.Dispose()
     End Sub
     Public Sub p_linea_spezz(x, y, colore, spess)
         Dim graph As Graphics
@@ -161,6 +165,8 @@ Partial Module prep_disegno
             graph.DrawLine(W, xi, yi, xf, yf)
         Next LoopIndex
 
+        W.Dispose()
+        graph.Dispose()
     End Sub
     Public Sub p_linea_spezz_2(x, y, colore, spess)
         Dim graph As Graphics
@@ -183,6 +189,8 @@ Partial Module prep_disegno
             graph.DrawLine(W, xi, yi, xf, yf)
         Next LoopIndex
 
+        W.Dispose()
+        graph.Dispose()
     End Sub
 
 End Module
