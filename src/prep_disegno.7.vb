@@ -27,6 +27,7 @@ Partial Module prep_disegno
         ' Must come after DrawPie. It repaints the curved edge in the background colour, leaving
         ' only the two radii visible.
         pe.DrawArc(pann_pen, CSng(cen - raggio_sc), CSng(raggio_fil - raggio_sc), CSng(raggio_sc * 2), CSng(raggio_sc * 2), ini_ang_sng, amp_sng)
+        pann_pen.Dispose() : pe_ar.Dispose() : br.Dispose() : pe.Dispose()
     End Function
 
 
@@ -99,9 +100,9 @@ Partial Module prep_disegno
         Dim puntiXY_egual
         ' With zero points there is no check, which keeps the index N_PUNTI-1 from becoming -1.
         If N_PUNTI <> Nothing Then
-            ' Only the X distance between the last and first click is compared, and it must be
-            ' strictly below dx.
-            If Abs(CLICCX(N_PUNTI - 1) - CLICCX(0)) < dx Then puntiXY_egual = 2
+            ' The X and Y distances between the last and first click are compared, and each must
+            ' be strictly below dx.
+            If Abs(CLICCX(N_PUNTI - 1) - CLICCX(0)) < dx And Abs(CLICCY(N_PUNTI - 1) - CLICCY(0)) < dx Then puntiXY_egual = 2
         End If
         Select Case puntiXY_egual
             Case 2 : val_fig_chiusa = True
