@@ -35,6 +35,8 @@ Partial Module prep_disegno
             py2 = y - dx
             g.DrawLine(x2, CInt(px1 * FontScale), CInt(py1 * FontScale), CInt(px2 * FontScale), CInt(py2 * FontScale))
         Next
+        x2.Dispose()
+        g.Dispose()
     End Sub
 
     Public Sub p_reticolo2(ByVal x, ByVal y, ByVal larg_c, ByVal alt_c, ByVal rig_ret, ByVal col_ret, ByVal color_ret, ByVal spess)
@@ -71,6 +73,8 @@ Partial Module prep_disegno
             py2 = y - dx
             g.DrawLine(x2, CInt(px1 * Scale), CInt(py1 * FontScale), CInt(px2 * Scale), CInt(py2 * FontScale))
         Next
+        x2.Dispose()
+        g.Dispose()
     End Sub
 
 End Module
