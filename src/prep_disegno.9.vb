@@ -90,9 +90,12 @@ Partial Module prep_disegno
         ReDim X_R(rig_ret)
         ReDim Y_R(rig_ret)
         'riveduto 1
+        Dim t_r()
+        ReDim t_r(rig_ret)
         For LoopIndex = 0 To UBound(X_R)
             ' The whole width is taken off so each row number ends at the left edge x.
-            X_R(LoopIndex) = x - xt(LoopIndex) / Scale
+            t_r(LoopIndex) = CStr(LoopIndex)
+            X_R(LoopIndex) = x - TextRenderer.MeasureText(t_r(LoopIndex), font).Width / Scale
         Next
         For LoopIndex = 0 To UBound(Y_R)
             ' Half a text height, turned into grid units through FontScale, lifts each row number
@@ -100,7 +103,11 @@ Partial Module prep_disegno
             Y_R(LoopIndex) = y - alt_c * LoopIndex - alt / 2 / FontScale
         Next
 
-        p_testo2_7(X_R, Y_R, t, FONT_2, col)
+        p_testo2_7(X_R, Y_R, t_r, FONT_2, col)
+
+        font.Dispose()
+        penna.Dispose()
+        gr.Dispose()
     End Sub
     '-----------------------------------------------------------------------------------
 #Region "reticolo4"
@@ -194,14 +201,21 @@ Partial Module prep_disegno
         ReDim X_R(rig_ret)
         ReDim Y_R(rig_ret)
 
+        Dim t_r()
+        ReDim t_r(rig_ret)
         For LoopIndex = 0 To UBound(X_R)
-            X_R(LoopIndex) = x - xt(LoopIndex) / Scale
+            t_r(LoopIndex) = CStr(LoopIndex)
+            X_R(LoopIndex) = x - TextRenderer.MeasureText(t_r(LoopIndex), font).Width / Scale
         Next
         For LoopIndex = 0 To UBound(Y_R)
             Y_R(LoopIndex) = y - alt_c * LoopIndex - alt / 2 / FontScale
         Next
 
-        p_testo3_8(X_R, Y_R, t, FONT_2, col)
+        p_testo3_8(X_R, Y_R, t_r, FONT_2, col)
+
+        font.Dispose()
+        penna.Dispose()
+        gr.Dispose()
     End Sub
 
 #End Region
