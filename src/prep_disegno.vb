@@ -20,6 +20,8 @@ Partial Module prep_disegno
             ' not scaled.
             graph.FillEllipse(g, CInt(x(LoopIndex) * FontScale), CInt(y(LoopIndex) * FontScale), spess, spess)
         Next
+        g.Dispose()
+        graph.Dispose()
     End Sub
     Sub p_sett_circ_pol(ByVal x, ByVal y, ByVal raggio, ByVal spess, ByVal color_a, ByVal color_b)
         ' The first two vertices are appended after the last, so the three-point window below
@@ -154,6 +156,8 @@ Partial Module prep_disegno
         yr = CInt(y * FontScale)
         ' Brushes_c must be a Brush, not a Color.
         graph.DrawString(CStr(testo), fnt, CType(Brushes_c, Brush), xr, yr)
+        fnt.Dispose()
+        graph.Dispose()
 
     End Sub
     Sub p_testo2_7( _
@@ -180,6 +184,7 @@ Partial Module prep_disegno
             graph.DrawString(tes, fo, col, x(LoopIndex) * Scale, y(LoopIndex) * FontScale)
 
         Next
+        graph.Dispose()
     End Sub
     Sub p_testo3_7( _
                  ByVal x, _
@@ -204,6 +209,7 @@ Partial Module prep_disegno
             graph.DrawString(tes, fo, col, x(LoopIndex) * FontScale, y(LoopIndex) * FontScale)
 
         Next
+        graph.Dispose()
     End Sub
 
 End Module
