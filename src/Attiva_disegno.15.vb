@@ -1,7 +1,7 @@
 Partial Module attiva_disegno
     ''' <summary>
     ''' Runs one step of the drill, chosen by sotto_es: 1 sets up the label and shows the starting
-    ''' angles, 2 handles key presses, and 3 calls Finish once x is "inizio".
+    ''' angles, 2 handles key presses, and 3 calls Finish once chi is "inizio".
     ''' </summary>
     Sub att_modifica_triangolo_ok_sca_rett()
         Select Case sotto_es
@@ -20,37 +20,37 @@ Partial Module attiva_disegno
                 My.Forms.MainForm.ResultLabel.Visible = True
                 My.Forms.MainForm.ResultLabel.BringToFront()
 
-                Dim agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_, ang1, ang2, ang3
-                agxp1_ = CLICCX(0) ' nella matrice clicc le x sono in riga
-                agxp2_ = CLICCX(1)
-                agxp3_ = CLICCX(2)
-                agyp1_ = CLICCY(0)
-                agyp2_ = CLICCY(1)
-                agyp3_ = CLICCY(2)
+                Dim p1x, p2x, p3x, p1y, p2y, p3y, ang1, ang2, ang3
+                p1x = CLICCX(0) ' nella matrice clicc le x sono in riga
+                p2x = CLICCX(1)
+                p3x = CLICCX(2)
+                p1y = CLICCY(0)
+                p2y = CLICCY(1)
+                p3y = CLICCY(2)
 
 
                 ' The three calls pass the same corners rotated by one place, so each corner comes
                 ' first exactly once.
-                ang1 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                ang1 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
 
-                agxp1_ = CLICCX(1)
-                agxp2_ = CLICCX(2)
-                agxp3_ = CLICCX(0)
-                agyp1_ = CLICCY(1)
-                agyp2_ = CLICCY(2)
-                agyp3_ = CLICCY(0)
+                p1x = CLICCX(1)
+                p2x = CLICCX(2)
+                p3x = CLICCX(0)
+                p1y = CLICCY(1)
+                p2y = CLICCY(2)
+                p3y = CLICCY(0)
 
-                ang2 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                ang2 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
-                agxp1_ = CLICCX(2)
-                agxp2_ = CLICCX(0)
-                agxp3_ = CLICCX(1)
-                agyp1_ = CLICCY(2)
-                agyp2_ = CLICCY(0)
-                agyp3_ = CLICCY(1)
+                p1x = CLICCX(2)
+                p2x = CLICCX(0)
+                p3x = CLICCX(1)
+                p1y = CLICCY(2)
+                p2y = CLICCY(0)
+                p3y = CLICCY(1)
 
-                ang3 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                ang3 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
 
                 ' CInt rounds each angle for display, so 59.6 shows as 60.
@@ -65,17 +65,17 @@ Partial Module attiva_disegno
                 Dim fine As Boolean = False
                 ' (memo)
                 '***************************************
-                Dim x = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                Dim key = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
-                Dim keycode = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                Dim keyshift = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
+                Dim chi = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                Dim cosa = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
+                Dim quale = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                Dim tasto = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
                 '***************************************
                 ' (fine (memo))
 
-                If x = "p" Then
+                If chi = "p" Then
 
 
-                    If key = "keydown" Then
+                    If cosa = "keydown" Then
 
                         ' canc
 
@@ -91,19 +91,18 @@ Partial Module attiva_disegno
                         DrawPolylineWithRpv(ax, ay, colore_, sp)
 
 
-                        ' Only the third corner (index 2) moves, 2 pixels per press. The key codes
-                        ' are the arrows: 37 left, 38 up, 39 right, 40 down. Up lowers Y because
-                        ' screen Y grows downward.
-                        If keyshift = 38 Then
+                        ' Only the third corner (index 2) moves, 2 pixels per arrow press. Up lowers
+                        ' Y because screen Y grows downward.
+                        If tasto = Keys.Up Then
                             CLICCY(2) = CLICCY(2) - 2
                         End If
-                        If keyshift = 40 Then
+                        If tasto = Keys.Down Then
                             CLICCY(2) = CLICCY(2) + 2
                         End If
-                        If keyshift = 37 Then
+                        If tasto = Keys.Left Then
                             CLICCX(2) = CLICCX(2) - 2
                         End If
-                        If keyshift = 39 Then
+                        If tasto = Keys.Right Then
                             CLICCX(2) = CLICCX(2) + 2
                         End If
 
@@ -117,35 +116,35 @@ Partial Module attiva_disegno
                         DrawPolylineWithRpv(ax, ay, colore_, sp)
 
 
-                        Dim agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_, ang1, ang2, ang3
-                        agxp1_ = CLICCX(0) ' nella matrice clicc le x sono in riga
-                        agxp2_ = CLICCX(1)
-                        agxp3_ = CLICCX(2)
-                        agyp1_ = CLICCY(0)
-                        agyp2_ = CLICCY(1)
-                        agyp3_ = CLICCY(2)
+                        Dim p1x, p2x, p3x, p1y, p2y, p3y, ang1, ang2, ang3
+                        p1x = CLICCX(0) ' nella matrice clicc le x sono in riga
+                        p2x = CLICCX(1)
+                        p3x = CLICCX(2)
+                        p1y = CLICCY(0)
+                        p2y = CLICCY(1)
+                        p3y = CLICCY(2)
 
 
-                        ang1 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                        ang1 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
 
-                        agxp1_ = CLICCX(1)
-                        agxp2_ = CLICCX(2)
-                        agxp3_ = CLICCX(0)
-                        agyp1_ = CLICCY(1)
-                        agyp2_ = CLICCY(2)
-                        agyp3_ = CLICCY(0)
+                        p1x = CLICCX(1)
+                        p2x = CLICCX(2)
+                        p3x = CLICCX(0)
+                        p1y = CLICCY(1)
+                        p2y = CLICCY(2)
+                        p3y = CLICCY(0)
 
-                        ang2 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                        ang2 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
-                        agxp1_ = CLICCX(2)
-                        agxp2_ = CLICCX(0)
-                        agxp3_ = CLICCX(1)
-                        agyp1_ = CLICCY(2)
-                        agyp2_ = CLICCY(0)
-                        agyp3_ = CLICCY(1)
+                        p1x = CLICCX(2)
+                        p2x = CLICCX(0)
+                        p3x = CLICCX(1)
+                        p1y = CLICCY(2)
+                        p2y = CLICCY(0)
+                        p3y = CLICCY(1)
 
-                        ang3 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                        ang3 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
 
                         My.Forms.MainForm.ResultLabel.Text = CInt(ang1) & " -" & CInt(ang2) & " - " & CInt(ang3)
@@ -158,41 +157,41 @@ Partial Module attiva_disegno
 
                     ' Enter is also a keydown, so the block above has already erased and redrawn
                     ' the unmoved triangle before this check runs.
-                    If x = "p" Then
-                        If key = "keydown" Then
-                            If keyshift = 13 Then
+                    If chi = "p" Then
+                        If cosa = "keydown" Then
+                            If tasto = Keys.Enter Then
 
 
                                 Dim ang1, ang2, ang3
-                                Dim agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_
+                                Dim p1x, p2x, p3x, p1y, p2y, p3y
 
-                                agxp1_ = CLICCX(0) ' nella matrice clicc le x sono in riga
-                                agxp2_ = CLICCX(1)
-                                agxp3_ = CLICCX(2)
-                                agyp1_ = CLICCY(0)
-                                agyp2_ = CLICCY(1)
-                                agyp3_ = CLICCY(2)
+                                p1x = CLICCX(0) ' nella matrice clicc le x sono in riga
+                                p2x = CLICCX(1)
+                                p3x = CLICCX(2)
+                                p1y = CLICCY(0)
+                                p2y = CLICCY(1)
+                                p3y = CLICCY(2)
 
 
-                                ang1 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                                ang1 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
-                                agxp1_ = CLICCX(1)
-                                agxp2_ = CLICCX(2)
-                                agxp3_ = CLICCX(0)
-                                agyp1_ = CLICCY(1)
-                                agyp2_ = CLICCY(2)
-                                agyp3_ = CLICCY(0)
+                                p1x = CLICCX(1)
+                                p2x = CLICCX(2)
+                                p3x = CLICCX(0)
+                                p1y = CLICCY(1)
+                                p2y = CLICCY(2)
+                                p3y = CLICCY(0)
 
-                                ang2 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                                ang2 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
-                                agxp1_ = CLICCX(2)
-                                agxp2_ = CLICCX(0)
-                                agxp3_ = CLICCX(1)
-                                agyp1_ = CLICCY(2)
-                                agyp2_ = CLICCY(0)
-                                agyp3_ = CLICCY(1)
+                                p1x = CLICCX(2)
+                                p2x = CLICCX(0)
+                                p3x = CLICCX(1)
+                                p1y = CLICCY(2)
+                                p2y = CLICCY(0)
+                                p3y = CLICCY(1)
 
-                                ang3 = calcola_ang(agxp1_, agxp2_, agxp3_, agyp1_, agyp2_, agyp3_)
+                                ang3 = calcola_ang(p1x, p2x, p3x, p1y, p2y, p3y)
 
 
                                 My.Forms.MainForm.ResultLabel.Text = CInt(ang1) & " - " & CInt(ang2) & " - " & CInt(ang3)
@@ -237,8 +236,8 @@ Partial Module attiva_disegno
 
                 ' (memo)
 
-                Dim x = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                If x = "inizio" Then Finish()
+                Dim chi = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                If chi = "inizio" Then Finish()
 
         End Select
 
