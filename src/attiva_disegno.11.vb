@@ -15,109 +15,109 @@ Partial Module attiva_disegno
                 MainForm.ResultLabel.AutoSize = True
                 MainForm.ResultLabel.Visible = True
                 MainForm.ResultLabel.BringToFront()
-                Dim a, b, c As Object
-                a = CLICCX(0) : b = CLICCX(1) : c = CLICCX(2) : Dim a_, b_, c_ As Object
-                a_ = CLICCY(0) : b_ = CLICCY(1) : c_ = CLICCY(2) : Dim ang1 As Object
-                ang1 = calcola_ang(a, b, c, a_, b_, c_)
-                a = CLICCX(1) : b = CLICCX(2) : c = CLICCX(0)
-                a_ = CLICCY(1) : b_ = CLICCY(2) : c_ = CLICCY(0) : Dim ang2 As Object
-                ang2 = calcola_ang(a, b, c, a_, b_, c_)
-                a = CLICCX(2) : b = CLICCX(0) : c = CLICCX(1) : a_ = CLICCY(2) : b_ = CLICCY(0) : c_ = CLICCY(1) : Dim ang3 As Object
-                ang3 = calcola_ang(a, b, c, a_, b_, c_)
+                Dim x1, x2, x3 As Object
+                x1 = CLICCX(0) : x2 = CLICCX(1) : x3 = CLICCX(2) : Dim y1, y2, y3 As Object
+                y1 = CLICCY(0) : y2 = CLICCY(1) : y3 = CLICCY(2) : Dim ang1 As Object
+                ang1 = calcola_ang(x1, x2, x3, y1, y2, y3)
+                x1 = CLICCX(1) : x2 = CLICCX(2) : x3 = CLICCX(0)
+                y1 = CLICCY(1) : y2 = CLICCY(2) : y3 = CLICCY(0) : Dim ang2 As Object
+                ang2 = calcola_ang(x1, x2, x3, y1, y2, y3)
+                x1 = CLICCX(2) : x2 = CLICCX(0) : x3 = CLICCX(1) : y1 = CLICCY(2) : y2 = CLICCY(0) : y3 = CLICCY(1) : Dim ang3 As Object
+                ang3 = calcola_ang(x1, x2, x3, y1, y2, y3)
                 ' The label shows the three angles rounded to whole degrees.
                 MainForm.ResultLabel.Text = CInt(ang1) & " - " & CInt(ang2) & " - " & CInt(ang3)
                 sotto_es = 2
             Case Is = 2
-                Dim ok As Object
+                Dim controllo As Object
                 Dim cc As Boolean = False
-                ok = memorizza(, , , , , , , , , , , True)
-                Dim cc1 As Object = memorizza(, , , , , , , , , , , , , True)
-                Dim s3 As Object = memorizza(, , , , , , , , True)
-                Dim s4 As Object = memorizza(, , , , , , , , , , , , , , , True)
-                ' Key handling runs only while ok is "p" and the last event was "keydown".
-                If ok = "p" Then
-                    If cc1 = "keydown" Then
-                        Dim aa(2)
-                        Dim bb(2)
-                        aa(0) = CLICCX(0) : aa(1) = CLICCX(1) : aa(2) = CLICCX(2)
-                        bb(0) = CLICCY(0) : bb(1) = CLICCY(1) : bb(2) = CLICCY(2)
+                controllo = memorizza(, , , , , , , , , , , True)
+                Dim evento As Object = memorizza(, , , , , , , , , , , , , True)
+                Dim bottone As Object = memorizza(, , , , , , , , True)
+                Dim tasto As Object = memorizza(, , , , , , , , , , , , , , , True)
+                ' Key handling runs only while controllo is "p" and the last event was "keydown".
+                If controllo = "p" Then
+                    If evento = "keydown" Then
+                        Dim punti_x(2)
+                        Dim punti_y(2)
+                        punti_x(0) = CLICCX(0) : punti_x(1) = CLICCX(1) : punti_x(2) = CLICCX(2)
+                        punti_y(0) = CLICCY(0) : punti_y(1) = CLICCY(1) : punti_y(2) = CLICCY(2)
                         ' Redraws the current outline in the background colour to erase it before
                         ' the corner moves; without this the old triangle stays on screen.
-                        DrawPolylineWithRpv(aa, bb, MainForm.SourceControl.BackColor, 3)
-                        If s4 = Keys.Up Then
+                        DrawPolylineWithRpv(punti_x, punti_y, MainForm.SourceControl.BackColor, 3)
+                        If tasto = Keys.Up Then
                             ' Only the third corner (index 2) moves, 2 pixels per key press; Up
                             ' subtracts because screen Y grows downward.
                             CLICCY(2) = CLICCY(2) - 2
                         End If
-                        If s4 = Keys.Down Then
+                        If tasto = Keys.Down Then
                             CLICCY(2) = CLICCY(2) + 2
                         End If
-                        If s4 = Keys.Left Then
+                        If tasto = Keys.Left Then
                             CLICCX(2) = CLICCX(2) - 2
                         End If
-                        If s4 = Keys.Right Then
+                        If tasto = Keys.Right Then
                             CLICCX(2) = CLICCX(2) + 2
                         End If
-                        aa(0) = CLICCX(0) : aa(1) = CLICCX(1) : aa(2) = CLICCX(2)
-                        bb(0) = CLICCY(0) : bb(1) = CLICCY(1) : bb(2) = CLICCY(2)
-                        DrawPolylineWithRpv(aa, bb, Color.Red, 3)
-                        Dim a, b, c As Object
-                        a = CLICCX(0) : b = CLICCX(1) : c = CLICCX(2) : Dim a_, b_, c_ As Object
-                        a_ = CLICCY(0) : b_ = CLICCY(1) : c_ = CLICCY(2) : Dim ang1 As Object
-                        ang1 = calcola_ang(a, b, c, a_, b_, c_)
+                        punti_x(0) = CLICCX(0) : punti_x(1) = CLICCX(1) : punti_x(2) = CLICCX(2)
+                        punti_y(0) = CLICCY(0) : punti_y(1) = CLICCY(1) : punti_y(2) = CLICCY(2)
+                        DrawPolylineWithRpv(punti_x, punti_y, Color.Red, 3)
+                        Dim x1, x2, x3 As Object
+                        x1 = CLICCX(0) : x2 = CLICCX(1) : x3 = CLICCX(2) : Dim y1, y2, y3 As Object
+                        y1 = CLICCY(0) : y2 = CLICCY(1) : y3 = CLICCY(2) : Dim ang1 As Object
+                        ang1 = calcola_ang(x1, x2, x3, y1, y2, y3)
                         ' The points are rotated so each call starts from a different corner,
                         ' giving the triangle's three angles in turn.
-                        a = CLICCX(1) : b = CLICCX(2) : c = CLICCX(0)
-                        a_ = CLICCY(1) : b_ = CLICCY(2) : c_ = CLICCY(0) : Dim ang2 As Object
-                        ang2 = calcola_ang(a, b, c, a_, b_, c_)
-                        a = CLICCX(2) : b = CLICCX(0) : c = CLICCX(1) : a_ = CLICCY(2) : b_ = CLICCY(0) : c_ = CLICCY(1) : Dim ang3 As Object
-                        ang3 = calcola_ang(a, b, c, a_, b_, c_)
+                        x1 = CLICCX(1) : x2 = CLICCX(2) : x3 = CLICCX(0)
+                        y1 = CLICCY(1) : y2 = CLICCY(2) : y3 = CLICCY(0) : Dim ang2 As Object
+                        ang2 = calcola_ang(x1, x2, x3, y1, y2, y3)
+                        x1 = CLICCX(2) : x2 = CLICCX(0) : x3 = CLICCX(1) : y1 = CLICCY(2) : y2 = CLICCY(0) : y3 = CLICCY(1) : Dim ang3 As Object
+                        ang3 = calcola_ang(x1, x2, x3, y1, y2, y3)
                         MainForm.ResultLabel.Text = CInt(ang1) & " -" & CInt(ang2) & " - " & CInt(ang3)
                     End If
-                    If cc1 = "keydown" Then
-                        If s4 = Keys.Enter Then
+                    If evento = "keydown" Then
+                        If tasto = Keys.Enter Then
                             Dim ang1 As Object
-                            Dim a = CLICCX(0) : Dim b = CLICCX(1) : Dim c = CLICCX(2) : Dim a_ = CLICCY(0) : Dim b_ = CLICCY(1) : Dim c_ = CLICCY(2) : ang1 = calcola_ang(a, b, c, a_, b_, c_)
+                            Dim x1 = CLICCX(0) : Dim x2 = CLICCX(1) : Dim x3 = CLICCX(2) : Dim y1 = CLICCY(0) : Dim y2 = CLICCY(1) : Dim y3 = CLICCY(2) : ang1 = calcola_ang(x1, x2, x3, y1, y2, y3)
                             Dim ang2 As Object
-                            a = CLICCX(1) : b = CLICCX(2) : c = CLICCX(0) : a_ = CLICCY(1) : b_ = CLICCY(2) : c_ = CLICCY(0) : ang2 = calcola_ang(a, b, c, a_, b_, c_)
+                            x1 = CLICCX(1) : x2 = CLICCX(2) : x3 = CLICCX(0) : y1 = CLICCY(1) : y2 = CLICCY(2) : y3 = CLICCY(0) : ang2 = calcola_ang(x1, x2, x3, y1, y2, y3)
                             Dim ang3 As Object
-                            a = CLICCX(2) : b = CLICCX(0) : c = CLICCX(1) : a_ = CLICCY(2) : b_ = CLICCY(0) : c_ = CLICCY(1) : ang3 = calcola_ang(a, b, c, a_, b_, c_)
+                            x1 = CLICCX(2) : x2 = CLICCX(0) : x3 = CLICCX(1) : y1 = CLICCY(2) : y2 = CLICCY(0) : y3 = CLICCY(1) : ang3 = calcola_ang(x1, x2, x3, y1, y2, y3)
                             MainForm.ResultLabel.Text = CInt(ang1) & " - " & CInt(ang2) & " - " & CInt(ang3)
-                            Dim ii1 As Boolean = False
-                            Dim ii2 As Boolean = False
-                            Dim ii4 As Boolean = False
+                            Dim isoscele As Boolean = False
+                            Dim retto As Boolean = False
+                            Dim giusto As Boolean = False
                             cc = False
                             ' Angles are compared after CInt rounding to whole degrees, so 44.6
                             ' and 45.4 both become 45 and count as equal.
-                            If CInt(ang2) - CInt(ang3) = 0 Then ii1 = True
-                            If CInt(ang1) - CInt(ang2) = 0 Then ii1 = True
-                            If CInt(ang1) - CInt(ang3) = 0 Then ii1 = True
+                            If CInt(ang2) - CInt(ang3) = 0 Then isoscele = True
+                            If CInt(ang1) - CInt(ang2) = 0 Then isoscele = True
+                            If CInt(ang1) - CInt(ang3) = 0 Then isoscele = True
                             If CInt(ang1) = 90 Then
-                                ii2 = True
+                                retto = True
                             End If
                             If CInt(ang2) = 90 Then
-                                ii2 = True
+                                retto = True
                             End If
                             If CInt(ang3) = 90 Then
-                                ii2 = True
+                                retto = True
                             End If
                             ' Success needs both an equal pair and a 90-degree angle; any other
                             ' Enter press reports an error and the step stays open.
-                            If ii1 And ii2 Then
-                                ii4 = True
+                            If isoscele And retto Then
+                                giusto = True
                                 esatto()
                                 p_inizio(3, True)
                             End If
-                            If ii4 = False Then
+                            If giusto = False Then
                                 errore()
                             End If
                         End If
                     End If
                 End If
             Case Is = 3
-                Dim ll As Object
-                ll = memorizza(, , , , , , , , , , , True)
-                If ll = "inizio" Then
+                Dim controllo As Object
+                controllo = memorizza(, , , , , , , , , , , True)
+                If controllo = "inizio" Then
                     Finish()
                 End If
         End Select
