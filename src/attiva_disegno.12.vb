@@ -22,25 +22,23 @@ Partial Module attiva_disegno
                 MainForm.ResultLabel.Text = CInt(ang1) & " - " & CInt(ang2) & " - " & CInt(ang3)
                 sotto_es = 2
             Case 2
-                Dim ft, tipo As Object
-                Dim puny, cx As Object
-                Dim selsx As Boolean
-                selsx = False
-                ft = memorizza(, , , , , , , , , , , True)
-                cx = memorizza(, , , , , , , , , , , , , True)
-                tipo = memorizza(, , , , , , , , True)
-                puny = memorizza(, , , , , , , , , , , , , , , True)
-                If ft = "p" Then
-                    If cx = "keydown" Then
+                Dim chi, quale As Object
+                Dim tasto, cosa As Object
+                chi = memorizza(, , , , , , , , , , , True)
+                cosa = memorizza(, , , , , , , , , , , , , True)
+                quale = memorizza(, , , , , , , , True)
+                tasto = memorizza(, , , , , , , , , , , , , , , True)
+                If chi = "p" Then
+                    If cosa = "keydown" Then
                         ' prima vecchia poi dopo che ho fatto i calcoli e tutto il resto dopo che ho scritto il testo con i vecchi dati cancello
                         ' e mi metto un + 2 al punto su cui sono più aggiorno il testo quindi ridisegno il nuovo punto
                         DrawPolylineWithRpv({CLICCX(0), CLICCX(1), CLICCX(2)}, {CLICCY(0), CLICCY(1), CLICCY(2)}, MainForm.SourceControl.BackColor, 3)
-                        ' Keys 37 to 40 are left, up, right and down. Only the third corner moves,
-                        ' 2 pixels per press, and screen Y grows downward, so up subtracts.
-                        If puny = 38 Then CLICCY(2) = CLICCY(2) - 2
-                        If puny = 40 Then CLICCY(2) = CLICCY(2) + 2
-                        If puny = 37 Then CLICCX(2) = CLICCX(2) - 2
-                        If puny = 39 Then CLICCX(2) = CLICCX(2) + 2
+                        ' Only the third corner moves, 2 pixels per arrow press, and screen Y
+                        ' grows downward, so up subtracts.
+                        If tasto = Keys.Up Then CLICCY(2) = CLICCY(2) - 2
+                        If tasto = Keys.Down Then CLICCY(2) = CLICCY(2) + 2
+                        If tasto = Keys.Left Then CLICCX(2) = CLICCX(2) - 2
+                        If tasto = Keys.Right Then CLICCX(2) = CLICCX(2) + 2
                         DrawPolylineWithRpv({CLICCX(0), CLICCX(1), CLICCX(2)}, {CLICCY(0), CLICCY(1), CLICCY(2)}, Color.Red, 3)
                         Dim ang1
                         Dim ang2
@@ -54,9 +52,9 @@ Partial Module attiva_disegno
                     End If
                     ' Enter falls through the block above without moving a corner, so the triangle
                     ' is only redrawn in place before the check.
-                    If ft = "p" Then
-                        If cx = "keydown" Then
-                            If puny = 13 Then
+                    If chi = "p" Then
+                        If cosa = "keydown" Then
+                            If tasto = Keys.Enter Then
                                 'enter conferma
                                 Dim ang1
                                 Dim ang2
@@ -68,12 +66,10 @@ Partial Module attiva_disegno
 
                                 MainForm.ResultLabel.Text = CInt(ang1) & " - " & CInt(ang2) & " - " & CInt(ang3)
                                 Dim ang1p, ang2p As Boolean
-                                Dim vp As Boolean
-                                Dim tipo_trianolo As Boolean
+                                Dim tipo_triangolo As Boolean
                                 ang1p = False
                                 ang2p = False
-                                tipo_trianolo = False
-                                vp = False
+                                tipo_triangolo = False
                                 ' The answer is judged on the rounded values shown in the label,
                                 ' not on the raw angles. CInt rounds halves to even, so 34.5 and
                                 ' 35.4 both give 35 and count as equal.
@@ -85,11 +81,11 @@ Partial Module attiva_disegno
                                 ' and leaves the step at 2, so the pupil can keep moving the
                                 ' corner.
                                 If ang1p And ang2p Then
-                                    tipo_trianolo = True
+                                    tipo_triangolo = True
                                     esatto()
                                     p_inizio(3, True)
                                 End If
-                                If Not tipo_trianolo Then
+                                If Not tipo_triangolo Then
                                     errore()
                                 End If
                             End If
