@@ -48,39 +48,38 @@ Partial Module attiva_disegno
                 sotto_es = 2
 
             Case 2
-                Dim comando As Object
+                Dim chi As Object
+                Dim cosa As Object
+                Dim quale As Object
                 Dim tasto As Object
-                Dim shift As Object
-                Dim valore As Object
-                Dim okpar As Boolean = False
                 ' The four reads differ only in which argument position is True.
-                comando = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                tasto = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
-                shift = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                valore = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
+                chi = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                cosa = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
+                quale = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                tasto = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
 
-                If comando = "p" Then
-                    If tasto = "keydown" Then
-                        Dim xxp() As Object = {CLICCX(0), CLICCX(1), CLICCX(2)}
-                        Dim yyp() As Object = {CLICCY(0), CLICCY(1), CLICCY(2)}
-                        Dim coo As Color = MainForm.SourceControl.BackColor
-                        Dim nz As Integer = 3
+                If chi = "p" Then
+                    If cosa = "keydown" Then
+                        Dim punti_x() As Object = {CLICCX(0), CLICCX(1), CLICCX(2)}
+                        Dim punti_y() As Object = {CLICCY(0), CLICCY(1), CLICCY(2)}
+                        Dim colore As Color = MainForm.SourceControl.BackColor
+                        Dim spess As Integer = 3
                         ' Before the corner moves, the current outline is drawn in SourceControl's
                         ' back colour. It is then drawn in red at the new position. Keys other
                         ' than arrows redraw it unchanged.
-                        prep_disegno.DrawPolylineWithRpv(xxp, yyp, coo, nz)
+                        prep_disegno.DrawPolylineWithRpv(punti_x, punti_y, colore, spess)
                         ' spostamento punto +2 ----
-                        If valore = 38 Then CLICCY(2) = CLICCY(2) - 2
-                        If valore = 40 Then CLICCY(2) = CLICCY(2) + 2
-                        If valore = 37 Then CLICCX(2) = CLICCX(2) - 2
-                        If valore = 39 Then CLICCX(2) = CLICCX(2) + 2
+                        If tasto = Keys.Up Then CLICCY(2) = CLICCY(2) - 2
+                        If tasto = Keys.Down Then CLICCY(2) = CLICCY(2) + 2
+                        If tasto = Keys.Left Then CLICCX(2) = CLICCX(2) - 2
+                        If tasto = Keys.Right Then CLICCX(2) = CLICCX(2) + 2
 
                         ' ridisegna -------------------
-                        xxp = {CLICCX(0), CLICCX(1), CLICCX(2)}
-                        yyp = {CLICCY(0), CLICCY(1), CLICCY(2)}
-                        coo = Color.Red
-                        nz = 3
-                        prep_disegno.DrawPolylineWithRpv(xxp, yyp, coo, nz)
+                        punti_x = {CLICCX(0), CLICCX(1), CLICCX(2)}
+                        punti_y = {CLICCY(0), CLICCY(1), CLICCY(2)}
+                        colore = Color.Red
+                        spess = 3
+                        prep_disegno.DrawPolylineWithRpv(punti_x, punti_y, colore, spess)
 
                         Dim al As Object
                         Dim p1x, p1y, p2x, p2y, p3x, p3y
@@ -112,9 +111,9 @@ Partial Module attiva_disegno
 
                 ' Enter (13) also passes through the keydown block above, so the label is
                 ' refreshed before the answer is checked.
-                If comando = "p" Then
-                    If tasto = "keydown" Then
-                        If valore = 13 Then
+                If chi = "p" Then
+                    If cosa = "keydown" Then
+                        If tasto = Keys.Enter Then
                             Dim al As Object
                             Dim p1x, p1y, p2x, p2y, p3x, p3y
                             p1x = CLICCX(0)
@@ -145,23 +144,22 @@ Partial Module attiva_disegno
                             Dim ang1 As Integer = CInt(al)
                             Dim ang2 As Integer = CInt(al2)
                             Dim ang3 As Integer = CInt(al3)
-                            Dim musjall4 As Boolean = False
-                            Dim musjall_dedizione1 As Boolean = False
-                            Dim musjall_dedizione2 As Boolean = False
-                            okpar = False
+                            Dim scaleno As Boolean = False
+                            Dim ottuso As Boolean = False
+                            Dim giusto As Boolean = False
                             ' In VB, comparison binds tighter than Not, so each Not negates one
                             ' equality test.
-                            If Not ang1 = ang2 And Not ang1 = ang3 And Not ang2 = ang3 Then musjall4 = True
+                            If Not ang1 = ang2 And Not ang1 = ang3 And Not ang2 = ang3 Then scaleno = True
                             ' A triangle can have at most one angle over 90, so Or is enough to
                             ' find it.
-                            If ang1 > 90 Or ang2 > 90 Or ang3 > 90 Then musjall_dedizione1 = True
-                            If musjall4 = True And musjall_dedizione1 = True Then
-                                musjall_dedizione2 = True
+                            If ang1 > 90 Or ang2 > 90 Or ang3 > 90 Then ottuso = True
+                            If scaleno = True And ottuso = True Then
+                                giusto = True
                                 Game.esatto()
                                 Call ScreenPreparer.p_inizio(3, True)
                             End If
                             ' Any Enter press that fails either rule is reported as an error.
-                            If musjall_dedizione2 = False Then
+                            If giusto = False Then
                                 Game.errore()
                             End If
 
@@ -171,9 +169,9 @@ Partial Module attiva_disegno
                 End If
 
             Case 3
-                ' This read puts True in the same position as comando in case 2.
-                Dim tasto As Object = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                If tasto = "inizio" Then
+                ' This read puts True in the same position as chi in case 2.
+                Dim chi As Object = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                If chi = "inizio" Then
                     Game.Finish()
                     Return
                 End If
