@@ -37,60 +37,48 @@ Partial Module attiva_disegno
                 MainForm.inizio.Enabled = False
                 sotto_es = 2
             Case 2
-                Dim mouse = Game.memorizza(, , , , , , , , , , , True)
-                Dim tastiera = Game.memorizza(, , , , , , , , , , , , , True)
-                Dim gioy = Game.memorizza(, , , , , , , , True)
-                Dim giox = Game.memorizza(, , , , , , , True)
-                Dim kt = Game.memorizza(, , , , , , , , , , , , , , , , , True)
+                Dim chi = Game.memorizza(, , , , , , , , , , , True)
+                Dim cosa = Game.memorizza(, , , , , , , , , , , , , True)
+                Dim quale = Game.memorizza(, , , , , , , , True)
+                Dim bottone = Game.memorizza(, , , , , , , True)
+                Dim carattere = Game.memorizza(, , , , , , , , , , , , , , , , , True)
                 Dim key = Game.memorizza(, , , , , , , , , , , , , , , True)
                 Dim memX = Game.memorizza(, , , , , , , , , True)
                 Dim memY = Game.memorizza(, , , , , , , , , , True)
                 _canvas2.focus()
-                If mouse = "p" Then
-                    If tastiera = "mousedown" Then
-                        If giox = 1 And _pointCount2 <= UBound(_pointsX) Then
+                If chi = "p" Then
+                    If cosa = "mousedown" Then
+                        If bottone = 1 And _pointCount2 <= UBound(_pointsX) Then
                             _pointsX(_pointCount2) = memX
                             _pointsY(_pointCount2) = memY
                             Dim gc = _canvas2.CreateGraphics
-                            Dim colo_pen As New SolidBrush(Color.Black)
-                            Dim puntx = memX
-                            Dim punty = memY
+                            Dim pennello As New SolidBrush(Color.Black)
                             ' The dot's diameter is twice the line thickness, and its bounding box
                             ' starts at the click point.
-                            Dim spesx = _lineThickness2 * 2
-                            Dim spesy = _lineThickness2 * 2
-                            gc.FillEllipse(colo_pen, puntx, punty, spesx, spesy)
+                            gc.FillEllipse(pennello, memX, memY, _lineThickness2 * 2, _lineThickness2 * 2)
                             ' A segment is drawn only when a previous point exists.
                             If _pointCount2 > 0 Then
-                                Dim mio_pen As New Color
-                                mio_pen = _lineColor3
-                                Dim penna As New Pen(mio_pen, _lineThickness2)
-                                Dim p1x = _pointsX(_pointCount2 - 1)
-                                Dim p2x = _pointsY(_pointCount2 - 1)
-                                Dim p3x = _pointsX(_pointCount2)
-                                Dim p4x = _pointsY(_pointCount2)
-                                gc.DrawLine(penna, p1x, p2x, p3x, p4x)
+                                Dim colore_penna As New Color
+                                colore_penna = _lineColor3
+                                Dim penna As New Pen(colore_penna, _lineThickness2)
+                                gc.DrawLine(penna, _pointsX(_pointCount2 - 1), _pointsY(_pointCount2 - 1), _pointsX(_pointCount2), _pointsY(_pointCount2))
                                 penna.Dispose()
                             End If
-                            colo_pen.Dispose()
+                            pennello.Dispose()
                             gc.Dispose()
                             _pointCount2 += 1
                         End If
                     End If
-                    If tastiera = "keydown" Then
-                        If key = 32 Then
+                    If cosa = "keydown" Then
+                        If key = Keys.Space Then
                             ' A single point has no segment, so only its dot is erased. This must
                             ' happen before the count drops, because the index uses _pointCount2 -
                             ' 1.
                             If _pointCount2 = 1 Then
                                 Dim gc = _canvas2.CreateGraphics
-                                Dim colo_pen As New SolidBrush(_canvas2.BackColor)
-                                Dim puntx = _pointsX(_pointCount2 - 1)
-                                Dim punty = _pointsY(_pointCount2 - 1)
-                                Dim spesx = _lineThickness2 * 2
-                                Dim spesy = _lineThickness2 * 2
-                                gc.FillEllipse(colo_pen, puntx, punty, spesx, spesy)
-                                colo_pen.Dispose()
+                                Dim pennello As New SolidBrush(_canvas2.BackColor)
+                                gc.FillEllipse(pennello, _pointsX(_pointCount2 - 1), _pointsY(_pointCount2 - 1), _lineThickness2 * 2, _lineThickness2 * 2)
+                                pennello.Dispose()
                                 gc.Dispose()
                             End If
                             If _pointCount2 = 1 Then
@@ -102,17 +90,13 @@ Partial Module attiva_disegno
                             If _pointCount2 > 1 Then
                                 _pointCount2 = _pointCount2 - 1
                                 Dim gc = _canvas2.CreateGraphics
-                                Dim mio_pen As New Color
-                                mio_pen = _canvas2.BackColor
-                                Dim penna As New Pen(mio_pen, _lineThickness2)
+                                Dim colore_penna As New Color
+                                colore_penna = _canvas2.BackColor
+                                Dim penna As New Pen(colore_penna, _lineThickness2)
                                 gc.DrawLine(penna, _pointsX(_pointCount2 - 1), _pointsY(_pointCount2 - 1), _pointsX(_pointCount2), _pointsY(_pointCount2))
-                                Dim colo_pen As New SolidBrush(_canvas2.BackColor)
-                                Dim puntx = _pointsX(_pointCount2)
-                                Dim punty = _pointsY(_pointCount2)
-                                Dim spesx = _lineThickness2 * 2
-                                Dim spesy = _lineThickness2 * 2
-                                gc.FillEllipse(colo_pen, puntx, punty, spesx, spesy)
-                                colo_pen.Dispose()
+                                Dim pennello As New SolidBrush(_canvas2.BackColor)
+                                gc.FillEllipse(pennello, _pointsX(_pointCount2), _pointsY(_pointCount2), _lineThickness2 * 2, _lineThickness2 * 2)
+                                pennello.Dispose()
                                 penna.Dispose()
                                 gc.Dispose()
                                 _pointsX(_pointCount2) = Nothing
@@ -132,9 +116,9 @@ Partial Module attiva_disegno
                     CLICCY(LoopIndex) = _pointsY(LoopIndex)
                 Next
                 N_PUNTI = _pointCount2
-                Dim kliccare = Game.memorizza(, , , , , , , , , , , True)
-                If kliccare = "ok" Then
-                    Dim uscita1, uscita2, uscita3, z, w
+                Dim pulsante = Game.memorizza(, , , , , , , , , , , True)
+                If pulsante = "ok" Then
+                    Dim uscita1, uscita2, uscita3, conta_x, conta_y
                     ' The answer is accepted only when the number of clicks equals the number of
                     ' expected points.
                     If _pointCount2 = UBound(_originX2) + 1 Then
@@ -146,16 +130,16 @@ Partial Module attiva_disegno
                         ' 3, Scale 20 and tolerance 0.5, the target is 60 and the limit is 10, so
                         ' a click at 68 passes and one at 70 fails because the test is strict.
                         If Math.Abs((_originX2(LoopIndex) * Scale) - (_pointsX(LoopIndex))) < (_tolerance * Scale) Then
-                            z += 1
+                            conta_x += 1
                         End If
                         If Math.Abs((_originY2(LoopIndex) * Scale) - (_pointsY(LoopIndex))) < (_tolerance * Scale) Then
-                            w += 1
+                            conta_y += 1
                         End If
                     Next
                     ' X and Y hits are counted separately, and every expected point must match on
                     ' both axes. Clicks are compared index by index, so points must be placed in
                     ' the expected order.
-                    If z = UBound(_originX2) + 1 And w = UBound(_originY2) + 1 Then
+                    If conta_x = UBound(_originX2) + 1 And conta_y = UBound(_originY2) + 1 Then
                         uscita2 = True
                     End If
                     If uscita1 = True And uscita2 = True Then
@@ -174,8 +158,8 @@ Partial Module attiva_disegno
                     End If
                 End If
             Case 4
-                Dim mio_caso = Game.memorizza(, , , , , , , , , , , True)
-                If mio_caso = "inizio" Then
+                Dim pulsante = Game.memorizza(, , , , , , , , , , , True)
+                If pulsante = "inizio" Then
                     Game.fine()
                 End If
         End Select
