@@ -18,7 +18,7 @@ Partial Module attiva_disegno
         ' points fit.
         Static PointXs2(49)
         Static PointYs2(49)
-        Dim e, t, r, a, nome_perc, tipo_n, tasto, cy, i1, d1, o, t1, e1
+        Dim chi, cosa, x_c, quale, bottone, carattere, tasto, grafico, y_c
         Select Case sotto_es
             Case 1
                 SavedX = x ' variabile clonata per non modificare variabili x y del sub
@@ -53,64 +53,59 @@ Partial Module attiva_disegno
                 ' From now on every call runs step 2.
                 sotto_es = 2
             Case 2 ' Stio cliccando nei punti della linea spezzata
-                e = memorizza(, , , , , , , , , , , True)
-                t = memorizza(, , , , , , , , , , , , , True)
-                a = memorizza(, , , , , , , , True)
-                nome_perc = memorizza(, , , , , , , True)
-                tipo_n = memorizza(, , , , , , , , , , , , , , , , , True)
+                chi = memorizza(, , , , , , , , , , , True)
+                cosa = memorizza(, , , , , , , , , , , , , True)
+                quale = memorizza(, , , , , , , , True)
+                bottone = memorizza(, , , , , , , True)
+                carattere = memorizza(, , , , , , , , , , , , , , , , , True)
                 tasto = memorizza(, , , , , , , , , , , , , , , True)
-                r = memorizza(, , , , , , , , , True)
-                o = memorizza(, , , , , , , , , , True)
+                x_c = memorizza(, , , , , , , , , True)
+                y_c = memorizza(, , , , , , , , , , True)
                 Canvas2.focus()
 
-                If e = "p" Then
-                    If t = "mousedown" Then
-                        If nome_perc = 1 AndAlso PointCount4 <= UBound(PointXs2) Then
-                            PointXs2(PointCount4) = r
+                If chi = "p" Then
+                    If cosa = "mousedown" Then
+                        If bottone = 1 AndAlso PointCount4 <= UBound(PointXs2) Then
+                            PointXs2(PointCount4) = x_c
 
-                            PointYs2(PointCount4) = o
-                            cy = Canvas2.CreateGraphics
-                            Dim al As New SolidBrush(Color.Black)
+                            PointYs2(PointCount4) = y_c
+                            grafico = Canvas2.CreateGraphics
+                            Dim pennello As New SolidBrush(Color.Black)
                             ' The dot's top-left corner sits at the click and it is Thickness3 * 2
                             ' wide.
-                            cy.FillEllipse(al, r, o, Thickness3 * 2, Thickness3 * 2)
+                            grafico.FillEllipse(pennello, x_c, y_c, Thickness3 * 2, Thickness3 * 2)
 
 
                             ' The first point gets only a dot; each later point is joined to the
                             ' one before it.
                             If PointCount4 > 0 Then
-                                Dim q As New Color
+                                Dim colore_penna As New Color
 
-                                q = LineColor2
-                                Dim el As New Pen(q, Thickness3)
-                                d1 = PointXs2(PointCount4 - 1)
-                                i1 = PointYs2(PointCount4 - 1)
-
-                                t1 = PointXs2(PointCount4)
-                                e1 = PointYs2(PointCount4)
-                                cy.DrawLine(el, d1, i1, t1, e1)
-                                el.Dispose()
+                                colore_penna = LineColor2
+                                Dim penna As New Pen(colore_penna, Thickness3)
+                                grafico.DrawLine(penna, PointXs2(PointCount4 - 1), PointYs2(PointCount4 - 1), PointXs2(PointCount4), PointYs2(PointCount4))
+                                penna.Dispose()
                             End If
-                            al.Dispose()
-                            cy.Dispose()
+                            pennello.Dispose()
+                            grafico.Dispose()
                             PointCount4 = PointCount4 + 1
 
                         End If
                     End If
                 End If
-                If e = "p" Then
-                    If t = "keydown" Then
+                If chi = "p" Then
+                    If cosa = "keydown" Then
 
 
                         ' Space bar: undo the last point by drawing over it in the background
                         ' colour.
-                        If tasto = 32 Then
+                        If tasto = Keys.Space Then
                             If PointCount4 = 1 Then
                                 Dim gr = Canvas2.CreateGraphics
-                                Dim pe As New SolidBrush(Canvas2.BackColor)
+                                Dim pennello As New SolidBrush(Canvas2.BackColor)
 
-                                gr.FillEllipse(pe, PointXs2(PointCount4 - 1), PointYs2(PointCount4 - 1), Thickness3 * 2, Thickness3 * 2)
-                                pe.Dispose()
+                                gr.FillEllipse(pennello, PointXs2(PointCount4 - 1), PointYs2(PointCount4 - 1), Thickness3 * 2, Thickness3 * 2)
+                                pennello.Dispose()
                                 gr.Dispose()
                             End If
                             ' Runs after the dot is erased and brings the count to 0, so the next
@@ -121,16 +116,16 @@ Partial Module attiva_disegno
                                 ' PointCount4 - 1 the point it was joined to.
                                 PointCount4 = PointCount4 - 1
                                 Dim gr = Canvas2.CreateGraphics
-                                Dim ar As New Color
-                                ar = Canvas2.BackColor
+                                Dim colore_penna As New Color
+                                colore_penna = Canvas2.BackColor
 
-                                Dim el As New Pen(ar, Thickness3)
-                                gr.DrawLine(el, PointXs2(PointCount4 - 1), PointYs2(PointCount4 - 1), PointXs2(PointCount4), PointYs2(PointCount4))
-                                Dim pe As New SolidBrush(Canvas2.BackColor)
+                                Dim penna As New Pen(colore_penna, Thickness3)
+                                gr.DrawLine(penna, PointXs2(PointCount4 - 1), PointYs2(PointCount4 - 1), PointXs2(PointCount4), PointYs2(PointCount4))
+                                Dim pennello As New SolidBrush(Canvas2.BackColor)
 
-                                gr.FillEllipse(pe, PointXs2(PointCount4), PointYs2(PointCount4), Thickness3 * 2, Thickness3 * 2)
-                                pe.Dispose()
-                                el.Dispose()
+                                gr.FillEllipse(pennello, PointXs2(PointCount4), PointYs2(PointCount4), Thickness3 * 2, Thickness3 * 2)
+                                pennello.Dispose()
+                                penna.Dispose()
                                 gr.Dispose()
 
 
@@ -157,8 +152,8 @@ Partial Module attiva_disegno
                     CLICCY(LoopIndex) = PointYs2(LoopIndex)
                 Next
                 N_PUNTI = PointCount4
-                e = memorizza(, , , , , , , , , , , True)
-                If e = "ok" Then
+                chi = memorizza(, , , , , , , , , , , True)
+                If chi = "ok" Then
                     Dim conta_x, conta_y, conta_x2, conta_y2, conta_tot
 
                     ' The number of clicks must equal the number of expected points exactly.
