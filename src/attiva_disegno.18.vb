@@ -43,7 +43,7 @@ Partial Module attiva_disegno
 
         ElseIf sotto_es = 2 Then
 
-            Dim chi, cosa, quale_mem, tasto, ok, fasullo, giusto
+            Dim chi, cosa, quale_mem, tasto, ok, larg_giusta, alt_giusta
             chi = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True)
             cosa = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True)
             quale_mem = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True)
@@ -52,39 +52,39 @@ Partial Module attiva_disegno
             If chi = "t" Then
 
                 If cosa = "keydown" Then
-                    If tasto = 39 Then
+                    If tasto = Keys.Right Then
                         _controlArray(_selectedIndex).Width = _controlArray(_selectedIndex).Width + _scaleStep
                     End If
 
                     ' Left arrow shrinks only while the width is at least one step, so it stops at
                     ' zero and never goes negative.
                     If _controlArray(_selectedIndex).Width >= _scaleStep Then
-                        If tasto = 37 Then _controlArray(_selectedIndex).Width = _controlArray(_selectedIndex).Width - _scaleStep
+                        If tasto = Keys.Left Then _controlArray(_selectedIndex).Width = _controlArray(_selectedIndex).Width - _scaleStep
                     End If
 
                     If _controlArray(_selectedIndex).Height >= _scaleStep Then
-                        If tasto = 40 Then
+                        If tasto = Keys.Down Then
                             ' Down arrow moves the top edge down by one step as the height
                             ' shrinks, so the bottom edge stays put.
                             _controlArray(_selectedIndex).SetBounds(_controlArray(_selectedIndex).Left, _controlArray(_selectedIndex).Top + _scaleStep, _controlArray(_selectedIndex).Width, _controlArray(_selectedIndex).Height - _scaleStep)
                         End If
                     End If
 
-                    If tasto = 38 Then
+                    If tasto = Keys.Up Then
                         ' Up arrow grows the shape upward: Top falls by the same step that Height
                         ' gains, so the bottom edge stays fixed.
                         _controlArray(_selectedIndex).SetBounds(_controlArray(_selectedIndex).Left, _controlArray(_selectedIndex).Top - _scaleStep, _controlArray(_selectedIndex).Width, _controlArray(_selectedIndex).Height + _scaleStep)
                     End If
 
-                    If tasto = 13 Then
+                    If tasto = Keys.Enter Then
 
                         ' Sizes are compared as whole step counts rounded by CInt, so being close
                         ' is accepted. With step 20, a width of 100 gives 5 and a target of 98
                         ' gives 4.9, which also rounds to 5.
-                        If CInt(_controlArray(_selectedIndex).Width / _scaleStep) - CInt(_scaledWidth / _scaleStep) = 0 Then fasullo = True
-                        If CInt(_controlArray(_selectedIndex).Height / (_scaleStep * FontScale / Scale)) - CInt(_scaledHeight / (_scaleStep * FontScale / Scale)) = 0 Then giusto = True
+                        If CInt(_controlArray(_selectedIndex).Width / _scaleStep) - CInt(_scaledWidth / _scaleStep) = 0 Then larg_giusta = True
+                        If CInt(_controlArray(_selectedIndex).Height / (_scaleStep * FontScale / Scale)) - CInt(_scaledHeight / (_scaleStep * FontScale / Scale)) = 0 Then alt_giusta = True
                         ' The answer is right only if both the width and the height counts match.
-                        If fasullo = True And giusto = True Then ok = True
+                        If larg_giusta = True And alt_giusta = True Then ok = True
 
                         If ok <> True Then errore()
                         If ok = True Then p_inizio(3, _scrollValue)
@@ -100,9 +100,9 @@ Partial Module attiva_disegno
             End If
 
         ElseIf sotto_es = 3 Then
-            Dim chee
-            chee = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True)
-            If chee = "inizio" Then Finish()
+            Dim che_inizio
+            che_inizio = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True)
+            If che_inizio = "inizio" Then Finish()
         End If
 
     End Sub
@@ -138,11 +138,11 @@ Partial Module attiva_disegno
 
                 If cosa = "keydown" Then
 
-                    If tasto = 38 Then _cursorRow = _cursorRow - 1
-                    If tasto = 40 Then _cursorRow = _cursorRow + 1
+                    If tasto = Keys.Up Then _cursorRow = _cursorRow - 1
+                    If tasto = Keys.Down Then _cursorRow = _cursorRow + 1
 
-                    If tasto = 37 Then _cursorColumn = _cursorColumn - 1
-                    If tasto = 39 Then _cursorColumn = _cursorColumn + 1
+                    If tasto = Keys.Left Then _cursorColumn = _cursorColumn - 1
+                    If tasto = Keys.Right Then _cursorColumn = _cursorColumn + 1
 
                     ' All 300 cells and the label are hidden before the rectangle is rebuilt at
                     ' its new size.
@@ -167,7 +167,7 @@ Partial Module attiva_disegno
 
                     If cosa = "keydown" Then
 
-                        If tasto = 13 Then
+                        If tasto = Keys.Enter Then
 
 
                             ' Any factor pair of the area is accepted. For an area of 12, both 3×4
