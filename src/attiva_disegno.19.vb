@@ -31,9 +31,9 @@ Partial Module attiva_disegno
 
 
         'ritocchi visivi autom
-        Dim st_x As Object , st_y As Object
-        Dim ril_puntox As Object , ril_puntoy As Object , riga As Object , colonna As Object , ax As Object , ay As Object , st_xold As Object , st_yold As Object
-        Dim w As Graphics
+        Dim colpito As Object , st_y As Object
+        Dim ril_puntox As Object , ril_puntoy As Object , st_xold As Object , st_yold As Object
+        Dim gr As Graphics
 
 
         ' sotto_es is the exercise stage: 1 sets up, 2 takes the pupil's clicks, 3 waits for ok, 4
@@ -49,11 +49,6 @@ Partial Module attiva_disegno
 
             Rem memorizzazione dei punti già disegnati
 
-            riga = RETICOLO_LARG_C
-            colonna = RETICOLO_ALT_C
-            ax = RETICOLO_X
-            ay = RETICOLO_Y
-
             Dim max As Object
             max = UBound(PointXs3)
 
@@ -63,11 +58,12 @@ Partial Module attiva_disegno
             ScreenXs = PointXs3
             ScreenYs = PointYs3
             For LoopIndex = 0 To max
-                ' Example: ax = 100, riga = 20, point 3, Scale = 1, spess = 8 gives (100 + 60) * 1
-                ' - 2 = 158.
-                ScreenXs(LoopIndex) = ((ax + (PointXs3(LoopIndex) * riga)) * Scale) - (spess / 4)
-                ' Grid y grows upward but screen y grows downward, hence the subtraction from ay.
-                ScreenYs(LoopIndex) = ((ay - (PointYs3(LoopIndex) * colonna)) * FontScale) - (spess / 4)
+                ' Example: RETICOLO_X = 100, RETICOLO_LARG_C = 20, point 3, Scale = 1, spess = 8
+                ' gives (100 + 60) * 1 - 2 = 158.
+                ScreenXs(LoopIndex) = ((RETICOLO_X + (PointXs3(LoopIndex) * RETICOLO_LARG_C)) * Scale) - (spess / 4)
+                ' Grid y grows upward but screen y grows downward, hence the subtraction from
+                ' RETICOLO_Y.
+                ScreenYs(LoopIndex) = ((RETICOLO_Y - (PointYs3(LoopIndex) * RETICOLO_ALT_C)) * FontScale) - (spess / 4)
             Next LoopIndex
 
             MainForm.ok.Visible = True
@@ -78,18 +74,18 @@ Partial Module attiva_disegno
 
             sotto_es = 2
         ElseIf sotto_es = 2 Then '---------------------------interventi grafici di modifica 
-            Dim t, c As Object
+            Dim chi, cosa As Object
             Dim comp_p_x As Object, comp_p_y As Object, t_pm As Object
 
             ' These calls differ only in which argument position gets True, so the comma count
             ' decides which value comes back.
-            t = memorizza(,,,,,,,,,,, True)
-            c = memorizza(,,,,,,,,,,,,, True)
+            chi = memorizza(,,,,,,,,,,, True)
+            cosa = memorizza(,,,,,,,,,,,,, True)
             comp_p_x = memorizza(,,,,,,,,, True)
             comp_p_y = memorizza(,,,,,,,,,, True)
 
-            If t = "form" Then
-                If c = "mousedown" Then
+            If chi = "form" Then
+                If cosa = "mousedown" Then
                     Dim max As Object
                     max = UBound(PointXs3)
                     For LoopIndex = 0 To max
@@ -97,7 +93,7 @@ Partial Module attiva_disegno
                         If Math.Abs(comp_p_x - ScreenXs(LoopIndex)) < Tolerance3 Then
                             If Math.Abs(comp_p_y - ScreenYs(LoopIndex)) < Tolerance3 Then
 
-                                st_x = True
+                                colpito = True
                                 st_xold = ScreenXs(LoopIndex) : st_yold = ScreenYs(LoopIndex)
 
 
@@ -108,25 +104,25 @@ Partial Module attiva_disegno
                             End If
                         End If
                     Next LoopIndex
-                    w = MainForm.CreateGraphics
-                    Dim g As New SolidBrush(ColorA2)
+                    gr = MainForm.CreateGraphics
+                    Dim pennello As New SolidBrush(ColorA2)
 
-                    ' st_x stays Nothing when nothing was hit, and that also takes this branch.
-                    If st_x <> True Then
+                    ' colpito stays Nothing when nothing was hit, and that also takes this branch.
+                    If colpito <> True Then
                         errore()
 
                     End If
-                    If st_x = True Then
+                    If colpito = True Then
                         ' The dot is drawn at the last matching point's old screen position, so
                         ' this must come after the loop.
-                        w.FillEllipse(g, CInt(st_xold), CInt(st_yold), Thickness4, Thickness4)
+                        gr.FillEllipse(pennello, CInt(st_xold), CInt(st_yold), Thickness4, Thickness4)
                         esatto()
 
                         HitCount3 += 1
 
                     End If
-                    g.Dispose()
-                    w.Dispose()
+                    pennello.Dispose()
+                    gr.Dispose()
 
                     ' The exercise is complete once the number of hits equals the number of
                     ' plotted points.
@@ -144,20 +140,20 @@ Partial Module attiva_disegno
                 End If
             End If
             ' Pressing ok while points are still being chosen is always marked wrong.
-            If t = "ok" Then
+            If chi = "ok" Then
                 errore()
 
             End If
         ElseIf sotto_es = 3 Then
-            Dim cm As Object
-            cm = memorizza(,,,,,,,,,,, True)
-            If cm = "ok" Then
+            Dim chi As Object
+            chi = memorizza(,,,,,,,,,,, True)
+            If chi = "ok" Then
                 p_inizio(4, True)
             End If
         ElseIf sotto_es = 4 Then
-            Dim n As Object
-            n = memorizza(,,,,,,,,,,, True)
-            If n = "inizio" Then
+            Dim chi As Object
+            chi = memorizza(,,,,,,,,,,, True)
+            If chi = "inizio" Then
                 fine()
             End If
 
@@ -194,13 +190,13 @@ Partial Module attiva_disegno
             sotto_es = 2
         ElseIf sotto_es = 2 Then
 
-            Dim t As Object, c As Object, a As Object
-            Dim comp_p_x As Object, t_ok As Object
+            Dim chi As Object, cosa As Object, quale As Object
+            Dim tasto As Object, t_ok As Object
 
-            t = memorizza(,,,,,,,,,,, True)
-            c = memorizza(,,,,,,,,,,,,, True)
-            a = memorizza(,,,,,,,, True)
-            comp_p_x = memorizza(,,,,,,,,,,,,,,, True)
+            chi = memorizza(,,,,,,,,,,, True)
+            cosa = memorizza(,,,,,,,,,,,,, True)
+            quale = memorizza(,,,,,,,, True)
+            tasto = memorizza(,,,,,,,,,,,,,,, True)
 
             Dim st_cx As Object, st_cy As Object, st_solo_x As Object, st_solo_y As Object
 
@@ -210,28 +206,28 @@ Partial Module attiva_disegno
             ' from the stored polygon state.
             st_cx = POL_REG_CX : st_cy = POL_REG_CY : st_color_a = POL_REG_COLOR_A: st_color_b = POL_REG_COLOR_B: st_spess = POL_REG_SPESS: st_raggio = POL_REG_RAGGIO: st_lati = POL_REG_LATI: st_angolo = POL_REG_ORIENT
 
-            If t = "t" Then
-                If c = "keydown" Then
+            If chi = "t" Then
+                If cosa = "keydown" Then
                     ' The panel is cleared before the polygon is drawn again at its new position.
                     FormPanel.backcolor = Color.Transparent
                     FormPanel.refresh()
 
-                    If comp_p_x = 39 Then '39 CHR(vbKeyRight) DX
+                    If tasto = Keys.Right Then '39 CHR(vbKeyRight) DX
                         st_cx += (StepInput * Scale)
                         ' Cont1 and cont2 count net steps, so only the end position matters, not
                         ' the path taken.
                         Cont1 += 1
                     End If
-                    If comp_p_x = 37 Then '37 CHR(vbKeyLeft) sx
+                    If tasto = Keys.Left Then '37 CHR(vbKeyLeft) sx
                         st_cx -= (StepInput * Scale)
                         Cont1 -= 1
                     End If
-                    If comp_p_x = 40 Then '40 CHR(vbKeyDown) basso
+                    If tasto = Keys.Down Then '40 CHR(vbKeyDown) basso
                         st_cy += (StepInput * FontScale)
                         ' Down lowers cont2 because grid y points up, the opposite of screen y.
                         cont2 -= 1
                     End If
-                    If comp_p_x = 38 Then '38 CHR(vbKeyUp) alto
+                    If tasto = Keys.Up Then '38 CHR(vbKeyUp) alto
                         st_cy -= (StepInput * FontScale)
                         cont2 += 1
                     End If
@@ -239,7 +235,7 @@ Partial Module attiva_disegno
 
                     ' Enter moves nothing, so the polygon drawn just above is the one being
                     ' marked.
-                    If comp_p_x = 13 Then 'invio
+                    If tasto = Keys.Enter Then 'invio
 
                         ' The answer is right only when the net step counts equal the asked
                         ' offsets exactly.
@@ -262,9 +258,9 @@ Partial Module attiva_disegno
                 End If
             End If
         ElseIf sotto_es = 3 Then
-            Dim t As Object
-            t = memorizza(,,,,,,,,,,, True)
-            If t = "inizio" Then
+            Dim chi As Object
+            chi = memorizza(,,,,,,,,,,, True)
+            If chi = "inizio" Then
                 fine()
             End If
         End If
@@ -295,13 +291,13 @@ Partial Module attiva_disegno
             sotto_es = 2
         ElseIf sotto_es = 2 Then
 
-            Dim t As Object, c As Object, a As Object
-            Dim comp_p_x As Object, t_ok As Object
+            Dim chi As Object, cosa As Object, quale As Object
+            Dim tasto As Object, t_ok As Object
 
-            t = memorizza(,,,,,,,,,,, True)
-            c = memorizza(,,,,,,,,,,,,, True)
-            a = memorizza(,,,,,,,, True)
-            comp_p_x = memorizza(,,,,,,,,,,,,,,, True)
+            chi = memorizza(,,,,,,,,,,, True)
+            cosa = memorizza(,,,,,,,,,,,,, True)
+            quale = memorizza(,,,,,,,, True)
+            tasto = memorizza(,,,,,,,,,,,,,,, True)
 
             Dim st_cx As Object, st_cy As Object, st_solo_x As Object, st_solo_y As Object
 
@@ -309,24 +305,24 @@ Partial Module attiva_disegno
 
             st_cx = POL_REG_CX : st_cy = POL_REG_CY : st_color_a = POL_REG_COLOR_A : st_color_b = POL_REG_COLOR_B: st_spess = POL_REG_SPESS: st_raggio = POL_REG_RAGGIO: st_lati = POL_REG_LATI: st_angolo = POL_REG_ORIENT
 
-            If t = "t" Then
-                If c = "keydown" Then
+            If chi = "t" Then
+                If cosa = "keydown" Then
                     PanelRotate.backcolor = Color.Transparent
                     PanelRotate.refresh()
 
-                    If comp_p_x = 39 Then '39 CHR(vbKeyRight) DX
+                    If tasto = Keys.Right Then '39 CHR(vbKeyRight) DX
                         st_angolo += DxInput
                         ' Cont1 is the same counter the translation exercise uses.
                         Cont1 += 1
                     End If
-                    If comp_p_x = 37 Then '37 CHR(vbKeyLeft) sx
+                    If tasto = Keys.Left Then '37 CHR(vbKeyLeft) sx
                         st_angolo -= DxInput
                         Cont1 -= 1
                     End If
 
                     crea_poligono_pieno(st_cx, st_cy, st_color_a, st_color_b, st_spess, st_raggio, st_lati, st_angolo)
 
-                    If comp_p_x = 13 Then 'invio
+                    If tasto = Keys.Enter Then 'invio
 
                         ' The angle is compared exactly, so the target must be reachable in whole
                         ' steps of DxInput.
@@ -346,9 +342,9 @@ Partial Module attiva_disegno
                 End If
             End If
         ElseIf sotto_es = 3 Then
-            Dim t As Object
-            t = memorizza(,,,,,,,,,,, True)
-            If t = "inizio" Then
+            Dim chi As Object
+            chi = memorizza(,,,,,,,,,,, True)
+            If chi = "inizio" Then
                 fine()
             End If
         End If
