@@ -1,6 +1,6 @@
 Partial Module attiva_disegno
 
-    Private _lineSize, _lineColor, _canvas, _lineOffset, _pointIndex As Object
+    Private _lineSize, _lineColor, _canvas, _spessore_c, _pointIndex As Object
 
     Public Sub att_linea_spezz(ByVal spess, ByVal spess_c, ByVal colore)
         ' Static keeps both arrays alive between calls, 100 slots each (0 to 99); only indexes
@@ -11,7 +11,7 @@ Partial Module attiva_disegno
         Select Case sotto_es
             Case 1
                 _lineSize = spess
-                _lineOffset = spess_c
+                _spessore_c = spess_c
                 _lineColor = colore
                 _canvas = MainForm.SourceControl
                 _pointIndex = 0
@@ -27,55 +27,49 @@ Partial Module attiva_disegno
                 MainForm.inizio.Enabled = False
                 sotto_es = 2
             Case 2
-                Dim direzione = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                Dim mossa = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
-                Dim tasto = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                Dim controllo = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                Dim evento = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
+                Dim indice = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Dim btn = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                Dim k = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing)
-                Dim asc = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
+                Dim carattere = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing)
+                Dim tasto = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
                 Dim xm = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Dim ym = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                 _canvas.focus()
-                If direzione = "p" Then
-                    If mossa = "mousedown" Then
+                If controllo = "p" Then
+                    If evento = "mousedown" Then
                         'blocco prima riga
                         If btn = 1 AndAlso _pointIndex <= UBound(_xCoords) Then
                             _xCoords(_pointIndex) = xm
                             _yCoords(_pointIndex) = ym
-                            Dim riga2 = xm
-                            Dim riga3 = ym
-                            Dim LAC = _canvas.CreateGraphics()
+                            Dim grafico = _canvas.CreateGraphics()
                             Dim filler = New SolidBrush(Color.Black)
                             ' The ellipse box starts at the click, so the dot sits below and right
                             ' of it; with _lineSize 3 it fills (x, y) to (x+6, y+6).
-                            LAC.FillEllipse(filler, riga2, riga3, _lineSize * 2, _lineSize * 2)
+                            grafico.FillEllipse(filler, xm, ym, _lineSize * 2, _lineSize * 2)
                             filler.Dispose()
                             ' The first point has nothing to join, so it gets only its dot.
                             If _pointIndex > 0 Then
                                 Dim colore_linea As Color = _lineColor
-                                Dim perncilsp = New Pen(colore_linea, _lineSize)
-                                Dim sottx = _xCoords(_pointIndex - 1)
-                                Dim sotty = _yCoords(_pointIndex - 1)
-                                Dim nuovx = _xCoords(_pointIndex)
-                                Dim nuovy = _yCoords(_pointIndex)
-                                LAC.DrawLine(perncilsp, sottx, sotty, nuovx, nuovy)
-                                perncilsp.Dispose()
+                                Dim penna = New Pen(colore_linea, _lineSize)
+                                grafico.DrawLine(penna, _xCoords(_pointIndex - 1), _yCoords(_pointIndex - 1), _xCoords(_pointIndex), _yCoords(_pointIndex))
+                                penna.Dispose()
                             End If
-                            LAC.Dispose()
+                            grafico.Dispose()
                             ' Incremented after storing, so _pointIndex always equals the number
                             ' of points drawn.
                             _pointIndex = _pointIndex + 1
                         End If
                     End If
-                    If direzione = "p" Then
-                        If mossa = "keydown" Then
-                            If asc = 32 Then
+                    If controllo = "p" Then
+                        If evento = "keydown" Then
+                            If tasto = Keys.Space Then
                                 ' With a single point, only its dot is erased; this must read slot
                                 ' 0 before the decrement below.
                                 If _pointIndex = 1 Then
-                                    Dim LAC = _canvas.CreateGraphics()
+                                    Dim grafico = _canvas.CreateGraphics()
                                     Dim filler = New SolidBrush(_canvas.BackColor)
-                                    LAC.FillEllipse(filler, _xCoords(_pointIndex - 1), _yCoords(_pointIndex - 1), _lineSize * 2, _lineSize * 2)
+                                    grafico.FillEllipse(filler, _xCoords(_pointIndex - 1), _yCoords(_pointIndex - 1), _lineSize * 2, _lineSize * 2)
                                 End If
                                 If _pointIndex = 1 Then
                                     _pointIndex = _pointIndex - 1
@@ -84,20 +78,14 @@ Partial Module attiva_disegno
                                     ' Decrement first so _pointIndex names the removed point and
                                     ' _pointIndex - 1 the new last one.
                                     _pointIndex = _pointIndex - 1
-                                    Dim ultima = _canvas.CreateGraphics()
+                                    Dim grafico = _canvas.CreateGraphics()
                                     Dim sfondo As Color = _canvas.BackColor
                                     Dim cancel = New Pen(sfondo, _lineSize)
                                     ' Redrawing the segment in the background colour erases it.
-                                    ultima.DrawLine(cancel, _xCoords(_pointIndex - 1), _yCoords(_pointIndex - 1), _xCoords(_pointIndex), _yCoords(_pointIndex))
+                                    grafico.DrawLine(cancel, _xCoords(_pointIndex - 1), _yCoords(_pointIndex - 1), _xCoords(_pointIndex), _yCoords(_pointIndex))
                                     ''cancellazione
                                     Dim filler = New SolidBrush(_canvas.BackColor)
-
-                                    Dim PIS_XA = _xCoords(_pointIndex)
-                                    Dim l_ = _yCoords(_pointIndex)
-                                    Dim SPESSOREC_ = _lineSize * 2
-                                    Dim SPESSOREC_S = _lineSize * 2
-
-                                    ultima.FillEllipse(filler, PIS_XA, l_, SPESSOREC_, SPESSOREC_S)
+                                    grafico.FillEllipse(filler, _xCoords(_pointIndex), _yCoords(_pointIndex), _lineSize * 2, _lineSize * 2)
 
                                     _xCoords(_pointIndex) = Nothing
                                     _yCoords(_pointIndex) = Nothing
@@ -117,14 +105,6 @@ Partial Module attiva_disegno
                     CLICCY(LoopIndex) = _yCoords(LoopIndex)
                 Next
                 N_PUNTI = _pointIndex
-                Dim num_pun = _pointIndex
-                Dim p1x = _xCoords(0)
-                Dim p1y = _xCoords(1)
-                Dim p2x = _xCoords(2)
-                Dim p2y = _xCoords(3)
-                Dim p3x = _xCoords(4)
-                Dim p3y = _xCoords(5)
-                Dim p4x = _xCoords(6)
         End Select
     End Sub
 End Module
