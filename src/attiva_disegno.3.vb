@@ -1,5 +1,5 @@
 Partial Module attiva_disegno
-    Private PenWidth, PenColor, SpecialLineStyle As Object
+    Private PenWidth, PenColor, spessore_c As Object
     Private DrawSurface As Object
     Private PointCount As Object
 
@@ -17,7 +17,7 @@ Partial Module attiva_disegno
         Select Case sotto_es
             Case 1
                 PenWidth = spess
-                SpecialLineStyle = spess_c
+                spessore_c = spess_c
                 PenColor = colore
                 DrawSurface = MainForm.SourceControl
                 PointCount = 0
@@ -37,71 +37,71 @@ Partial Module attiva_disegno
                 ' Later calls go straight to event handling until sotto_es is set back to 1.
                 sotto_es = 2
             Case 2
-                Dim x = Game.memorizza(, , , , , , , , , , , True)
-                Dim x1 = Game.memorizza(, , , , , , , , , , , , , True)
-                Dim x2 = Game.memorizza(, , , , , , , , True)
-                Dim x3 = Game.memorizza(, , , , , , , True)
+                Dim controllo = Game.memorizza(, , , , , , , , , , , True)
+                Dim evento = Game.memorizza(, , , , , , , , , , , , , True)
+                Dim indice = Game.memorizza(, , , , , , , , True)
+                Dim bottone = Game.memorizza(, , , , , , , True)
 
-                Dim y, y1
-                Dim y2 = Game.memorizza(, , , , , , , , , , , , , , , , , True)
-                Dim y3 = Game.memorizza(, , , , , , , , , , , , , , , True)
-                y1 = Game.memorizza(, , , , , , , , , True)
-                y = Game.memorizza(, , , , , , , , , , True)
+                Dim mouse_x, mouse_y
+                Dim carattere = Game.memorizza(, , , , , , , , , , , , , , , , , True)
+                Dim tasto = Game.memorizza(, , , , , , , , , , , , , , , True)
+                mouse_x = Game.memorizza(, , , , , , , , , True)
+                mouse_y = Game.memorizza(, , , , , , , , , , True)
 
                 ' The surface takes the focus so that key presses, such as the space bar, reach
                 ' it.
                 DrawSurface.focus()
 
-                If x = "p" Then
-                    If x1 = "mousedown" Then
-                        If x3 = 1 AndAlso PointCount <= UBound(XPoints) Then
+                If controllo = "p" Then
+                    If evento = "mousedown" Then
+                        If bottone = 1 AndAlso PointCount <= UBound(XPoints) Then
 
-                            XPoints(PointCount) = y1
-                            YPoints(PointCount) = y
-                            Dim tipo_l = DrawSurface.CreateGraphics
-                            Dim maschero_tondo As SolidBrush
-                            maschero_tondo = New SolidBrush(Color.Black)
+                            XPoints(PointCount) = mouse_x
+                            YPoints(PointCount) = mouse_y
+                            Dim grafico = DrawSurface.CreateGraphics
+                            Dim pennello As SolidBrush
+                            pennello = New SolidBrush(Color.Black)
                             ' A dot whose diameter is twice the pen width marks the click. For
                             ' example, width 3 gives a 6 by 6 dot.
-                            tipo_l.FillEllipse(maschero_tondo, y1, y, PenWidth * 2, PenWidth * 2)
+                            grafico.FillEllipse(pennello, mouse_x, mouse_y, PenWidth * 2, PenWidth * 2)
 
                             ' A segment needs a previous point, so the first click draws only its
                             ' dot.
                             If PointCount > 0 Then
-                                Dim pen_new As New Pen(CType(PenColor, Color), PenWidth)
-                                Dim x_prec, y_prec, x4, y4
+                                Dim penna As New Pen(CType(PenColor, Color), PenWidth)
+                                Dim x_prec, y_prec, x_nuovo, y_nuovo
                                 x_prec = XPoints(PointCount - 1) : y_prec = YPoints(PointCount - 1)
-                                x4 = XPoints(PointCount) : y4 = YPoints(PointCount)
-                                tipo_l.DrawLine(pen_new, x_prec, y_prec, x4, y4)
-                                pen_new.Dispose()
+                                x_nuovo = XPoints(PointCount) : y_nuovo = YPoints(PointCount)
+                                grafico.DrawLine(penna, x_prec, y_prec, x_nuovo, y_nuovo)
+                                penna.Dispose()
                             End If
-                            maschero_tondo.Dispose()
-                            tipo_l.Dispose()
+                            pennello.Dispose()
+                            grafico.Dispose()
                             PointCount = PointCount + 1
                         End If
                     End If
                 End If
 
-                If x = "p" Then
-                    If x1 = "keydown" Then
-                        If y3 = 32 Then
+                If controllo = "p" Then
+                    If evento = "keydown" Then
+                        If tasto = Keys.Space Then
                             ' With a single point there is no segment, so only its dot is painted
                             ' over in the background colour.
                             If PointCount = 1 Then
-                                Dim tipo_l = DrawSurface.CreateGraphics
-                                Dim maschero_tondo As SolidBrush
-                                maschero_tondo = New SolidBrush(DrawSurface.BackColor)
-                                tipo_l.FillEllipse(maschero_tondo, XPoints(PointCount - 1), YPoints(PointCount - 1), PenWidth * 2, PenWidth * 2)
+                                Dim grafico = DrawSurface.CreateGraphics
+                                Dim pennello As SolidBrush
+                                pennello = New SolidBrush(DrawSurface.BackColor)
+                                grafico.FillEllipse(pennello, XPoints(PointCount - 1), YPoints(PointCount - 1), PenWidth * 2, PenWidth * 2)
                             End If
                             If PointCount = 1 Then PointCount = PointCount - 1
                             ' The removed segment is overdrawn in red rather than erased.
                             If PointCount > 1 Then
                                 PointCount = PointCount - 1
-                                Dim tipo_l = DrawSurface.CreateGraphics
+                                Dim grafico = DrawSurface.CreateGraphics
                                 Dim penna As New Pen(Color.Red, PenWidth)
-                                tipo_l.DrawLine(penna, XPoints(PointCount - 1), YPoints(PointCount - 1), XPoints(PointCount), YPoints(PointCount))
-                                Dim maschero_tondo As New SolidBrush(DrawSurface.BackColor)
-                                tipo_l.FillEllipse(maschero_tondo, XPoints(PointCount), YPoints(PointCount), PenWidth * 2, PenWidth * 2)
+                                grafico.DrawLine(penna, XPoints(PointCount - 1), YPoints(PointCount - 1), XPoints(PointCount), YPoints(PointCount))
+                                Dim pennello As New SolidBrush(DrawSurface.BackColor)
+                                grafico.FillEllipse(pennello, XPoints(PointCount), YPoints(PointCount), PenWidth * 2, PenWidth * 2)
                                 XPoints(PointCount) = Nothing
                                 YPoints(PointCount) = Nothing
                             End If
