@@ -43,9 +43,9 @@ Partial Module attiva_disegno
             ' current event it returns.
             Dim sourceName = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Dim eventName = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Dim buttonData = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim indice = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Dim mouseButton = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Dim keyData = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing)
+            Dim carattere = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing)
             Dim keyCode = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
 
             Dim clickX = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -59,54 +59,34 @@ Partial Module attiva_disegno
                     If mouseButton = 1 AndAlso PointCount2 <= UBound(XPoints2) Then
                         XPoints2(PointCount2) = clickX
                         YPoints2(PointCount2) = clickY
-                        Dim cg = DrawSurface2.CreateGraphics
-                        Dim pn As New SolidBrush(Drawing.Color.Black)
-                        Dim c1 = clickX
-                        Dim d1 = clickY
-                        Dim a2 = LineThickness * 2
-                        Dim b2 = LineThickness * 2
+                        Dim grafico = DrawSurface2.CreateGraphics
+                        Dim pennello As New SolidBrush(Drawing.Color.Black)
                         ' The dot's top-left corner is the click point, and its width and height
                         ' are twice the line thickness.
-                        cg.FillEllipse(pn, c1, d1, a2, b2)
-                        pn.Dispose()
+                        grafico.FillEllipse(pennello, clickX, clickY, LineThickness * 2, LineThickness * 2)
+                        pennello.Dispose()
                         ' A segment joins the previous point only from the second click on.
                         If PointCount2 > 0 Then
-                            Dim cl As New Pen(CType(LineColor, Color), CSng(LineThickness))
-                            Dim c2 As Object
-                            Dim d2 As Object
-                            Dim ac As Object
-                            Dim ad As Object
-                            c2 = XPoints2(PointCount2 - 1)
-                            d2 = YPoints2(PointCount2 - 1)
-                            ac = XPoints2(PointCount2)
-                            ad = YPoints2(PointCount2)
-                            cg.DrawLine(cl, c2, d2, ac, ad)
-                            cl.Dispose()
+                            Dim penna As New Pen(CType(LineColor, Color), CSng(LineThickness))
+                            grafico.DrawLine(penna, XPoints2(PointCount2 - 1), YPoints2(PointCount2 - 1), XPoints2(PointCount2), YPoints2(PointCount2))
+                            penna.Dispose()
                         End If
                         PointCount2 = PointCount2 + 1
-                        cg.Dispose()
+                        grafico.Dispose()
                     End If
                 End If
             End If
 
-            Dim mm As Point = MainForm.SourceControl.PointToClient(Cursor.Position)
+            Dim punto_mouse As Point = MainForm.SourceControl.PointToClient(Cursor.Position)
             If sourceName = "p" Then
                 If eventName = "mousemove" Then
                     ' The angle shows only while exactly two points exist. It uses them and the
                     ' cursor as the third point.
                     If PointCount2 = 2 Then
                         MainForm.ResultLabel.Enabled = False
-                        Dim al = mm.X
-                        Dim ar = mm.Y
-                        ' With two points, ax and bh are 0, and bb and bn are 1.
-                        Dim ax = 0 + PointCount2 - 2
-                        Dim bb = 1 + PointCount2 - 2
-                        Dim bh = 0 + PointCount2 - 2
-                        Dim bn = 1 + PointCount2 - 2
-
                         ' CLICCX and CLICCY were filled at the end of earlier calls, so they hold
                         ' the two placed points.
-                        Dim measured = calcola_ang(CLICCX(ax), CLICCX(bb), al, CLICCY(bh), CLICCY(bn), ar)
+                        Dim measured = calcola_ang(CLICCX(0), CLICCX(1), punto_mouse.X, CLICCY(0), CLICCY(1), punto_mouse.Y)
                         ' For example, a measured 90 shows as 270. CInt rounds halves to even, so
                         ' 90.5 becomes 90.
                         Dim angle = 360 - measured
@@ -116,17 +96,13 @@ Partial Module attiva_disegno
             End If
             If sourceName = "p" Then
                 If eventName = "keydown" Then
-                    ' Key code 32 is the space key, which removes the last point.
-                    If keyCode = 32 Then
+                    ' The space key removes the last point.
+                    If keyCode = Keys.Space Then
                         If PointCount2 = 1 Then
-                            Dim cci = DrawSurface2.CreateGraphics
-                            Dim ccp As New SolidBrush(CType(DrawSurface2.BackColor, Color))
-                            Dim dv = XPoints2(PointCount2 - 1)
-                            Dim ds = YPoints2(PointCount2 - 1)
-                            Dim du = LineThickness * 2
-                            Dim dt = LineThickness * 2
+                            Dim grafico = DrawSurface2.CreateGraphics
+                            Dim pennello As New SolidBrush(CType(DrawSurface2.BackColor, Color))
                             ' Painting in the background colour erases the only dot.
-                            cci.FillEllipse(ccp, dv, ds, du, dt)
+                            grafico.FillEllipse(pennello, XPoints2(PointCount2 - 1), YPoints2(PointCount2 - 1), LineThickness * 2, LineThickness * 2)
                         End If
                         If PointCount2 = 1 Then
                             PointCount2 = PointCount2 - 1
@@ -135,15 +111,11 @@ Partial Module attiva_disegno
                             ' Decrementing first makes PointCount2 index the removed point, and
                             ' PointCount2 - 1 the point that stays.
                             PointCount2 = PointCount2 - 1
-                            Dim qu = DrawSurface2.CreateGraphics
-                            Dim db = New Pen(CType(DrawSurface2.BackColor, Color), CSng(LineThickness))
-                            qu.DrawLine(db, XPoints2(PointCount2 - 1), YPoints2(PointCount2 - 1), XPoints2(PointCount2), YPoints2(PointCount2))
-                            Dim dn As New SolidBrush(CType(DrawSurface2.BackColor, Color))
-                            Dim px = XPoints2(PointCount2)
-                            Dim py = YPoints2(PointCount2)
-                            Dim pw = LineThickness * 2
-                            Dim ph = LineThickness * 2
-                            qu.FillEllipse(dn, px, py, pw, ph)
+                            Dim grafico = DrawSurface2.CreateGraphics
+                            Dim penna = New Pen(CType(DrawSurface2.BackColor, Color), CSng(LineThickness))
+                            grafico.DrawLine(penna, XPoints2(PointCount2 - 1), YPoints2(PointCount2 - 1), XPoints2(PointCount2), YPoints2(PointCount2))
+                            Dim pennello As New SolidBrush(CType(DrawSurface2.BackColor, Color))
+                            grafico.FillEllipse(pennello, XPoints2(PointCount2), YPoints2(PointCount2), LineThickness * 2, LineThickness * 2)
                             XPoints2(PointCount2) = Nothing
                             YPoints2(PointCount2) = Nothing
                         End If
