@@ -9,26 +9,26 @@ Partial Module attiva_disegno
         Static PointsX(99), PointsY(99)
         Static StartX
         Static StartY
-        Static Length
-        Static Height
-        Static ReturnX
-        Static ReturnY
+        Static larg_cella
+        Static alt_cella
+        Static n_righe
+        Static n_colonne
         Static AccentColor
         Static Thickness
-        Static CornerThickness
+        Static spess_reticolo
         Static PenColor2
         Static PointCount3
         Static Canvas
         If sotto_es = 1 Then
             StartX = x
             StartY = y
-            Length = larg_c
-            Height = alt_c
-            ReturnX = rig_ret
-            ReturnY = col_ret
+            larg_cella = larg_c
+            alt_cella = alt_c
+            n_righe = rig_ret
+            n_colonne = col_ret
             AccentColor = color_a
             Thickness = spess
-            CornerThickness = spess_c
+            spess_reticolo = spess_c
             AccentColor = color_a
             PenColor2 = colore
             Canvas = MainForm.SourceControl
@@ -49,43 +49,35 @@ Partial Module attiva_disegno
         ElseIf sotto_es = 2 Then
             ' Each call passes a single True flag at a different position and gets back a
             ' different value.
-            Dim e = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Dim m = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Dim info1 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Dim v = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Dim info2 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing)
-            Dim wvk = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
+            Dim controllo = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim evento = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim indice = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim bottone = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim carattere = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing)
+            Dim tasto = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing)
             Dim x1 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Dim y1 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             ' Gives the canvas focus so a Space key press reaches it.
             MainForm.SourceControl.Focus()
 
-            If e = "p" Then
-                If m = "mousedown" Then
-                    If v = 1 AndAlso PointCount3 <= UBound(PointsX) Then
+            If controllo = "p" Then
+                If evento = "mousedown" Then
+                    If bottone = 1 AndAlso PointCount3 <= UBound(PointsX) Then
                         PointsX(PointCount3) = x1
                         PointsY(PointCount3) = y1
                         ' The dot's bounding box starts at the click point, so with Thickness
                         ' 3 it covers x1..x1+6. Segments run between click points, not dot
                         ' centres.
                         Dim g1 = Canvas.CreateGraphics
-                        Dim pen1 As New SolidBrush(Color.Black)
-                        Dim x2_c = x1
-                        Dim y2_c = y1
-                        Dim w_c = Thickness * 2
-                        Dim h_c = Thickness * 2
-                        g1.FillEllipse(pen1, x2_c, y2_c, w_c, h_c)
-                        pen1.Dispose()
+                        Dim pennello As New SolidBrush(Color.Black)
+                        g1.FillEllipse(pennello, x1, y1, Thickness * 2, Thickness * 2)
+                        pennello.Dispose()
                         ' Only from the second point on is there a previous point to join.
                         If PointCount3 > 0 Then
                             Dim penna As Pen
                             Dim colore_penna As Color = PenColor2
                             penna = New Pen(colore_penna, CSng(Thickness))
-                            Dim ax2 = PointsX(PointCount3 - 1)
-                            Dim ay2 = PointsY(PointCount3 - 1)
-                            Dim ax1 = PointsX(PointCount3)
-                            Dim ay1 = PointsY(PointCount3)
-                            g1.DrawLine(penna, ax2, ay2, ax1, ay1)
+                            g1.DrawLine(penna, PointsX(PointCount3 - 1), PointsY(PointCount3 - 1), PointsX(PointCount3), PointsY(PointCount3))
                             penna.Dispose()
                         End If
                         g1.Dispose()
@@ -94,21 +86,17 @@ Partial Module attiva_disegno
                 End If
             End If
 
-            If e = "p" Then
-                If m = "keydown" Then
-                    If wvk = 32 Then
+            If controllo = "p" Then
+                If evento = "keydown" Then
+                    If tasto = Keys.Space Then
                         ' With one point there is no segment. Only its dot is painted over,
                         ' and this must happen before the count drops because it reads index
                         ' PointCount3 - 1.
                         If PointCount3 = 1 Then
                             Dim g1 = Canvas.CreateGraphics
-                            Dim cb_p_CCC As New SolidBrush(Canvas.BackColor)
-                            Dim x2_c = PointsX(PointCount3 - 1)
-                            Dim y2_c = PointsY(PointCount3 - 1)
-                            Dim w_c = Thickness * 2
-                            Dim h_c = Thickness * 2
-                            g1.FillEllipse(cb_p_CCC, x2_c, y2_c, w_c, h_c)
-                            cb_p_CCC.Dispose()
+                            Dim pennello As New SolidBrush(Canvas.BackColor)
+                            g1.FillEllipse(pennello, PointsX(PointCount3 - 1), PointsY(PointCount3 - 1), Thickness * 2, Thickness * 2)
+                            pennello.Dispose()
                             g1.Dispose()
                         End If
                         If PointCount3 = 1 Then
@@ -122,18 +110,14 @@ Partial Module attiva_disegno
                             PointCount3 = PointCount3 - 1
                             Dim g1 = Canvas.CreateGraphics
                             Dim colore_sfondo As Color = Canvas.BackColor
-                            Dim c_b_p_i As New Pen(colore_sfondo, CSng(Thickness))
-                            g1.DrawLine(c_b_p_i, PointsX(PointCount3 - 1), PointsY(PointCount3 - 1), _
+                            Dim penna As New Pen(colore_sfondo, CSng(Thickness))
+                            g1.DrawLine(penna, PointsX(PointCount3 - 1), PointsY(PointCount3 - 1), _
                                         PointsX(PointCount3), PointsY(PointCount3))
-                            c_b_p_i.Dispose()
-                            p_reticolo(StartX, StartY, Length, Height, ReturnX, ReturnY, 5, 5, AccentColor, CornerThickness)
-                            Dim cb_p_CCC As New SolidBrush(Canvas.BackColor)
-                            Dim x2_c = PointsX(PointCount3)
-                            Dim y2_c = PointsY(PointCount3)
-                            Dim w_c = Thickness * 2
-                            Dim h_c = Thickness * 2
-                            g1.FillEllipse(cb_p_CCC, x2_c, y2_c, w_c, h_c)
-                            cb_p_CCC.Dispose()
+                            penna.Dispose()
+                            p_reticolo(StartX, StartY, larg_cella, alt_cella, n_righe, n_colonne, 5, 5, AccentColor, spess_reticolo)
+                            Dim pennello As New SolidBrush(Canvas.BackColor)
+                            g1.FillEllipse(pennello, PointsX(PointCount3), PointsY(PointCount3), Thickness * 2, Thickness * 2)
+                            pennello.Dispose()
                             g1.Dispose()
                             ' Clears the removed slot so the next click overwrites an empty
                             ' entry.
