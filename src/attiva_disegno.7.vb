@@ -225,7 +225,7 @@ Partial Module attiva_disegno
         Static AmplitudeValues As Object
         Static ColorAValues As Object
         Static ColorBValues As Object
-        Static CachedValue As Object
+        Static spessore As Object
         Static ScrollSteps As Object
 
         Select Case sotto_es
@@ -239,8 +239,7 @@ Partial Module attiva_disegno
                 AmplitudeValues = amp
                 ColorAValues = color_a
                 ColorBValues = color_b
-                ' CachedValue holds the thickness and is passed as the draw call's fifth argument.
-                CachedValue = spess
+                spessore = spess
                 ScrollSteps = scroll
 
                 MainForm.inizio.Text = ""
@@ -265,7 +264,7 @@ Partial Module attiva_disegno
                         End If
                         If trov = True Then
                             esatto()
-                            DrawAngleSector(CenterXValues, CenterYValues, RadiusValues, AngleValues, CachedValue, ColorAValues, ColorBValues, StartValues, AmplitudeValues)
+                            DrawAngleSector(CenterXValues, CenterYValues, RadiusValues, AngleValues, spessore, ColorAValues, ColorBValues, StartValues, AmplitudeValues)
                             p_inizio(3, ScrollSteps)
                         End If
                     End If
