@@ -48,8 +48,7 @@ Partial Module attiva_disegno
 
             SelectedIndex = InitialIndex
 
-            Dim np As Integer = UBound(SlotStates)
-            For LoopIndex = 0 To np
+            For LoopIndex = 0 To UBound(SlotStates)
                 SlotStates(LoopIndex) = -1
             Next
 
@@ -65,12 +64,12 @@ Partial Module attiva_disegno
 
             ' One hit flag per sector. PointX1 and the other five coordinate arguments must be
             ' arrays of the same length.
-            Dim x(UBound(PointX1)) As Object
+            Dim colpiti(UBound(PointX1)) As Object
             Dim tipo_mess As Object
             Dim oper As Object
             Dim xm As Object
             Dim ym As Object
-            Dim res2 As Object
+            Dim trov As Object
 
             ' The position of the True argument selects which field is read. Both routines use the
             ' same positions for the same fields.
@@ -83,25 +82,25 @@ Partial Module attiva_disegno
 
                 If oper = "mousedown" Then
 
-                    For LoopIndex = 0 To UBound(x)
+                    For LoopIndex = 0 To UBound(colpiti)
                         ' The stored coordinates are multiplied by Scale so they match the screen
                         ' position of the click.
-                        x(LoopIndex) = prep_disegno.val_p_int_ang3(PointX1(LoopIndex) * Scale, PointX2(LoopIndex) * Scale, PointX3(LoopIndex) * Scale, PointY1(LoopIndex) * Scale, PointY2(LoopIndex) * Scale, PointY3(LoopIndex) * Scale, xm, ym, Radius * Scale)
+                        colpiti(LoopIndex) = prep_disegno.val_p_int_ang3(PointX1(LoopIndex) * Scale, PointX2(LoopIndex) * Scale, PointX3(LoopIndex) * Scale, PointY1(LoopIndex) * Scale, PointY2(LoopIndex) * Scale, PointY3(LoopIndex) * Scale, xm, ym, Radius * Scale)
                     Next
                     ' If the click falls in more than one sector, the one with the highest index
                     ' is selected.
-                    For LoopIndex = 0 To UBound(x)
-                        If x(LoopIndex) = True Then
-                            res2 = True
+                    For LoopIndex = 0 To UBound(colpiti)
+                        If colpiti(LoopIndex) = True Then
+                            trov = True
                             SelectedIndex = LoopIndex
                         End If
                     Next
 
-                    If res2 <> True Then
+                    If trov <> True Then
                         Game.errore()
                     End If
 
-                    If res2 = True Then
+                    If trov = True Then
 
                         Game.esatto()
 
@@ -110,7 +109,7 @@ Partial Module attiva_disegno
 
                     ' A sector is counted only the first time it is found. Clicking it again still
                     ' plays the correct sound but adds nothing.
-                    If res2 = True Then
+                    If trov = True Then
                         If SlotStates(SelectedIndex) = -1 Then
                             HitCount2 += 1
                             SlotStates(SelectedIndex) = 2
@@ -174,7 +173,7 @@ Partial Module attiva_disegno
         Static CurrentAngle
         Static StepDirection
 
-        Dim funder As Object
+        Dim giusto As Object
 
         If sotto_es = 1 Then
 
@@ -196,21 +195,7 @@ Partial Module attiva_disegno
             Tolerance = dx
             ArcScroll = scroll
 
-            Dim x_app As Object
-            Dim y_app As Object
-            Dim raggio_app As Object
-            Dim lung_ang_app As Object
-            Dim spess_app As Object
-            Dim car_app As Object
-
-            x_app = OriginX
-            y_app = OriginY
-            raggio_app = ArcRadius
-            lung_ang_app = SweepLength
-            spess_app = StrokeWidth
-            car_app = Character
-
-            prep_disegno.DrawAngleArcAndLabel(x_app, y_app, raggio_app, lung_ang_app, spess_app, ArcColorA, ArcColorB, StartAngle, CurrentAngle, etich_gradi, car_app)
+            prep_disegno.DrawAngleArcAndLabel(OriginX, OriginY, ArcRadius, SweepLength, StrokeWidth, ArcColorA, ArcColorB, StartAngle, CurrentAngle, etich_gradi, Character)
 
             MainForm.SourceControl.Enabled = True
 
@@ -231,11 +216,11 @@ Partial Module attiva_disegno
 
             Dim tipo_mess As Object
             Dim oper2 As Object
-            Dim num_mess As Object
+            Dim bottone As Object
 
             tipo_mess = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             oper2 = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
-            num_mess = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            bottone = Game.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
             If tipo_mess = "p" Then
 
@@ -243,8 +228,8 @@ Partial Module attiva_disegno
 
                     ' Button 1 widens and button 2 narrows. Any other button reuses the last
                     ' direction.
-                    If num_mess = 1 Then StepDirection = [Step]
-                    If num_mess = 2 Then StepDirection = -[Step]
+                    If bottone = 1 Then StepDirection = [Step]
+                    If bottone = 2 Then StepDirection = -[Step]
                     CurrentAngle += StepDirection
 
                     ' Redraws and starts repeating only while the angle stays within one full turn
@@ -259,14 +244,7 @@ Partial Module attiva_disegno
 
                         g1.Dispose()
 
-                        Dim x_app = OriginX
-                        Dim y_app = OriginY
-                        Dim raggio_app = ArcRadius
-                        Dim lung_ang_app = SweepLength
-                        Dim spess_app = StrokeWidth
-                        Dim car_app = Character
-
-                        prep_disegno.DrawAngleArcAndLabel(x_app, y_app, raggio_app, lung_ang_app, spess_app, ArcColorA, ArcColorB, StartAngle, CurrentAngle, LabelDegrees, car_app)
+                        prep_disegno.DrawAngleArcAndLabel(OriginX, OriginY, ArcRadius, SweepLength, StrokeWidth, ArcColorA, ArcColorB, StartAngle, CurrentAngle, LabelDegrees, Character)
 
                         ' Every 100 ms tick re-enters phase 3, which keeps stepping until mouseup.
                         MainForm.timer.Interval = 100
@@ -287,13 +265,13 @@ Partial Module attiva_disegno
                 ' 30, RepresentedAngle 90 and Tolerance 2, any CurrentAngle from 118 to 122 is
                 ' accepted.
                 If Math.Abs(CurrentAngle - StartAngle - RepresentedAngle) <= Tolerance Then
-                    funder = True
+                    giusto = True
                 End If
-                If funder <> True Then
+                If giusto <> True Then
                     Game.errore()
                 End If
 
-                If funder = True Then
+                If giusto = True Then
                     ScreenPreparer.p_inizio(4, ArcScroll)
                 End If
 
@@ -325,14 +303,7 @@ Partial Module attiva_disegno
                         g1.Clear(MainForm.SourceControl.BackColor)
 
                         g1.Dispose()
-                        Dim x_app = OriginX
-                        Dim y_app = OriginY
-                        Dim raggio_app = ArcRadius
-                        Dim lung_ang_app = SweepLength
-                        Dim spess_app = StrokeWidth
-                        Dim car_app = Character
-
-                        prep_disegno.DrawAngleArcAndLabel(x_app, y_app, raggio_app, lung_ang_app, spess_app, ArcColorA, ArcColorB, StartAngle, CurrentAngle, LabelDegrees, car_app)
+                        prep_disegno.DrawAngleArcAndLabel(OriginX, OriginY, ArcRadius, SweepLength, StrokeWidth, ArcColorA, ArcColorB, StartAngle, CurrentAngle, LabelDegrees, Character)
 
                     End If
                 End If
