@@ -142,10 +142,10 @@ Partial Module attiva_disegno
                                             Dim prx As Object = Radius2 'raggio x
                                             Dim pry As Object = Radius2 'raggio y
                                             Dim pcr As Object = 1
-                                            Dim pcx_punto_senza_derivata As Object = False
+                                            Dim etich_gradi As Object = False
                                             Dim pt As Object = 14 'spessore del tratto
 
-                                            DrawOffsetAngleArc(pcx1, pcy1, prx, pry, pcr, pc_s, c_inverso_au, pcng1, pcng2, pcx_punto_senza_derivata, pt) 'disegno dello spicchio colorato
+                                            DrawOffsetAngleArc(pcx1, pcy1, prx, pry, pcr, pc_s, c_inverso_au, pcng1, pcng2, etich_gradi, pt) 'disegno dello spicchio colorato
 
                                             ' The counter and the slot change together, so
                                             ' DrawnCount always equals the number of "si" slots;
@@ -181,10 +181,10 @@ Partial Module attiva_disegno
                                             Dim prx As Object = Radius2 'raggio x
                                             Dim pry As Object = Radius2 'raggio y
                                             Dim pcr As Object = 1
-                                            Dim pcx_punto_senza_derivata As Object = False
+                                            Dim etich_gradi As Object = False
                                             Dim pt As Object = 14 'spessore del tratto
 
-                                            DrawOffsetAngleArc(pcx1, pcy1, prx, pry, pcr, pc_s, c_inverso_au, pcng1, pcng2, pcx_punto_senza_derivata, pt) 'disegno dello spicchio in bianco
+                                            DrawOffsetAngleArc(pcx1, pcy1, prx, pry, pcr, pc_s, c_inverso_au, pcng1, pcng2, etich_gradi, pt) 'disegno dello spicchio in bianco
 
                                             ' Decrements only for a sector that was "si", so
                                             ' DrawnCount cannot go below zero.
@@ -311,10 +311,10 @@ Partial Module attiva_disegno
                                             Dim prx As Object = Radius2 'raggio x
                                             Dim pry As Object = Radius2 'raggio y
                                             Dim pcr As Object = 1
-                                            Dim pcx_punto_senza_derivata As Object = False
+                                            Dim etich_gradi As Object = False
                                             Dim pt As Object = 14 'spessore del tratto
 
-                                            DrawOffsetAngleArc(pcx1, pcy1, prx, pry, pcr, pc_s, c_inverso_au, pcng1, pcng2, pcx_punto_senza_derivata, pt) 'disegno dello spicchio colorato
+                                            DrawOffsetAngleArc(pcx1, pcy1, prx, pry, pcr, pc_s, c_inverso_au, pcng1, pcng2, etich_gradi, pt) 'disegno dello spicchio colorato
 
                                             DrawnCount = DrawnCount + 1
                                             SectorStates(psc + SectorCount * pcx) = "si"
@@ -346,10 +346,10 @@ Partial Module attiva_disegno
                                             Dim pcr As Object = 1
                                             Dim pc_s As Object = Color.White 'colore di cancellazione
                                             Dim c_inverso_au As Object = Color.Black 'colore inverso
-                                            Dim pcx_punto_senza_derivata As Object = False
+                                            Dim etich_gradi As Object = False
                                             Dim pt As Object = 14 'spessore del tratto
 
-                                            DrawOffsetAngleArc(pcx1, pcy1, prx, pry, pcr, pc_s, c_inverso_au, pcng1, pcng2, pcx_punto_senza_derivata, pt) 'disegno dello spicchio in bianco
+                                            DrawOffsetAngleArc(pcx1, pcy1, prx, pry, pcr, pc_s, c_inverso_au, pcng1, pcng2, etich_gradi, pt) 'disegno dello spicchio in bianco
 
                                             DrawnCount = DrawnCount - 1
                                             SectorStates(psc + SectorCount * pcx) = "no"
