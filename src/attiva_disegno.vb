@@ -5,14 +5,13 @@ Partial Module attiva_disegno
     ''' </summary>
     Public Function att_linea(x, y, x1, y1, spess, colo) As Object
         att_linea = Nothing
-        Dim n2, e2, d2
-        n2 = Game.memorizza(, , , , , , , , , , , True, , , , , , , )
-        e2 = Game.memorizza(, , , , , , , , , , , , , True, , , , , )
-        d2 = Game.memorizza(, , , , , , , , , , , , , , , True, , , )
-        If n2 = "p" Then
-            If e2 = "keydown" Then
-                ' 32 is the space key code.
-                If d2 = 32 Then
+        Dim controllo, evento, tasto
+        controllo = Game.memorizza(, , , , , , , , , , , True, , , , , , , )
+        evento = Game.memorizza(, , , , , , , , , , , , , True, , , , , )
+        tasto = Game.memorizza(, , , , , , , , , , , , , , , True, , , )
+        If controllo = "p" Then
+            If evento = "keydown" Then
+                If tasto = Keys.Space Then
                     Dim col1 As Color
                     col1 = Nothing
                     col1 = CType(colo, Color)
