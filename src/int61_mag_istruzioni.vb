@@ -17,21 +17,21 @@ Module int61_mag_istruzioni
 
         Dim p_x As Single = x
         Dim p_y As Single = y
-        Dim i_cerchio As Single = larg
-        Dim l_cerchio As Single = alt
+        Dim larg_cerchio As Single = larg
+        Dim alt_cerchio As Single = alt
         ' Both angles are in degrees, measured clockwise from the x axis.
         Dim a_init As Single = iniz_ang
         Dim a_sweep As Single = ampiezza
-        Dim res
+        Dim grafico
 
         '-------------------ART 4---------------------------
-        res = contr.CreateGraphics
-        'devo fare cosi.. se usassi la classe graphics.fromhdc(res) sotto, mi darebbe errore in colore.
+        grafico = contr.CreateGraphics
+        'devo fare cosi.. se usassi la classe graphics.fromhdc(grafico) sotto, mi darebbe errore in colore.
 
         'qui sintassi drawpie (art 4)
-        res.DrawPie(pen, p_x, p_y, i_cerchio, l_cerchio, a_init, a_sweep)
+        grafico.DrawPie(pen, p_x, p_y, larg_cerchio, alt_cerchio, a_init, a_sweep)
         pen.Dispose()
-        res.Dispose()
+        grafico.Dispose()
 
     End Sub
 
@@ -49,8 +49,8 @@ Module int61_mag_istruzioni
 
     Public Sub disegna_poligono_pieno_STAMPO(ByVal punti, ByVal colore, ByVal contr)
 
-        'definiamo res, in cui ci sara la definizione completa del metodo
-        Dim res = contr.CreateGraphics
+        'definiamo grafico, in cui ci sara la definizione completa del metodo
+        Dim grafico = contr.CreateGraphics
 
         'crea color per brush ART 3
         Dim colorpennello As Color
@@ -60,9 +60,9 @@ Module int61_mag_istruzioni
         Dim sb As New SolidBrush(colorpennello)
 
         'qui sintassi e nome definitivo
-        res.FillPolygon(sb, punti)
+        grafico.FillPolygon(sb, punti)
         sb.Dispose()
-        res.Dispose()
+        grafico.Dispose()
 
     End Sub
 
