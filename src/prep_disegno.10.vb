@@ -18,30 +18,30 @@ Partial Module prep_disegno
 
         Dim old_bmp As Bitmap = MIA_BITMAP
         MIA_BITMAP = New Bitmap(MainForm.SourceControl.Width, MainForm.SourceControl.Height)
-        Dim lund, alta, larg_totale
+        Dim larg_t, alt_t, alt_testo
         Dim x1, y1, x2, y2
         Using gr As Graphics = Graphics.FromImage(MIA_BITMAP)
             Dim color_r As New Color, myPen As Pen
             color_r = color_ret
-            lund = larg_c * col_ret
+            larg_t = larg_c * col_ret
             myPen = New Pen(color_r, spess)
             ' Rows stack upward from y. For example, with y=300, alt_c=20 and rig_ret=4,
             ' horizontal lines are drawn at 300, 280, 260, 240 and 220.
             For LoopIndex = 0 To rig_ret
                 x1 = x
                 y1 = y - alt_c * LoopIndex
-                x2 = x + lund
+                x2 = x + larg_t
                 y2 = y - alt_c * LoopIndex
                 ' X is scaled by Scale and y by FontScale, so the grid stretches independently on
                 ' each axis.
                 gr.DrawLine(myPen, CInt(x1 * Scale), CInt(y1 * FontScale), CInt(x2 * Scale), CInt(y2 * FontScale))
             Next
-            alta = alt_c * rig_ret
+            alt_t = alt_c * rig_ret
             For LoopIndex = 0 To col_ret
                 x1 = x + larg_c * LoopIndex
                 y1 = y
                 x2 = x + larg_c * LoopIndex
-                y2 = y - alta
+                y2 = y - alt_t
                 gr.DrawLine(myPen, CInt(x1 * Scale), CInt(y1 * FontScale), CInt(x2 * Scale), CInt(y2 * FontScale))
             Next
             myPen.Dispose()
@@ -50,27 +50,27 @@ Partial Module prep_disegno
         If old_bmp IsNot Nothing Then old_bmp.Dispose()
         'dopo che ho disegnato le linee vado a mettere i nomi delle colonne
         Dim mio_font As New Font("Arial", car * FontScale, FontStyle.Bold)
-        Dim mia_size(0 To col_ret)
-        Dim larg_lettera(0 To col_ret)
-        For LoopIndex = 0 To UBound(larg_lettera)
-            larg_lettera(LoopIndex) = CStr(LoopIndex)
+        Dim larg_etichette(0 To col_ret)
+        Dim etichette(0 To col_ret)
+        For LoopIndex = 0 To UBound(etichette)
+            etichette(LoopIndex) = CStr(LoopIndex)
         Next
-        For LoopIndex = 0 To UBound(mia_size)
-            mia_size(LoopIndex) = TextRenderer.MeasureText(larg_lettera(LoopIndex), mio_font).Width
+        For LoopIndex = 0 To UBound(larg_etichette)
+            larg_etichette(LoopIndex) = TextRenderer.MeasureText(etichette(LoopIndex), mio_font).Width
         Next
         ' The height of a sample text is used only to centre the row numbers vertically on their
         ' lines.
-        larg_totale = TextRenderer.MeasureText("ciao", mio_font).Height
+        alt_testo = TextRenderer.MeasureText("ciao", mio_font).Height
         Dim pos_x(0 To col_ret), pos_y(0 To col_ret)
         For LoopIndex = 0 To UBound(pos_x)
             ' The measured width is in pixels, so it is divided by Scale to get back to grid units
             ' before centring each number on its column line.
-            pos_x(LoopIndex) = (x + larg_c * LoopIndex) - ((mia_size(LoopIndex) / 2) / Scale)
+            pos_x(LoopIndex) = (x + larg_c * LoopIndex) - ((larg_etichette(LoopIndex) / 2) / Scale)
         Next
         For LoopIndex = 0 To UBound(pos_y)
             pos_y(LoopIndex) = y
         Next
-        p_testo3_8_bmp(pos_x, pos_y, larg_lettera, {mio_font}, {color_a})
+        p_testo3_8_bmp(pos_x, pos_y, etichette, {mio_font}, {color_a})
 
         ' The row labels are the row numbers, each measured on its own.
         Dim pos_x2(0 To rig_ret), pos_y2(0 To rig_ret), t_r(0 To rig_ret)
@@ -80,7 +80,7 @@ Partial Module prep_disegno
             pos_x2(LoopIndex) = x - (TextRenderer.MeasureText(t_r(LoopIndex), mio_font).Width / Scale)
         Next
         For LoopIndex = 0 To UBound(pos_y2)
-            pos_y2(LoopIndex) = (y - alt_c * LoopIndex) - (larg_totale / 2 / FontScale)
+            pos_y2(LoopIndex) = (y - alt_c * LoopIndex) - (alt_testo / 2 / FontScale)
         Next
         p_testo3_8_bmp(pos_x2, pos_y2, t_r, {mio_font}, {color_a})
         mio_font.Dispose()
@@ -98,26 +98,26 @@ Partial Module prep_disegno
 
         Dim old_bmp As Bitmap = MIA_BITMAP
         MIA_BITMAP = New Bitmap(MainForm.SourceControl.Width, MainForm.SourceControl.Height)
-        Dim lund, alta
+        Dim larg_t, alt_t
         Dim x1, y1, x2, y2
         Using gr As Graphics = Graphics.FromImage(MIA_BITMAP)
             Dim color_r As New Color, myPen As Pen
             color_r = color_ret
-            lund = larg_c * col_ret
+            larg_t = larg_c * col_ret
             myPen = New Pen(color_r, spess)
             For LoopIndex = 0 To rig_ret
                 x1 = x
                 y1 = y - alt_c * LoopIndex
-                x2 = x + lund
+                x2 = x + larg_t
                 y2 = y - alt_c * LoopIndex
                 gr.DrawLine(myPen, CInt(x1 * Scale), CInt(y1 * FontScale), CInt(x2 * Scale), CInt(y2 * FontScale))
             Next
-            alta = alt_c * rig_ret
+            alt_t = alt_c * rig_ret
             For LoopIndex = 0 To col_ret
                 x1 = x + larg_c * LoopIndex
                 y1 = y
                 x2 = x + larg_c * LoopIndex
-                y2 = y - alta
+                y2 = y - alt_t
                 gr.DrawLine(myPen, CInt(x1 * Scale), CInt(y1 * FontScale), CInt(x2 * Scale), CInt(y2 * FontScale))
             Next
             myPen.Dispose()
@@ -146,9 +146,9 @@ Partial Module prep_disegno
             For LoopIndex = 0 To UBound(x) - 1
                 Dim x1 = CInt(pos_x(LoopIndex) * Scale)
                 Dim y1 = CInt(pos_y(LoopIndex) * FontScale)
-                Dim x1_1 = CInt(pos_x(LoopIndex + 1) * Scale)
-                Dim y1_1 = CInt(pos_y(LoopIndex + 1) * FontScale)
-                gr.DrawLine(myPen, x1, y1, x1_1, y1_1)
+                Dim x2 = CInt(pos_x(LoopIndex + 1) * Scale)
+                Dim y2 = CInt(pos_y(LoopIndex + 1) * FontScale)
+                gr.DrawLine(myPen, x1, y1, x2, y2)
             Next
             myPen.Dispose()
             gr.Dispose()
@@ -169,11 +169,11 @@ Partial Module prep_disegno
                 pos_x(LoopIndex) = x0 + x(LoopIndex) * larg - spess / 4
                 pos_y(LoopIndex) = y0 - y(LoopIndex) * alt - spess / 4
             Next
-            Dim color_r As New SolidBrush(color_a)
+            Dim pennello As New SolidBrush(color_a)
             For LoopIndex = 0 To UBound(x)
-                gr.FillEllipse(color_r, CInt((pos_x(LoopIndex)) * Scale), CInt((pos_y(LoopIndex)) * FontScale), spess, spess)
+                gr.FillEllipse(pennello, CInt((pos_x(LoopIndex)) * Scale), CInt((pos_y(LoopIndex)) * FontScale), spess, spess)
             Next
-            color_r.Dispose()
+            pennello.Dispose()
             gr.Dispose()
         End With
     End Sub
