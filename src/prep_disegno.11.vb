@@ -12,14 +12,14 @@ Partial Module prep_disegno
 
         ' Side 0-1 is compared with opposite side 2-3, and side 1-2 with side 3-4; points 0 to 4
         ' are read, so four sides need five stored points.
-        Dim l1l2 = val_lati_paralleli(clX(0), clY(0), clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), dx_gr)
-        Dim l2l3 = val_lati_paralleli(clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), clX(4), clY(4), dx_gr)
+        Dim l1l3 = val_lati_paralleli(clX(0), clY(0), clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), dx_gr)
+        Dim l2l4 = val_lati_paralleli(clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), clX(4), clY(4), dx_gr)
 
         If quad = True Then
             If numlati = 4 Then
                 ' Neither pair of opposite sides may be parallel.
-                If l1l2 = False Then
-                    If l2l3 = False Then
+                If l1l3 = False Then
+                    If l2l4 = False Then
                         r_val = True
                     End If
                 End If
@@ -55,14 +55,14 @@ Partial Module prep_disegno
         Dim clX = CLICCX
         Dim clY = CLICCY
 
-        Dim l1l2 = val_lati_paralleli(clX(0), clY(0), clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), dx_gr)
-        Dim l2l3 = val_lati_paralleli(clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), clX(4), clY(4), dx_gr)
+        Dim l1l3 = val_lati_paralleli(clX(0), clY(0), clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), dx_gr)
+        Dim l2l4 = val_lati_paralleli(clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), clX(4), clY(4), dx_gr)
 
 
         ' A trapezoid needs exactly one parallel pair; two pairs make a parallelogram.
-        If l1l2 = True Or l2l3 = True Then r_val = True
-        If l1l2 = True And l2l3 = True Then r_val = False
-        If l1l2 = False And l2l3 = False Then r_val = False
+        If l1l3 = True Or l2l4 = True Then r_val = True
+        If l1l3 = True And l2l4 = True Then r_val = False
+        If l1l3 = False And l2l4 = False Then r_val = False
 
         Dim esito
         If quad = True Then
@@ -86,8 +86,8 @@ Partial Module prep_disegno
         Dim clX = CLICCX
         Dim clY = CLICCY
 
-        Dim l1l2 = val_lati_paralleli(clX(0), clY(0), clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), dx_gr)
-        Dim l2l3 = val_lati_paralleli(clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), clX(4), clY(4), dx_gr)
+        Dim l1l3 = val_lati_paralleli(clX(0), clY(0), clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), dx_gr)
+        Dim l2l4 = val_lati_paralleli(clX(1), clY(1), clX(2), clY(2), clX(3), clY(3), clX(4), clY(4), dx_gr)
 
 
         ' Only the first angle is tested: near 90, or near 270 when measured the other way round,
@@ -100,8 +100,8 @@ Partial Module prep_disegno
         Dim esito
         If quad = True Then
             If numlati = 4 Then
-                If l1l2 = True Then
-                    If l2l3 = True Then
+                If l1l3 = True Then
+                    If l2l4 = True Then
                         If r_val = True Then
                             esito = True
                         End If
