@@ -11,7 +11,7 @@ Partial Module prep_disegno
         Dim qua_lati
         Dim qua_ang_int = calc_fig_ang()
         qua_lati = N_PUNTI - 1
-        Dim uaa, uab, ck_ang
+        Dim ck_ang
         If Math.Abs(qua_ang_int(0) - 90) < dx_gr Then
             If Math.Abs(qua_ang_int(1) - 90) < dx_gr Then
                 If Math.Abs(qua_ang_int(2) - 90) < dx_gr Then
@@ -68,30 +68,24 @@ Partial Module prep_disegno
         Dim di_sett = 360 / n_sett
         For LoopIndex = 1 To n_sett
             ' Only ten colours are listed. Sectors past n_sett_color are drawn white.
-            Dim dx_color = Choose(LoopIndex, Color.Yellow, Color.Magenta, Color.Red, Color.Cyan, Color.GreenYellow, Color.Blue, Color.Red, Color.Gray, Color.Green, Color.Orange)
-            If LoopIndex > n_sett_color Then dx_color = Color.White
-            Dim pf_ccx = cx
-            Dim pf_ccy = cy
-            Dim pf_ccrag = ragg
-            Dim pf_ccrag_1 = pf_ccrag + 1
-            Dim dx_ka = di_sett * (LoopIndex - 1)
-            Dim dx_kb = di_sett * (LoopIndex)
-            DrawAngleArcAndLabelAlt(pf_ccx, pf_ccy, pf_ccrag, pf_ccrag_1, 1, dx_color, Color.Black, dx_ka, dx_kb, False, 14)
+            Dim colore_sett = Choose(LoopIndex, Color.Yellow, Color.Magenta, Color.Red, Color.Cyan, Color.GreenYellow, Color.Blue, Color.Red, Color.Gray, Color.Green, Color.Orange)
+            If LoopIndex > n_sett_color Then colore_sett = Color.White
+            Dim lung_ang = ragg + 1
+            Dim iniz_ang = di_sett * (LoopIndex - 1)
+            Dim fin_ang = di_sett * (LoopIndex)
+            DrawAngleArcAndLabelAlt(cx, cy, ragg, lung_ang, 1, colore_sett, Color.Black, iniz_ang, fin_ang, False, 14)
         Next
     End Function
 
     Public Function p_cerchio_sett_2(ByVal cx, ByVal cy, ByVal ragg, ByVal n_sett, ByVal n_sett_color)
         Dim di_sett = 360 / n_sett
         For LoopIndex = 1 To n_sett
-            Dim dx_color = Choose(LoopIndex, Color.Yellow, Color.Magenta, Color.Red, Color.Cyan, Color.GreenYellow, Color.Blue, Color.Red, Color.Gray, Color.Green, Color.Orange)
-            If LoopIndex > n_sett_color Then dx_color = Color.White
-            Dim pf_ccx = cx
-            Dim pf_ccy = cy
-            Dim pf_ccrag = ragg
-            Dim pf_ccrag_1 = pf_ccrag + 1
-            Dim dx_ka = di_sett * (LoopIndex - 1)
-            Dim dx_kb = di_sett * (LoopIndex)
-            DrawOffsetAngleArc(pf_ccx, pf_ccy, pf_ccrag, pf_ccrag_1, 1, dx_color, Color.Black, dx_ka, dx_kb, False, 14)
+            Dim colore_sett = Choose(LoopIndex, Color.Yellow, Color.Magenta, Color.Red, Color.Cyan, Color.GreenYellow, Color.Blue, Color.Red, Color.Gray, Color.Green, Color.Orange)
+            If LoopIndex > n_sett_color Then colore_sett = Color.White
+            Dim lung_ang = ragg + 1
+            Dim iniz_ang = di_sett * (LoopIndex - 1)
+            Dim fin_ang = di_sett * (LoopIndex)
+            DrawOffsetAngleArc(cx, cy, ragg, lung_ang, 1, colore_sett, Color.Black, iniz_ang, fin_ang, False, 14)
         Next
     End Function
 
@@ -100,40 +94,40 @@ Partial Module prep_disegno
     End Sub
 
     Public Sub p_testo_ret(ByVal x, ByVal y, ByVal dati, ByVal font, ByVal colore)
-        Dim p_conta As Graphics
+        Dim grafico As Graphics
         Dim pf = MainForm
-        Dim pf_rel = RETICOLO_LARG_C
-        Dim pf_rea = RETICOLO_ALT_C
-        Dim pf_rex = RETICOLO_X
-        Dim pf_rey = RETICOLO_Y
-        Dim pf_ccx = x
-        Dim pf_ccy = y
+        Dim larg = RETICOLO_LARG_C
+        Dim alt = RETICOLO_ALT_C
+        Dim x0 = RETICOLO_X
+        Dim y0 = RETICOLO_Y
+        Dim pos_x = x
+        Dim pos_y = y
 
 
-        ' pf_ccx and pf_ccy are the same arrays as x and y, so the caller's grid values are
+        ' pos_x and pos_y are the same arrays as x and y, so the caller's grid values are
         ' overwritten with screen positions. Y is subtracted because screen y grows downward. With
         ' RETICOLO_Y 300 and a cell height of 30, grid y 2 gives 240.
         For LoopIndex = 0 To UBound(x)
-            pf_ccx(LoopIndex) = pf_rex + x(LoopIndex) * pf_rel
-            pf_ccy(LoopIndex) = pf_rey - y(LoopIndex) * pf_rea
+            pos_x(LoopIndex) = x0 + x(LoopIndex) * larg
+            pos_y(LoopIndex) = y0 - y(LoopIndex) * alt
         Next
 
 
         ' Text drawn through CreateGraphics is not kept once the form repaints.
-        p_conta = MainForm.CreateGraphics
+        grafico = MainForm.CreateGraphics
         ' dati, font and colore need at least UBound(x) + 1 entries.
         For LoopIndex = 0 To UBound(x)
-            Dim dx_font = font(LoopIndex)
-            Dim dx_color = colore(LoopIndex)
-            Dim spaz As New SolidBrush(dx_color)
+            Dim font_testo = font(LoopIndex)
+            Dim colore_testo = colore(LoopIndex)
+            Dim pennello As New SolidBrush(colore_testo)
             Dim stringaNumero As String
             stringaNumero = dati(LoopIndex)
-            Dim pof As New PointF(pf_ccx(LoopIndex) * Scale, pf_ccy(LoopIndex) * FontScale)
+            Dim punto As New PointF(pos_x(LoopIndex) * Scale, pos_y(LoopIndex) * FontScale)
 
-            p_conta.DrawString(stringaNumero, dx_font, spaz, pof)
-            spaz.Dispose()
+            grafico.DrawString(stringaNumero, font_testo, pennello, punto)
+            pennello.Dispose()
         Next
-        p_conta.Dispose()
+        grafico.Dispose()
 
     End Sub
 
@@ -151,36 +145,31 @@ Partial Module prep_disegno
 
 
     Public Sub p_sett_ellittico_vuoto_2(ByVal x1, ByVal x2, ByVal x3, ByVal y1, ByVal y2, ByVal y3, ByVal raggio, ByVal spess, ByVal colore, ByVal contr)
-        Dim uaa
-        Dim ka = calc_ang_ass(x1, x2, y1, y2)
-        Dim ka_1 = calc_ang_ass(x3, x2, y3, y2)
+        Dim ang1 = calc_ang_ass(x1, x2, y1, y2)
+        Dim ang2 = calc_ang_ass(x3, x2, y3, y2)
         ' The bounding box is the centre minus the radius, with the diameter as its size. Centre
         ' (100, 80) with radius 30 gives a box at (70, 50) of size 60.
-        Dim pf_ccx = x2 - raggio
-        Dim pf_ccy = y2 - raggio
-        Dim pf_ccrx = raggio * 2
-        Dim pf_ccry = raggio * 2
-        Dim pf_kaa = ka
-        Dim pf_kab = ka_1 - ka
+        Dim x_rett = x2 - raggio
+        Dim y_rett = y2 - raggio
+        Dim larg = raggio * 2
+        Dim alt = raggio * 2
+        Dim ampiezza = ang1
+        Dim iniz_ang = ang2 - ang1
 
 
 
 
 
-        ' These replace the values set above. pf_kaa now holds the span ka_1 - ka, and pf_kab
-        ' holds the start angle ka.
-        pf_kaa = ka_1 - ka
-        pf_kab = ka
+        ' These replace the values set above. ampiezza now holds the span ang2 - ang1, and
+        ' iniz_ang holds the start angle ang1.
+        ampiezza = ang2 - ang1
+        iniz_ang = ang1
 
-        MessageBox.Show(pf_kaa)
-        MessageBox.Show(pf_kab)
+        MessageBox.Show(ampiezza)
+        MessageBox.Show(iniz_ang)
 
 
-        Dim pf_scol = colore
-        Dim pf_spess = spess
-        Dim pf_contr = contr
-
-        prep_sett_ellittico_vuoto(pf_ccx, pf_ccy, pf_ccrx, pf_ccry, pf_kaa, pf_kab, pf_scol, pf_spess, pf_contr)
+        prep_sett_ellittico_vuoto(x_rett, y_rett, larg, alt, ampiezza, iniz_ang, colore, spess, contr)
 
     End Sub
 
@@ -194,11 +183,11 @@ Partial Module prep_disegno
     End Sub
 
     Public Sub disegna_poligono_pieno(ByVal punti, ByVal colore, ByVal contr)
-        Dim pf_ptp = contr.CreateGraphics
-        Dim spe As New SolidBrush(colore)
-        pf_ptp.FillPolygon(spe, punti)
-        spe.Dispose()
-        pf_ptp.Dispose()
+        Dim grafico = contr.CreateGraphics
+        Dim pennello As New SolidBrush(colore)
+        grafico.FillPolygon(pennello, punti)
+        pennello.Dispose()
+        grafico.Dispose()
     End Sub
 
     Public Sub crea_poligono_pieno_bmp(ByVal cx, ByVal cy, ByVal color_b, ByVal color_a, ByVal spess, ByVal raggio, ByVal n_lati, ByVal orient)
@@ -211,47 +200,47 @@ Partial Module prep_disegno
         POL_REG_LATI = n_lati
         POL_REG_ORIENT = orient
 
-        Dim pg_poli As Graphics
-        pg_poli = Graphics.FromImage(MIA_BITMAP)
-        pg_poli.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        Dim grafico As Graphics
+        grafico = Graphics.FromImage(MIA_BITMAP)
+        grafico.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
 
         Dim center As New PointF(cx, cy)
 
-        Dim pf_lati As Integer = n_lati
-        Dim roundedPolygonPoints(pf_lati - 1) As PointF
+        Dim num_lati As Integer = n_lati
+        Dim vertici(num_lati - 1) As PointF
 
-        Dim r As Color
+        Dim col_b As Color
 
-        For k As Integer = 0 To pf_lati - 1
+        For k As Integer = 0 To num_lati - 1
 
-            Dim ka As Double = orient * Math.PI / 180
+            Dim orient_rad As Double = orient * Math.PI / 180
             ' Subtracting pi/2 puts vertex 0 straight above the centre. Orient then turns the
             ' shape clockwise on screen, in degrees. Four sides with radius 10 at (50, 50) give
             ' (50, 40), (60, 50), (50, 60), (40, 50), a diamond. An orient of 45 gives an upright
             ' square.
-            Dim angle As Double = 2 * Math.PI * k / pf_lati - Math.PI / 2 + ka
+            Dim angle As Double = 2 * Math.PI * k / num_lati - Math.PI / 2 + orient_rad
 
             Dim x As Single = center.X + (raggio * Math.Cos(angle))
             Dim y As Single = center.Y + (raggio * Math.Sin(angle))
 
-            roundedPolygonPoints(k) = New PointF(x, y)
+            vertici(k) = New PointF(x, y)
 
         Next
 
         ' The fill comes before the outline so the border stays visible on top.
-        Using sb As New SolidBrush(color_a)
-            pg_poli.FillPolygon(sb, roundedPolygonPoints)
+        Using pennello As New SolidBrush(color_a)
+            grafico.FillPolygon(pennello, vertici)
         End Using
 
 
-        r = color_b
+        col_b = color_b
 
-        Using p As New Pen(r, spess)
-            pg_poli.DrawPolygon(p, roundedPolygonPoints)
+        Using penna As New Pen(col_b, spess)
+            grafico.DrawPolygon(penna, vertici)
         End Using
 
-        [pg_poli].Dispose()
+        grafico.Dispose()
         ' Drawing into MIA_BITMAP does not repaint anything by itself, so SourceControl is
         ' refreshed here.
         MainForm.SourceControl.Refresh()
@@ -267,43 +256,43 @@ Partial Module prep_disegno
         POL_REG_LATI = n_lati
         POL_REG_ORIENT = orient
 
-        Dim pg_poli As Graphics
+        Dim grafico As Graphics
         ' Unlike the bitmap version, this drawing is lost on the next repaint of SourceControl.
-        pg_poli = MainForm.SourceControl.CreateGraphics
-        pg_poli.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        grafico = MainForm.SourceControl.CreateGraphics
+        grafico.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
 
         Dim center As New PointF(cx, cy)
 
-        Dim pf_lati As Integer = n_lati
-        Dim roundedPolygonPoints(pf_lati - 1) As PointF
+        Dim num_lati As Integer = n_lati
+        Dim vertici(num_lati - 1) As PointF
 
-        Dim r As Color
+        Dim col_b As Color
 
-        For k As Integer = 0 To pf_lati - 1
+        For k As Integer = 0 To num_lati - 1
 
-            Dim ka As Double = orient * Math.PI / 180
-            Dim angle As Double = 2 * Math.PI * k / pf_lati - Math.PI / 2 + ka
+            Dim orient_rad As Double = orient * Math.PI / 180
+            Dim angle As Double = 2 * Math.PI * k / num_lati - Math.PI / 2 + orient_rad
 
             Dim x As Single = center.X + (raggio * Math.Cos(angle))
             Dim y As Single = center.Y + (raggio * Math.Sin(angle))
 
-            roundedPolygonPoints(k) = New PointF(x, y)
+            vertici(k) = New PointF(x, y)
 
         Next
 
-        Using sb As New SolidBrush(color_a)
-            pg_poli.FillPolygon(sb, roundedPolygonPoints)
+        Using pennello As New SolidBrush(color_a)
+            grafico.FillPolygon(pennello, vertici)
         End Using
 
 
-        r = color_b
+        col_b = color_b
 
-        Using p As New Pen(r, spess)
-            pg_poli.DrawPolygon(p, roundedPolygonPoints)
+        Using penna As New Pen(col_b, spess)
+            grafico.DrawPolygon(penna, vertici)
         End Using
 
-        [pg_poli].Dispose()
+        grafico.Dispose()
     End Sub
 
 End Module
