@@ -58,10 +58,10 @@ Partial Module prep_disegno
         Next
 
         ' This must match pannello.font above, or the measured sizes won't fit the drawn text.
-        Dim fff = {New Font("arial", car * FontScale, FontStyle.Bold)}
-        Dim colorr = {color_a}
+        Dim font_testo = {New Font("arial", car * FontScale, FontStyle.Bold)}
+        Dim colore_testo = {color_a}
 
-        Call p_testo3_8_bmp(p_x_st, p_y_st, scrittaz, fff, colorr)
+        Call p_testo3_8_bmp(p_x_st, p_y_st, scrittaz, font_testo, colore_testo)
 
     End Sub
     Public Sub p_goniom_bis(cx, cy, car, color_a, raggio, n_lati)
@@ -110,10 +110,10 @@ Partial Module prep_disegno
             p_y_st(LoopIndex) = poss_y(LoopIndex) - altezza_caratt / 2
         Next
 
-        Dim fff = {New Font("arial", car * FontScale, FontStyle.Bold)}
-        Dim colorr = {color_a}
+        Dim font_testo = {New Font("arial", car * FontScale, FontStyle.Bold)}
+        Dim colore_testo = {color_a}
 
-        Call p_testo3_8_bmp(p_x_st, p_y_st, scrittaz, fff, colorr)
+        Call p_testo3_8_bmp(p_x_st, p_y_st, scrittaz, font_testo, colore_testo)
         If old_bmp IsNot Nothing Then old_bmp.Dispose()
 
     End Sub
@@ -123,8 +123,8 @@ Partial Module prep_disegno
         ' SourceControl.Image must already exist, because the line is drawn into that image.
         Using g As Graphics = Graphics.FromImage(MainForm.SourceControl.Image)
             Dim colore_penna As Color = colore
-            Dim p As New Pen(colore_penna, spess)
-            g.DrawLine(p, New Point(x1 * Scale, y1 * FontScale), New Point(x2 * Scale, y2 * FontScale))
+            Dim penna As New Pen(colore_penna, spess)
+            g.DrawLine(penna, New Point(x1 * Scale, y1 * FontScale), New Point(x2 * Scale, y2 * FontScale))
         End Using
     End Sub
 End Module
