@@ -125,22 +125,22 @@ Partial Module prep_disegno
         Dim x0 = centrox
         Dim y0 = centroy
         Dim r0 = raggio
-        'Definisco le coordinate dell'angolo superiore sinistro e inferiore
-        '  destro del rettangolo che conterrà l'ellisse o l'arco di ellisse da
+        'Definisco le coordinate dell'angolo superiore sinistro e le dimensioni
+        '  del rettangolo che conterrà l'ellisse o l'arco di ellisse da
         '  disegnare
         Dim supersx = CSng((x0 - r0))
         Dim supersy = CSng((y0 - r0))
-        Dim infdx = CSng((r0 * 2))
-        Dim infdy = CSng((r0 * 2))
-        Dim e = New SolidBrush(color_a)
+        Dim larg = CSng((r0 * 2))
+        Dim alt = CSng((r0 * 2))
+        Dim pennello = New SolidBrush(color_a)
         Dim ia, am As Single
         ia = CSng(iniz_ang)
         am = CSng(amp)
 
         ' Angles are in degrees, clockwise from the positive x axis; amp is the sweep from
         ' iniz_ang.
-        g.FillPie(e, supersx, supersy, infdx, infdy, ia, am)
-        e.Dispose()
+        g.FillPie(pennello, supersx, supersy, larg, alt, ia, am)
+        pennello.Dispose()
         g.Dispose()
 
     End Sub
@@ -154,18 +154,18 @@ Partial Module prep_disegno
 
         Dim supersx = CSng((x0 - r0))
         Dim supersy = CSng((y0 - r0))
-        Dim infdx = CSng((r0 * 2))
-        Dim infdy = CSng((r0 * 2))
-        Dim e = New SolidBrush(color_a)
+        Dim larg = CSng((r0 * 2))
+        Dim alt = CSng((r0 * 2))
+        Dim pennello = New SolidBrush(color_a)
         Dim ia, am As Single
         ia = CSng(iniz_ang)
         am = CSng(amp)
         Using g = Drawing.Graphics.FromImage(MIA_BITMAP)
 
-            g.FillPie(e, supersx, supersy, infdx, infdy, ia, am)
+            g.FillPie(pennello, supersx, supersy, larg, alt, ia, am)
 
         End Using
-        e.Dispose()
+        pennello.Dispose()
     End Sub
     ''' <summary>
     ''' The sweep is fin_ang - iniz_ang: 30 to 120 fills 90 degrees, and a negative difference
@@ -177,15 +177,15 @@ Partial Module prep_disegno
         ' Vertical size and position are also multiplied by RPV, so with RPV other than 1 the
         ' circle becomes an ellipse.
         Dim y0 = (centroy - raggio) * Scale * RPV
-        Dim x1 = (raggio * 2) * Scale
-        Dim y1 = (raggio * 2) * Scale * RPV
-        Dim e = New SolidBrush(color_a)
+        Dim larg = (raggio * 2) * Scale
+        Dim alt = (raggio * 2) * Scale * RPV
+        Dim pennello = New SolidBrush(color_a)
 
         Dim ia, fa As Single
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
-        g.FillPie(e, x0, y0, x1, y1, ia, fa - ia)
-        e.Dispose()
+        g.FillPie(pennello, x0, y0, larg, alt, ia, fa - ia)
+        pennello.Dispose()
         g.Dispose()
     End Sub
     ''' <summary>
@@ -195,15 +195,15 @@ Partial Module prep_disegno
         Dim g As System.Drawing.Graphics = MainForm.SourceControl.CreateGraphics
         Dim x0 = (centrox - raggio) * Scale
         Dim y0 = (centroy - raggio) * Scale
-        Dim x1 = (raggio * 2) * Scale
-        Dim y1 = (raggio * 2) * Scale
-        Dim e = New SolidBrush(color_a)
+        Dim larg = (raggio * 2) * Scale
+        Dim alt = (raggio * 2) * Scale
+        Dim pennello = New SolidBrush(color_a)
 
         Dim ia, fa As Single
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
-        g.FillPie(e, x0, y0, x1, y1, ia, fa - ia)
-        e.Dispose()
+        g.FillPie(pennello, x0, y0, larg, alt, ia, fa - ia)
+        pennello.Dispose()
         g.Dispose()
     End Sub
     Public Sub p_sett_circ_vuoto(centrox, centroy, raggio, color_a, iniz_ang, fin_ang, spess_linea)
@@ -211,17 +211,17 @@ Partial Module prep_disegno
         Dim colorpen As Color
         colorpen = New Color
         colorpen = color_a
-        Dim e = New Pen(colorpen, spess_linea)
+        Dim penna = New Pen(colorpen, spess_linea)
         Dim x0 = (centrox - raggio) * Scale
         Dim y0 = ((centroy - raggio) * Scale) * RPV
-        Dim x1 = (raggio * 2) * Scale
-        Dim y1 = ((raggio * 2) * Scale) * RPV
+        Dim larg = (raggio * 2) * Scale
+        Dim alt = ((raggio * 2) * Scale) * RPV
         Dim ia, fa As Single
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
 
-        g.DrawPie(e, x0, y0, x1, y1, ia, fa - ia)
-        e.Dispose()
+        g.DrawPie(penna, x0, y0, larg, alt, ia, fa - ia)
+        penna.Dispose()
         g.Dispose()
 
     End Sub
@@ -230,19 +230,19 @@ Partial Module prep_disegno
         Dim colorpen As Color
         colorpen = New Color
         colorpen = color_a
-        Dim e = New Pen(colorpen, spess_linea)
+        Dim penna = New Pen(colorpen, spess_linea)
         Dim x0 = (centrox - raggio) * Scale
         Dim y0 = (centroy - raggio) * Scale
-        Dim x1 = (raggio * 2) * Scale
-        Dim y1 = (raggio * 2) * Scale
+        Dim larg = (raggio * 2) * Scale
+        Dim alt = (raggio * 2) * Scale
 
         Dim ia, fa As Single
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
 
 
-        g.DrawPie(e, x0, y0, x1, y1, ia, fa - ia)
-        e.Dispose()
+        g.DrawPie(penna, x0, y0, larg, alt, ia, fa - ia)
+        penna.Dispose()
         g.Dispose()
 
     End Sub
@@ -251,17 +251,17 @@ Partial Module prep_disegno
         Dim colorpen As Color
         colorpen = New Color
         colorpen = color_a
-        Dim e = New Pen(colorpen, spess_linea)
+        Dim penna = New Pen(colorpen, spess_linea)
         Dim x0 = (centrox - raggio) * Scale
         Dim y0 = ((centroy - raggio) * Scale) * RPV
-        Dim x1 = (raggio * 2) * Scale
-        Dim y1 = ((raggio * 2) * Scale) * RPV
+        Dim larg = (raggio * 2) * Scale
+        Dim alt = ((raggio * 2) * Scale) * RPV
 
         Dim ia, fa As Single
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
-        g.DrawArc(e, x0, y0, x1, y1, ia, fa - ia)
-        e.Dispose()
+        g.DrawArc(penna, x0, y0, larg, alt, ia, fa - ia)
+        penna.Dispose()
         g.Dispose()
 
     End Sub
@@ -270,17 +270,17 @@ Partial Module prep_disegno
         Dim colorpen As Color
         colorpen = New Color
         colorpen = color_a
-        Dim e = New Pen(colorpen, spess_linea)
+        Dim penna = New Pen(colorpen, spess_linea)
         Dim x0 = (centrox - raggio) * Scale
         Dim y0 = (centroy - raggio) * Scale
-        Dim x1 = (raggio * 2) * Scale
-        Dim y1 = (raggio * 2) * Scale
+        Dim larg = (raggio * 2) * Scale
+        Dim alt = (raggio * 2) * Scale
 
         Dim ia, fa As Single
         ia = CSng(iniz_ang)
         fa = CSng(fin_ang)
-        g.DrawArc(e, x0, y0, x1, y1, ia, fa - ia)
-        e.Dispose()
+        g.DrawArc(penna, x0, y0, larg, alt, ia, fa - ia)
+        penna.Dispose()
         g.Dispose()
 
     End Sub
@@ -289,33 +289,30 @@ Partial Module prep_disegno
     ''' towards (x1, y1).
     ''' </summary>
     Public Sub p_sett_circ2(x1, x2, x3, y1, y2, y3, raggio, spess, color_a, color_b)
-        Dim inizio_ang_ass_nuova_x1_y1_x2_y2, fine_ang_ass_nuova_nuova_x2_y2_x3_y3, ia, fa As Object
+        Dim ia, fa As Object
 
         fa = calc_ang_ass_nuova(x1, x2, y1, y2)
         ia = calc_ang_ass_nuova(x3, x2, y3, y2)
 
-        inizio_ang_ass_nuova_x1_y1_x2_y2 = ia
-        fine_ang_ass_nuova_nuova_x2_y2_x3_y3 = fa
-
         ' The sweep is taken before either angle is wrapped; wrapping it puts it in (0, 360]: ia =
         ' 300, fa = 30 gives -270, then 90.
-        Dim amp As Object = fine_ang_ass_nuova_nuova_x2_y2_x3_y3 - inizio_ang_ass_nuova_x1_y1_x2_y2
+        Dim amp As Object = fa - ia
         ' Equal angles give 360, so coinciding rays fill a full circle rather than nothing.
         If amp <= 0 Then
             amp = 360 + amp
         End If
         ' A single 360 is added, so the start lands in (0, 360] only for values above -360.
-        If inizio_ang_ass_nuova_x1_y1_x2_y2 <= 0 Then
-            inizio_ang_ass_nuova_x1_y1_x2_y2 = 360 + inizio_ang_ass_nuova_x1_y1_x2_y2
+        If ia <= 0 Then
+            ia = 360 + ia
         End If
 
-        If fine_ang_ass_nuova_nuova_x2_y2_x3_y3 <= 0 Then
-            fine_ang_ass_nuova_nuova_x2_y2_x3_y3 = 360 + fine_ang_ass_nuova_nuova_x2_y2_x3_y3
+        If fa <= 0 Then
+            fa = 360 + fa
         End If
 
         ' Only the start angle and the sweep are passed on, so the wrapped end angle does not
         ' affect the drawing.
-        p_sett_circ(x2, y2, raggio, spess, color_a, color_b, inizio_ang_ass_nuova_x1_y1_x2_y2, amp)
+        p_sett_circ(x2, y2, raggio, spess, color_a, color_b, ia, amp)
 
     End Sub
 End Module
