@@ -2,21 +2,18 @@ Partial Module prep_disegno
 
 
     Public Sub p_sett_circ2_bmp(ByVal x1, ByVal x2, ByVal x3, ByVal y1, ByVal y2, ByVal y3, raggio, spess, color_a, color_b)
-        Dim ang_ass, ang_in_abs
-        Dim ang_in, ang_fin
-        ang_in = calc_ang_ass_nuova(x1, x2, y1, y2)
-        ang_fin = calc_ang_ass_nuova(x3, x2, y3, y2)
-        ang_ass = ang_fin
-        ang_in_abs = ang_in
-        Dim ang_in_singolo
+        Dim ia, fa
+        fa = calc_ang_ass_nuova(x1, x2, y1, y2)
+        ia = calc_ang_ass_nuova(x3, x2, y3, y2)
+        Dim amp
         ' Sweep runs from point 3's direction to point 1's. A zero or negative difference gets 360
         ' added, so the sweep lies in (0, 360] and equal directions draw a full circle. Example:
         ' 30 and 300 give -270, then 90.
-        ang_in_singolo = ang_in_abs - ang_ass
-        If ang_in_singolo <= 0 Then ang_in_singolo = 360 + ang_in_singolo
-        If ang_ass <= 0 Then ang_ass = 360 + ang_ass
-        If ang_in_abs <= 0 Then ang_in_abs = 360 + ang_in_abs
-        p_sett_circ_bmp(x2, y2, raggio, spess, color_a, color_b, ang_ass, ang_in_singolo)
+        amp = fa - ia
+        If amp <= 0 Then amp = 360 + amp
+        If ia <= 0 Then ia = 360 + ia
+        If fa <= 0 Then fa = 360 + fa
+        p_sett_circ_bmp(x2, y2, raggio, spess, color_a, color_b, ia, amp)
     End Sub
 
     ''' <summary>
@@ -24,7 +21,7 @@ Partial Module prep_disegno
     ''' drawn in black, and each coordinate is multiplied by Scale and rounded up, so 2.1 becomes 3.
     ''' </summary>
     Public Sub DrawPolyline(ByVal x, ByVal y, color_a, color_b, spess)
-        Dim e = MainForm.SourceControl.CreateGraphics
+        Dim grafico = MainForm.SourceControl.CreateGraphics
         Dim xa, ya, xb, yb As Integer
         Dim penna As Pen, colore_c As New Color
         colore_c = color_b
@@ -34,7 +31,7 @@ Partial Module prep_disegno
             ya = Math.Ceiling(y(LoopIndex) * Scale)
             xb = Math.Ceiling(x(LoopIndex + 1) * Scale)
             yb = Math.Ceiling(y(LoopIndex + 1) * Scale)
-            e.DrawLine(penna, xa, ya, xb, yb)
+            grafico.DrawLine(penna, xa, ya, xb, yb)
         Next
         ' Closing edge from the last vertex back to the first. With one vertex the loop draws
         ' nothing and this draws a zero-length line.
@@ -42,15 +39,15 @@ Partial Module prep_disegno
         ya = Math.Ceiling(y(UBound(y)) * Scale)
         xb = Math.Ceiling(x(0) * Scale)
         yb = Math.Ceiling(y(0) * Scale)
-        e.DrawLine(penna, xa, ya, xb, yb)
+        grafico.DrawLine(penna, xa, ya, xb, yb)
         penna.Dispose()
-        e.Dispose()
+        grafico.Dispose()
     End Sub
     ''' <summary>
     ''' Same as DrawPolyline, but uses the given colour and FontScale instead of Scale.
     ''' </summary>
     Public Sub DrawPolylineColor(ByVal x, ByVal y, colore, spess)
-        Dim e = MainForm.SourceControl.CreateGraphics
+        Dim grafico = MainForm.SourceControl.CreateGraphics
         Dim xa, ya, xb, yb As Integer
         Dim penna As Pen, colore_c As New Color
         colore_c = colore
@@ -60,18 +57,18 @@ Partial Module prep_disegno
             ya = Math.Ceiling(y(LoopIndex) * FontScale)
             xb = Math.Ceiling(x(LoopIndex + 1) * FontScale)
             yb = Math.Ceiling(y(LoopIndex + 1) * FontScale)
-            e.DrawLine(penna, xa, ya, xb, yb)
+            grafico.DrawLine(penna, xa, ya, xb, yb)
         Next
         xa = Math.Ceiling(x(UBound(x)) * FontScale)
         ya = Math.Ceiling(y(UBound(y)) * FontScale)
         xb = Math.Ceiling(x(0) * FontScale)
         yb = Math.Ceiling(y(0) * FontScale)
-        e.DrawLine(penna, xa, ya, xb, yb)
+        grafico.DrawLine(penna, xa, ya, xb, yb)
         penna.Dispose()
-        e.Dispose()
+        grafico.Dispose()
     End Sub
     Public Sub DrawPolylineWithRpv(ByVal x, ByVal y, colore, spess)
-        Dim e = MainForm.SourceControl.CreateGraphics
+        Dim grafico = MainForm.SourceControl.CreateGraphics
         Dim xa, ya, xb, yb As Integer
         Dim penna As Pen, colore_c As New Color
         colore_c = colore
@@ -83,14 +80,14 @@ Partial Module prep_disegno
             ya = Math.Ceiling((y(LoopIndex) * FontScale) * RPV)
             xb = Math.Ceiling(x(LoopIndex + 1) * FontScale)
             yb = Math.Ceiling((y(LoopIndex + 1) * FontScale) * RPV)
-            e.DrawLine(penna, xa, ya, xb, yb)
+            grafico.DrawLine(penna, xa, ya, xb, yb)
         Next
         xa = Math.Ceiling(x(UBound(x)) * FontScale)
         ya = Math.Ceiling((y(UBound(y)) * FontScale) * RPV)
         xb = Math.Ceiling(x(0) * FontScale)
         yb = Math.Ceiling((y(0) * FontScale) * RPV)
-        e.DrawLine(penna, xa, ya, xb, yb)
+        grafico.DrawLine(penna, xa, ya, xb, yb)
         penna.Dispose()
-        e.Dispose()
+        grafico.Dispose()
     End Sub
 End Module
