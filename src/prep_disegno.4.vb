@@ -41,7 +41,7 @@ Partial Module prep_disegno
 
         If n_lati > 2 Then
             Call p_sett_circ_pol_RPV(x, y, (raggio * 1.18) * Scale, 1, color_a, -1)
-            Dim SolidBrush As New System.Drawing.SolidBrush(color_a)
+            Dim pennello As New System.Drawing.SolidBrush(color_a)
 
             Dim x0e, y0e, xe, ye As Integer
 
@@ -51,8 +51,8 @@ Partial Module prep_disegno
             ye = Math.Abs(raggio * 0.8 * Scale * RPV)
             x0e = cx * Scale - xe / 2
             y0e = cy * Scale * RPV - ye / 2
-            g.FillEllipse(SolidBrush, x0e, y0e, xe, ye)
-            SolidBrush.Dispose()
+            g.FillEllipse(pennello, x0e, y0e, xe, ye)
+            pennello.Dispose()
         End If
         pen.Dispose()
         g.Dispose()
@@ -99,7 +99,7 @@ Partial Module prep_disegno
 
             If n_lati > 2 Then
                 Call p_sett_circ_pol_RPV_bmp(x, y, (raggio * 1.18) * Scale, 1, color_a, -1)
-                Dim SolidBrush As New System.Drawing.SolidBrush(color_a)
+                Dim pennello As New System.Drawing.SolidBrush(color_a)
 
                 Dim x0e, y0e, xe, ye As Integer
 
@@ -107,8 +107,8 @@ Partial Module prep_disegno
                 ye = Math.Abs(raggio * 0.8 * Scale * RPV)
                 x0e = cx * Scale - xe / 2
                 y0e = cy * Scale * RPV - ye / 2
-                g.FillEllipse(SolidBrush, x0e, y0e, xe, ye)
-                SolidBrush.Dispose()
+                g.FillEllipse(pennello, x0e, y0e, xe, ye)
+                pennello.Dispose()
             End If
             pen.Dispose()
         End Using
