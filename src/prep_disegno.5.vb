@@ -21,7 +21,6 @@ Partial Module prep_disegno
 
         Dim passo As Object = (2 * pigreco) / n_lati
         Dim fi As Object
-        Dim ffi As Object
 
         For LoopIndex = 0 To n_lati - 1
             ' With orient 0 the first vertex sits at 90° minus half a step, so for n_lati = 4 the
@@ -39,7 +38,7 @@ Partial Module prep_disegno
         Dim col_b As Color = Nothing
         col_b = color_b
 
-        Dim W As New Pen(col_b, spess)
+        Dim penna As New Pen(col_b, spess)
 
         Dim xi, yi As Integer
         Dim xf, yf As Integer
@@ -49,7 +48,7 @@ Partial Module prep_disegno
             yi = Math.Ceiling(py(LoopIndex) * Scale * RPV)
             xf = Math.Ceiling(px(LoopIndex + 1) * Scale)
             yf = Math.Ceiling(py(LoopIndex + 1) * Scale * RPV)
-            graph.DrawLine(W, xi, yi, xf, yf)
+            graph.DrawLine(penna, xi, yi, xf, yf)
         Next LoopIndex
 
 
@@ -60,41 +59,35 @@ Partial Module prep_disegno
         xf = Math.Ceiling(px(0) * Scale)
         yf = Math.Ceiling(py(0) * Scale * RPV)
 
-        graph.DrawLine(W, xi, yi, xf, yf)
+        graph.DrawLine(penna, xi, yi, xf, yf)
 
         'colore
         Dim dd = Int(Math.Sqrt((px(1) - px(0)) ^ 2 + (py(1) - py(0)) ^ 2))
 
         ' The fill is only added for polygons with more than two sides.
         If n_lati > 2 Then
-            Dim px2 As Object
-            Dim py2 As Object
-            ' px2 and py2 point to the same arrays as px and py, not copies.
-            px2 = px
-            py2 = py
-            Dim D2 As Object
-            D2 = raggio * 1.18 * Scale
+            Dim raggio_sett As Object
+            raggio_sett = raggio * 1.18 * Scale
             ' Parameters are passed by value, so these reassignments do not reach the caller.
             spess = 1
-            Dim col_ext As Object = color_a
             color_b = -1
 
-            p_sett_circ_pol_RPV(px2, py2, D2, spess, col_ext, color_b)
-            Dim c2 As Color = Nothing
-            c2 = color_a
-            Dim B3 As New SolidBrush(c2)
-            Dim xtemp As Integer
-            Dim ytemp As Integer
-            Dim d3 As Integer = Math.Abs(raggio * 0.8 * Scale)
-            Dim dd3 As Integer = Math.Abs(raggio * 0.8 * Scale * RPV)
-            xtemp = cx * Scale - d3 / 2
-            ytemp = cy * Scale * RPV - dd3 / 2
-            graph.FillEllipse(B3, xtemp, ytemp, d3, dd3)
-            B3.Dispose()
+            p_sett_circ_pol_RPV(px, py, raggio_sett, spess, color_a, color_b)
+            Dim col_a As Color = Nothing
+            col_a = color_a
+            Dim pennello As New SolidBrush(col_a)
+            Dim x_ell As Integer
+            Dim y_ell As Integer
+            Dim larg_ell As Integer = Math.Abs(raggio * 0.8 * Scale)
+            Dim alt_ell As Integer = Math.Abs(raggio * 0.8 * Scale * RPV)
+            x_ell = cx * Scale - larg_ell / 2
+            y_ell = cy * Scale * RPV - alt_ell / 2
+            graph.FillEllipse(pennello, x_ell, y_ell, larg_ell, alt_ell)
+            pennello.Dispose()
 
         End If
 
-        W.Dispose()
+        penna.Dispose()
         graph.Dispose()
     End Sub
     Public Sub p_pol_reg_vuoto(cx, cy, color_b, color_a, spess, raggio, n_lati, orient)
@@ -108,7 +101,6 @@ Partial Module prep_disegno
 
         Dim passo As Object = (2 * pigreco) / n_lati
         Dim fi As Object
-        Dim ffi As Object
 
         For LoopIndex = 0 To n_lati - 1
             fi = (passo * LoopIndex + (pigreco / 2 - pigreco / n_lati)) + (pigreco / 180) * orient
@@ -123,7 +115,7 @@ Partial Module prep_disegno
         Dim col_b As Color = Nothing
         col_b = color_b
 
-        Dim W As New Pen(col_b, spess)
+        Dim penna As New Pen(col_b, spess)
 
         Dim xi, yi As Integer
         Dim xf, yf As Integer
@@ -132,7 +124,7 @@ Partial Module prep_disegno
             yi = Math.Ceiling(py(LoopIndex) * Scale * RPV)
             xf = Math.Ceiling(px(LoopIndex + 1) * Scale)
             yf = Math.Ceiling(py(LoopIndex + 1) * Scale * RPV)
-            graph.DrawLine(W, xi, yi, xf, yf)
+            graph.DrawLine(penna, xi, yi, xf, yf)
         Next LoopIndex
 
         xi = Math.Ceiling(px(UBound(px)) * Scale)
@@ -140,9 +132,9 @@ Partial Module prep_disegno
         xf = Math.Ceiling(px(0) * Scale)
         yf = Math.Ceiling(py(0) * Scale * RPV)
 
-        graph.DrawLine(W, xi, yi, xf, yf)
+        graph.DrawLine(penna, xi, yi, xf, yf)
 
-        W.Dispose()
+        penna.Dispose()
         graph.Dispose()
     End Sub
     Public Sub p_linea_spezz(x, y, colore, spess)
@@ -151,7 +143,7 @@ Partial Module prep_disegno
 
         Dim col_b As Color = Nothing
         col_b = colore
-        Dim W As New Pen(col_b, spess)
+        Dim penna As New Pen(col_b, spess)
 
         Dim xi, yi As Integer
         Dim xf, yf As Integer
@@ -162,10 +154,10 @@ Partial Module prep_disegno
             yi = Math.Ceiling(y(LoopIndex) * Scale)
             xf = Math.Ceiling(x(LoopIndex + 1) * Scale)
             yf = Math.Ceiling(y(LoopIndex + 1) * Scale)
-            graph.DrawLine(W, xi, yi, xf, yf)
+            graph.DrawLine(penna, xi, yi, xf, yf)
         Next LoopIndex
 
-        W.Dispose()
+        penna.Dispose()
         graph.Dispose()
     End Sub
     Public Sub p_linea_spezz_2(x, y, colore, spess)
@@ -174,7 +166,7 @@ Partial Module prep_disegno
 
         Dim col_b As Color = Nothing
         col_b = colore
-        Dim W As New Pen(col_b, spess)
+        Dim penna As New Pen(col_b, spess)
 
         Dim xi, yi As Integer
         Dim xf, yf As Integer
@@ -186,10 +178,10 @@ Partial Module prep_disegno
             yi = Math.Ceiling(y(LoopIndex) * FontScale)
             xf = Math.Ceiling(x(LoopIndex + 1) * Scale)
             yf = Math.Ceiling(y(LoopIndex + 1) * FontScale)
-            graph.DrawLine(W, xi, yi, xf, yf)
+            graph.DrawLine(penna, xi, yi, xf, yf)
         Next LoopIndex
 
-        W.Dispose()
+        penna.Dispose()
         graph.Dispose()
     End Sub
 
