@@ -15,7 +15,6 @@ Partial Module prep_disegno
         ang2 = ang2 * pigreco / 180
         ang3 = ang3 * pigreco / 180
 
-        Dim iniz_ang = 0
         Dim fin_ang = ang2 - ang1
         Dim ang_p = ang3 - ang1
         If fin_ang < 0 Then
@@ -60,7 +59,6 @@ Partial Module prep_disegno
         ang2 = ang2 * pigreco / 180
         ang3 = ang3 * pigreco / 180
 
-        Dim iniz_ang = 0
         Dim fin_ang = ang2 - ang1
         Dim ang_p = ang3 - ang1
         If fin_ang < 0 Then
@@ -98,7 +96,6 @@ Partial Module prep_disegno
 
         ang3 = ang3 * pigreco / 180
 
-        Dim iniz_ang_test = 0
         Dim fin_ang_test = ang2 - ang1
         Dim ang_p = ang3 - ang1
         If fin_ang_test < 0 Then
@@ -127,7 +124,6 @@ Partial Module prep_disegno
 
         Dim dx = x - centrox
         Dim dy = y - centroy
-        dist = dist
         Dim d = Math.Sqrt(dx ^ 2 + dy ^ 2)
         If d > dist Then val_p_int_ang2 = False
     End Function
@@ -146,11 +142,10 @@ Partial Module prep_disegno
 
         If ang3 < 0 Then ang3 = ang3 + 360
 
-        Dim A = iniz_ang
-        Dim B = fin_ang
         Dim esito As Single
-        ' A and B are not wrapped, so iniz_ang 300 with amp 90 matches only 300° to 360°.
-        If (ang3 < B) And (ang3 > A) Then
+        ' iniz_ang and fin_ang are not wrapped, so iniz_ang 300 with amp 90 matches only 300° to
+        ' 360°.
+        If (ang3 < fin_ang) And (ang3 > iniz_ang) Then
             esito = 1
         End If
         If esito = 1 Then
@@ -186,20 +181,20 @@ Partial Module prep_disegno
     ''' </summary>
     Function calc_ang_ass2(p1x, p2x, p1y, p2y)
         Dim pigreco = 3.14159265358979
-        Dim nx2
+        Dim ang_acuto
         If (p1x - p2x) <> 0 Then
-            nx2 = Math.Atan(Math.Abs(p1y - p2y) / Math.Abs(p1x - p2x))
+            ang_acuto = Math.Atan(Math.Abs(p1y - p2y) / Math.Abs(p1x - p2x))
         Else
-            nx2 = Math.Atan(Math.Abs(p1y - p2y) / 0.000000001)
+            ang_acuto = Math.Atan(Math.Abs(p1y - p2y) / 0.000000001)
         End If
-        Dim nx
+        Dim ang_rad
 
-        If p1x - p2x >= 0 And p1y - p2y <= 0 Then nx = nx2
-        If p1x - p2x < 0 And p1y - p2y <= 0 Then nx = pigreco / 2 + (pigreco / 2 - nx2)
-        If p1x - p2x < 0 And p1y - p2y > 0 Then nx = pigreco + nx2
-        If p1x - p2x >= 0 And p1y - p2y > 0 Then nx = pigreco / 2 * 3 + (pigreco / 2 - nx2)
+        If p1x - p2x >= 0 And p1y - p2y <= 0 Then ang_rad = ang_acuto
+        If p1x - p2x < 0 And p1y - p2y <= 0 Then ang_rad = pigreco / 2 + (pigreco / 2 - ang_acuto)
+        If p1x - p2x < 0 And p1y - p2y > 0 Then ang_rad = pigreco + ang_acuto
+        If p1x - p2x >= 0 And p1y - p2y > 0 Then ang_rad = pigreco / 2 * 3 + (pigreco / 2 - ang_acuto)
 
-        Dim ang = nx * 180 / pigreco
+        Dim ang = ang_rad * 180 / pigreco
         Dim ang2 = 90 - ang
         If ang2 < 0 Then ang2 = ang2 + 360
         calc_ang_ass2 = ang2
@@ -212,22 +207,22 @@ Partial Module prep_disegno
     ''' </summary>
     Function calc_ang_ass(p1x, p2x, p1y, p2y)
         Dim pigreco = 3.14159265358979
-        Dim nx2
+        Dim ang_acuto
         If (p1x - p2x) <> 0 Then
-            nx2 = Math.Atan(Math.Abs(p1y - p2y) / Math.Abs(p1x - p2x))
+            ang_acuto = Math.Atan(Math.Abs(p1y - p2y) / Math.Abs(p1x - p2x))
         Else
             ' The tiny divisor makes a vertical line come out at about 90°. Coincident points give
             ' 0.
-            nx2 = Math.Atan(Math.Abs(p1y - p2y) / 0.000000001)
+            ang_acuto = Math.Atan(Math.Abs(p1y - p2y) / 0.000000001)
         End If
-        Dim nx
+        Dim ang_rad
 
-        If p1x - p2x >= 0 And p1y - p2y <= 0 Then nx = nx2
-        If p1x - p2x < 0 And p1y - p2y <= 0 Then nx = pigreco / 2 + (pigreco / 2 - nx2)
-        If p1x - p2x < 0 And p1y - p2y > 0 Then nx = pigreco + nx2
-        If p1x - p2x >= 0 And p1y - p2y > 0 Then nx = pigreco / 2 * 3 + (pigreco / 2 - nx2)
+        If p1x - p2x >= 0 And p1y - p2y <= 0 Then ang_rad = ang_acuto
+        If p1x - p2x < 0 And p1y - p2y <= 0 Then ang_rad = pigreco / 2 + (pigreco / 2 - ang_acuto)
+        If p1x - p2x < 0 And p1y - p2y > 0 Then ang_rad = pigreco + ang_acuto
+        If p1x - p2x >= 0 And p1y - p2y > 0 Then ang_rad = pigreco / 2 * 3 + (pigreco / 2 - ang_acuto)
 
-        Dim ang = nx * 180 / pigreco
+        Dim ang = ang_rad * 180 / pigreco
         calc_ang_ass = ang
     End Function
 
