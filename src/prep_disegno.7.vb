@@ -2,32 +2,32 @@ Imports System.Math
 Imports System.Drawing.Drawing2D
 Partial Module prep_disegno
     Public Function DrawAngleSector(x, y, raggio, lung_ang, spess, color_a, color_b, iniz_ang, ampiezza)
-        Dim pe As Graphics, cen, raggio_fil, raggio_sc
-        pe = MainForm.SourceControl.CreateGraphics
-        cen = x * FontScale
-        raggio_fil = y * FontScale
+        Dim grafico As Graphics, centro_x, centro_y, raggio_sc
+        grafico = MainForm.SourceControl.CreateGraphics
+        centro_x = x * FontScale
+        centro_y = y * FontScale
         raggio_sc = raggio * FontScale
-        Dim br As New SolidBrush(color_a)
+        Dim pennello As New SolidBrush(color_a)
         Dim ini_ang_sng As Single = iniz_ang
         Dim amp_sng As Single = ampiezza
-        pe.FillPie(br, CSng(cen - raggio_sc), CSng(raggio_fil - raggio_sc), CSng(raggio_sc * 2), CSng(raggio_sc * 2), ini_ang_sng, amp_sng)
-        Dim pe_ar As Pen
+        grafico.FillPie(pennello, CSng(centro_x - raggio_sc), CSng(centro_y - raggio_sc), CSng(raggio_sc * 2), CSng(raggio_sc * 2), ini_ang_sng, amp_sng)
+        Dim penna As Pen
         Dim color_b_pen As Color = Nothing
         color_b_pen = color_b
-        pe_ar = New Pen(color_b_pen, CSng(spess))
-        cen = x * FontScale : raggio_fil = y * FontScale
+        penna = New Pen(color_b_pen, CSng(spess))
+        centro_x = x * FontScale : centro_y = y * FontScale
         raggio_sc = lung_ang * FontScale
         ini_ang_sng = iniz_ang : amp_sng = ampiezza
         ' Outlines the sector at radius lung_ang. The curved edge is painted over next.
-        pe.DrawPie(pe_ar, CSng(cen - raggio_sc), CSng(raggio_fil - raggio_sc), CSng(raggio_sc * 2), CSng(raggio_sc * 2), ini_ang_sng, amp_sng)
-        Dim pann_pen As New Pen(MainForm.SourceControl.BackColor, CSng(spess))
-        cen = x * FontScale : raggio_fil = y * FontScale
+        grafico.DrawPie(penna, CSng(centro_x - raggio_sc), CSng(centro_y - raggio_sc), CSng(raggio_sc * 2), CSng(raggio_sc * 2), ini_ang_sng, amp_sng)
+        Dim penna_sfondo As New Pen(MainForm.SourceControl.BackColor, CSng(spess))
+        centro_x = x * FontScale : centro_y = y * FontScale
         raggio_sc = lung_ang * FontScale
         ini_ang_sng = iniz_ang : amp_sng = ampiezza
         ' Must come after DrawPie. It repaints the curved edge in the background colour, leaving
         ' only the two radii visible.
-        pe.DrawArc(pann_pen, CSng(cen - raggio_sc), CSng(raggio_fil - raggio_sc), CSng(raggio_sc * 2), CSng(raggio_sc * 2), ini_ang_sng, amp_sng)
-        pann_pen.Dispose() : pe_ar.Dispose() : br.Dispose() : pe.Dispose()
+        grafico.DrawArc(penna_sfondo, CSng(centro_x - raggio_sc), CSng(centro_y - raggio_sc), CSng(raggio_sc * 2), CSng(raggio_sc * 2), ini_ang_sng, amp_sng)
+        penna_sfondo.Dispose() : penna.Dispose() : pennello.Dispose() : grafico.Dispose()
     End Function
 
 
@@ -71,14 +71,14 @@ Partial Module prep_disegno
 
 
     Public Function val_fig_polig(dx) 'controllo validita della figura poligonale
-        Dim chiusa, somma_ang_fig, ang_tr, ang_int, ang_est, cont_ang_int
+        Dim chiusa, somma_ang_fig, n_angoli, ang_int, ang_est, cont_ang_int
         chiusa = val_fig_chiusa(dx) 'controllo che la figura sia chiusa
         somma_ang_fig = calc_fig_somma_ang() 'calcolo la somma degli angoli
         ' The final click closes the figure, so there is one vertex fewer than clicks. For a
         ' square clicked as 5 points: 4 vertices, interior sum 360, exterior sum 1440-360=1080.
-        ang_tr = N_PUNTI - 1
-        ang_int = 180 * (ang_tr - 2)
-        ang_est = 360 * ang_tr - ang_int
+        n_angoli = N_PUNTI - 1
+        ang_int = 180 * (n_angoli - 2)
+        ang_est = 360 * n_angoli - ang_int
         Select Case chiusa
             Case True
                 ' The exterior sum is also accepted in case the angles are measured on the outer
