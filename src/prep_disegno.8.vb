@@ -11,31 +11,31 @@ Partial Module prep_disegno
     Public Sub p_reticolo(ByVal x, ByVal y, ByVal larg_c, ByVal alt_c, ByVal rig_ret, ByVal col_ret, ByVal rig, ByVal col, ByVal color_a, ByVal spess)
         ' Drawing made this way is not kept by the control and disappears when it repaints.
         Dim g As Object = MainForm.SourceControl.CreateGraphics() '07/04/2024
-        Dim px1, py1, px2, py2, dx, dy
+        Dim px1, py1, px2, py2, larg_t, alt_t
         Dim color1 As New Color
         color1 = color_a
-        Dim x2 As New Pen(color1, spess)
-        dy = larg_c * col_ret
+        Dim penna As New Pen(color1, spess)
+        larg_t = larg_c * col_ret
         ' Lines run upward from y, which is the bottom edge. The loop bound is inclusive, so
         ' rig_ret 3, alt_c 10 and y 200 give lines at 200, 190, 180 and 170.
         For LoopIndex = 0 To rig_ret
             px1 = x
             py1 = y - alt_c * LoopIndex
-            px2 = x + dy
+            px2 = x + larg_t
             py2 = y - alt_c * LoopIndex
             ' Coordinates arrive unscaled and are multiplied by FontScale only here, so callers
             ' must not scale them first.
-            g.DrawLine(x2, CInt(px1 * FontScale), CInt(py1 * FontScale), CInt(px2 * FontScale), CInt(py2 * FontScale))
+            g.DrawLine(penna, CInt(px1 * FontScale), CInt(py1 * FontScale), CInt(px2 * FontScale), CInt(py2 * FontScale))
         Next
-        dx = alt_c * rig_ret
+        alt_t = alt_c * rig_ret
         For LoopIndex = 0 To col_ret
             px1 = x + (larg_c * LoopIndex)
             py1 = y
             px2 = x + (larg_c * LoopIndex)
-            py2 = y - dx
-            g.DrawLine(x2, CInt(px1 * FontScale), CInt(py1 * FontScale), CInt(px2 * FontScale), CInt(py2 * FontScale))
+            py2 = y - alt_t
+            g.DrawLine(penna, CInt(px1 * FontScale), CInt(py1 * FontScale), CInt(px2 * FontScale), CInt(py2 * FontScale))
         Next
-        x2.Dispose()
+        penna.Dispose()
         g.Dispose()
     End Sub
 
@@ -50,30 +50,30 @@ Partial Module prep_disegno
         RETICOLO_COLOR = color_ret
         RETICOLO_SPESS = spess
 
-        Dim g As Object = CObj(MainForm).CreateGraphics() '07/04/2024
-        Dim px1, py1, px2, py2, dx, dy
+        Dim g As Object = MainForm.CreateGraphics() '07/04/2024
+        Dim px1, py1, px2, py2, larg_t, alt_t
         Dim color1 As New Color
 
 
         color1 = color_ret
-        dy = larg_c * col_ret
-        Dim x2 As New Pen(color1, spess)
+        larg_t = larg_c * col_ret
+        Dim penna As New Pen(color1, spess)
         For LoopIndex = 0 To rig_ret
             px1 = x
             py1 = y - alt_c * LoopIndex
-            px2 = x + dy
+            px2 = x + larg_t
             py2 = y - alt_c * LoopIndex
-            g.DrawLine(x2, CInt(px1 * Scale), CInt(py1 * FontScale), CInt(px2 * Scale), CInt(py2 * FontScale))
+            g.DrawLine(penna, CInt(px1 * Scale), CInt(py1 * FontScale), CInt(px2 * Scale), CInt(py2 * FontScale))
         Next
-        dx = alt_c * rig_ret
+        alt_t = alt_c * rig_ret
         For LoopIndex = 0 To col_ret
             px1 = x + (larg_c * LoopIndex)
             py1 = y
             px2 = x + (larg_c * LoopIndex)
-            py2 = y - dx
-            g.DrawLine(x2, CInt(px1 * Scale), CInt(py1 * FontScale), CInt(px2 * Scale), CInt(py2 * FontScale))
+            py2 = y - alt_t
+            g.DrawLine(penna, CInt(px1 * Scale), CInt(py1 * FontScale), CInt(px2 * Scale), CInt(py2 * FontScale))
         Next
-        x2.Dispose()
+        penna.Dispose()
         g.Dispose()
     End Sub
 
