@@ -14,7 +14,6 @@ Partial Module prep_disegno
         Dim gr = MainForm.CreateGraphics
 
         Dim x_i, y_i, x_f, y_f
-        Dim xx
         Dim larg_t, alt_t
 
         Dim color As Color = New Color
@@ -130,7 +129,6 @@ Partial Module prep_disegno
         Dim gr = MainForm.SourceControl.CreateGraphics
 
         Dim x_i, y_i, x_f, y_f
-        Dim xx
         Dim larg_t, alt_t
 
         Dim color As Color = New Color
