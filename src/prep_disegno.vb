@@ -7,20 +7,19 @@ Partial Module prep_disegno
         Call p_p_prova(alt, larg, x, y, back_c, bordo)
     End Sub
     Sub p_punti_5(ByVal x, ByVal y, ByVal spess, ByVal fore_c)
-        Dim g As System.Drawing.SolidBrush
-        Dim Brushes_c As Object = System.Drawing.Color.Black
+        Dim pennello As System.Drawing.SolidBrush
         Dim pic As Object = MainForm.SourceControl
         ' Refresh repaints the control first, so earlier drawing on it is cleared before the dots
         ' are drawn.
         pic.refresh()
         Dim graph As Object = pic.CreateGraphics
-        g = New System.Drawing.SolidBrush(CType(fore_c, System.Drawing.Color))
+        pennello = New System.Drawing.SolidBrush(CType(fore_c, System.Drawing.Color))
         For LoopIndex = 0 To UBound(x)
             ' Positions are scaled by FontScale, but spess is the dot diameter in pixels and is
             ' not scaled.
-            graph.FillEllipse(g, CInt(x(LoopIndex) * FontScale), CInt(y(LoopIndex) * FontScale), spess, spess)
+            graph.FillEllipse(pennello, CInt(x(LoopIndex) * FontScale), CInt(y(LoopIndex) * FontScale), spess, spess)
         Next
-        g.Dispose()
+        pennello.Dispose()
         graph.Dispose()
     End Sub
     Sub p_sett_circ_pol(ByVal x, ByVal y, ByVal raggio, ByVal spess, ByVal color_a, ByVal color_b)
@@ -30,7 +29,7 @@ Partial Module prep_disegno
         Dim xv(UBound(x) + 2)
         Dim yv(UBound(y) + 2)
 
-        Dim xm, ym, xp, yp, xi, yi
+        Dim x1, x2, x3, y1, y2, y3
 
         For LoopIndex = 0 To UBound(x)
             xv(LoopIndex) = x(LoopIndex)
@@ -43,14 +42,14 @@ Partial Module prep_disegno
 
 
         For LoopIndex = 0 To UBound(x)
-            xi = xv(LoopIndex) * Scale
-            yi = xv(LoopIndex + 1) * Scale
-            xm = xv(LoopIndex + 2) * Scale
-            ym = yv(LoopIndex) * Scale
-            xp = yv(LoopIndex + 1) * Scale
-            yp = yv(LoopIndex + 2) * Scale
+            x1 = xv(LoopIndex) * Scale
+            x2 = xv(LoopIndex + 1) * Scale
+            x3 = xv(LoopIndex + 2) * Scale
+            y1 = yv(LoopIndex) * Scale
+            y2 = yv(LoopIndex + 1) * Scale
+            y3 = yv(LoopIndex + 2) * Scale
             ' Passes three consecutive x values, then the matching three y values.
-            p_sett_circ2(xi, yi, xm, ym, xp, yp, raggio, spess, color_a, color_b)
+            p_sett_circ2(x1, x2, x3, y1, y2, y3, raggio, spess, color_a, color_b)
         Next
 
 
@@ -63,7 +62,7 @@ Partial Module prep_disegno
         Dim xv(UBound(x) + 2)
         Dim yv(UBound(y) + 2)
 
-        Dim xm, ym, xp, yp, xi, yi
+        Dim x1, x2, x3, y1, y2, y3
 
         For LoopIndex = 0 To UBound(x)
             xv(LoopIndex) = x(LoopIndex)
@@ -76,13 +75,13 @@ Partial Module prep_disegno
 
 
         For LoopIndex = 0 To UBound(x)
-            xi = xv(LoopIndex) * Scale
-            yi = xv(LoopIndex + 1) * Scale
-            xm = xv(LoopIndex + 2) * Scale
-            ym = yv(LoopIndex) * Scale * RPV
-            xp = yv(LoopIndex + 1) * Scale * RPV
-            yp = yv(LoopIndex + 2) * Scale * RPV
-            p_sett_circ2(xi, yi, xm, ym, xp, yp, raggio, spess, color_a, color_b)
+            x1 = xv(LoopIndex) * Scale
+            x2 = xv(LoopIndex + 1) * Scale
+            x3 = xv(LoopIndex + 2) * Scale
+            y1 = yv(LoopIndex) * Scale * RPV
+            y2 = yv(LoopIndex + 1) * Scale * RPV
+            y3 = yv(LoopIndex + 2) * Scale * RPV
+            p_sett_circ2(x1, x2, x3, y1, y2, y3, raggio, spess, color_a, color_b)
         Next
 
 
@@ -95,7 +94,7 @@ Partial Module prep_disegno
         Dim xv(UBound(x) + 2)
         Dim yv(UBound(y) + 2)
 
-        Dim xm, ym, xp, yp, xi, yi
+        Dim x1, x2, x3, y1, y2, y3
 
         For LoopIndex = 0 To UBound(x)
             xv(LoopIndex) = x(LoopIndex)
@@ -108,13 +107,13 @@ Partial Module prep_disegno
 
 
         For LoopIndex = 0 To UBound(x)
-            xi = xv(LoopIndex) * Scale
-            yi = xv(LoopIndex + 1) * Scale
-            xm = xv(LoopIndex + 2) * Scale
-            ym = yv(LoopIndex) * Scale * RPV
-            xp = yv(LoopIndex + 1) * Scale * RPV
-            yp = yv(LoopIndex + 2) * Scale * RPV
-            p_sett_circ2_bmp(xi, yi, xm, ym, xp, yp, raggio, spess, color_a, color_b)
+            x1 = xv(LoopIndex) * Scale
+            x2 = xv(LoopIndex + 1) * Scale
+            x3 = xv(LoopIndex + 2) * Scale
+            y1 = yv(LoopIndex) * Scale * RPV
+            y2 = yv(LoopIndex + 1) * Scale * RPV
+            y3 = yv(LoopIndex + 2) * Scale * RPV
+            p_sett_circ2_bmp(x1, x2, x3, y1, y2, y3, raggio, spess, color_a, color_b)
         Next
 
 
@@ -151,7 +150,7 @@ Partial Module prep_disegno
         Dim graph As Graphics
         Dim fnt As New System.Drawing.Font(fon, CSng(car), FontStyle.Bold)
         Dim xr, yr As Single
-        graph = CType(MainForm.SourceControl, Control).CreateGraphics
+        graph = MainForm.SourceControl.CreateGraphics
         xr = CInt(x * FontScale)
         yr = CInt(y * FontScale)
         ' Brushes_c must be a Brush, not a Color.
