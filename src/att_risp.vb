@@ -1,9 +1,8 @@
 Module att_risp
 
     'variabili a livello di modulo: risposta giusta, controlli cliccabili, giuste ancora da trovare,
-    'evento già giudicato, controlli segnati con il loro colore di prima
+    'controlli segnati con il loro colore di prima
     Private giuste_r, cliccabili_r, da_trovare
-    Private giudicato As Boolean
     Private segnati As New Dictionary(Of Control, Color)
 
     ''' <summary>
@@ -42,8 +41,7 @@ Module att_risp
     End Sub
 
     ''' <summary>
-    ''' The same for pt pictures: only the pictures listed in cliccabili count. The lesson may
-    ''' call it twice for one event, so an event already judged is not judged again.
+    ''' The same for pt pictures: only the pictures listed in cliccabili count.
     ''' </summary>
     Public Sub att_risposte_im(Optional cliccabili = Nothing, Optional giuste = Nothing, Optional flag3 = Nothing, Optional flag4 = Nothing)
         If sotto_es = 1 Then
@@ -83,7 +81,6 @@ Module att_risp
         For Each g In giuste
             If Not da_trovare.Contains(g) Then da_trovare.Add(g)
         Next
-        giudicato = False
         prepara()
     End Sub
 
@@ -95,10 +92,6 @@ Module att_risp
         End If
         Dim evento = Game.memorizza(, , , , , , , , , , , , , True)
         If controllo <> tipo Or evento <> If(tipo = "t4", "mouseup", "mousedown") Then Exit Sub
-        'un evento già giudicato in questo stesso giro non si giudica di nuovo
-        If giudicato Then Exit Sub
-        giudicato = True
-        MainForm.BeginInvoke(Sub() giudicato = False)
         Dim n As Integer = Game.memorizza(, , , , , , , , True)
         If cliccabili_r IsNot Nothing AndAlso Array.IndexOf(cliccabili_r, n) < 0 Then Exit Sub
         Dim c As Control = controlli(n)

@@ -1,10 +1,9 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The click, drag and other checkers, fed through the real controls' handlers: inside lesson 10
-''' where it calls the checker twice per event, elsewhere on screen -4, which has no lesson, so
-''' each event reaches only the checker the test calls after it, as a lesson calls it from its
-''' ritorno.
+''' The click, drag and other checkers, fed through the real controls' handlers: inside lesson 10,
+''' elsewhere on screen -4, which has no lesson, so each event reaches only the checker the test
+''' calls after it, as a lesson calls it from its ritorno.
 ''' </summary>
 Public Class ClickTests
 
@@ -76,7 +75,7 @@ Public Class ClickTests
 
     <Fact>
     Public Sub clic_su_immagini_e_caselle_un_evento_giudicato_una_volta_sola()
-        'lezione 10, esercizio 2: la lezione chiama att_risposte_im due volte per ogni evento
+        'lezione 10, esercizio 2: la lezione chiama att_risposte_im a ogni evento
         Dim visti As New List(Of String)
         Apri(10)
         Premi(MainForm.inizio)
