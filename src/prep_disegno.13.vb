@@ -48,13 +48,13 @@ Partial Module prep_disegno
 
         Dim p_x_st, p_y_st
         ReDim p_x_st(n_lati - 1), p_y_st(n_lati - 1)
-        ' Half the width and half the height are subtracted so each label's centre falls on its
-        ' corner.
+        ' Half the width and half the height, measured in pixels and so turned back into units,
+        ' are subtracted so each label's centre falls on its corner.
         For LoopIndex = 0 To UBound(p_x_st)
-            p_x_st(LoopIndex) = poss_x(LoopIndex) - grandezza(LoopIndex) / 2
+            p_x_st(LoopIndex) = poss_x(LoopIndex) - grandezza(LoopIndex) / 2 / Scale
         Next
         For LoopIndex = 0 To UBound(p_y_st)
-            p_y_st(LoopIndex) = poss_y(LoopIndex) - altezza_caratt / 2
+            p_y_st(LoopIndex) = poss_y(LoopIndex) - altezza_caratt / 2 / FontScale
         Next
 
         ' This must match pannello.font above, or the measured sizes won't fit the drawn text.
@@ -104,10 +104,10 @@ Partial Module prep_disegno
         Dim p_x_st, p_y_st
         ReDim p_x_st(n_lati - 1), p_y_st(n_lati - 1)
         For LoopIndex = 0 To UBound(p_x_st)
-            p_x_st(LoopIndex) = poss_x(LoopIndex) - grandezza(LoopIndex) / 2
+            p_x_st(LoopIndex) = poss_x(LoopIndex) - grandezza(LoopIndex) / 2 / Scale
         Next
         For LoopIndex = 0 To UBound(p_y_st)
-            p_y_st(LoopIndex) = poss_y(LoopIndex) - altezza_caratt / 2
+            p_y_st(LoopIndex) = poss_y(LoopIndex) - altezza_caratt / 2 / FontScale
         Next
 
         Dim font_testo = {New Font("arial", car * FontScale, FontStyle.Bold)}

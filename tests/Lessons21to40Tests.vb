@@ -303,4 +303,31 @@ Public Class Lessons21to40Tests
         Next
         Assert.Equal("1.2 1", Avanti())
     End Sub
+
+    <Fact>
+    Public Sub Lezione40_scritte_del_goniometro_centrate_sui_vertici()
+        Dal_menu(40)
+        ' The first two exercises ended as their last items end them: the third draws the protractor.
+        Esegui(Sub()
+                   For i = 1 To 2
+                       CurrentExercise = eserc(esercx)
+                       Game.Finish()
+                   Next
+               End Sub)
+        ' The dark pixels of "180", written on the bottom corner (280, 440), are centred on it.
+        Dim centro = Esegui(Function()
+                                Dim bmp As Bitmap = MIA_BITMAP, x0 = 9999, x1 = 0, y0 = 9999, y1 = 0
+                                For x = CInt(250 * Scale) To CInt(310 * Scale)
+                                    For y = CInt(410 * FontScale) To CInt(475 * FontScale)
+                                        Dim c = bmp.GetPixel(x, y)
+                                        If c.A > 128 And c.R < 100 And c.G < 100 And c.B < 100 Then
+                                            x0 = Math.Min(x0, x) : x1 = Math.Max(x1, x) : y0 = Math.Min(y0, y) : y1 = Math.Max(y1, y)
+                                        End If
+                                    Next
+                                Next
+                                Return New PointF((x0 + x1) / 2 / Scale, (y0 + y1) / 2 / FontScale)
+                            End Function)
+        Assert.InRange(centro.X, 278, 282)
+        Assert.InRange(centro.Y, 438, 442)
+    End Sub
 End Class
