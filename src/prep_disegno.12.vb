@@ -161,15 +161,13 @@ Partial Module prep_disegno
 
 
         ' These replace the values set above. ampiezza now holds the span ang2 - ang1, and
-        ' iniz_ang holds the start angle ang1.
+        ' iniz_ang the start angle -ang2: calc_ang_ass turns counterclockwise and the pie
+        ' clockwise, so the pie runs from arm 2 back to arm 1.
         ampiezza = ang2 - ang1
-        iniz_ang = ang1
-
-        MessageBox.Show(ampiezza)
-        MessageBox.Show(iniz_ang)
+        iniz_ang = -ang2
 
 
-        prep_sett_ellittico_vuoto(x_rett, y_rett, larg, alt, ampiezza, iniz_ang, colore, spess, contr)
+        prep_sett_ellittico_vuoto(x_rett, y_rett, larg, alt, iniz_ang, ampiezza, colore, spess, contr)
 
     End Sub
 
