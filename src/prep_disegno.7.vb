@@ -127,6 +127,8 @@ Partial Module prep_disegno
     Public Function calc_fig_ang()
         Dim ubXY, ang_fig, ub_ang_fig, x, y, ax, ay, cen_x, cen_y, fin_x, fin_y
         ubXY = N_PUNTI - 1
+        ' With no click there is no angle, as the closure check has no points to compare.
+        If N_PUNTI = Nothing Then calc_fig_ang = New Object() {} : Exit Function
         ReDim ang_fig(ubXY - 1), x(N_PUNTI), y(N_PUNTI)
         ' The last click is left out because on a closed figure it repeats the first. Click 1 is
         ' read below, so at least two clicks are needed.
